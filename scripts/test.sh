@@ -1,0 +1,22 @@
+#!/bin/bash
+# Builds every part and runs the tests under Mono (xunit.runner.console 2.9.3),
+# after installing what is missing and starting MariaDB (scripts/setup.sh).
+set -e -o pipefail
+cd "$(dirname "$0")/.."
+bash scripts/setup.sh
+export MONO_IOMAP=all
+dotnet build GestionaleSemplice.slnx -nologo -v q -clp:ErrorsOnly
+RUNNER=$(ls -d ${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+pass=0; fail=0; rc=0
+for dll in $(ls tests/*/bin/Debug/net48/*.Tests.dll); do
+  out=$(mktemp)
+  xvfb-run -a mono "$RUNNER" "$dll" -noshadow -parallel none 2>&1 | tee "$out" || rc=1
+  t=$(grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" "$out" | tail -1)
+  [ -z "$t" ] && rc=1
+  n=$(echo "$t" | sed -E 's/Total: ([0-9]+).*/\1/'); f=$(echo "$t" | sed -E 's/.*Failed: ([0-9]+).*/\1/')
+  e=$(echo "$t" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
+  pass=$((pass + ${n:-0} - ${f:-0})); fail=$((fail + ${f:-0} + ${e:-0}))
+  rm -f "$out"
+done
+echo "$pass passed, $fail failed"
+[ $rc -eq 0 ] && [ $fail -eq 0 ]
