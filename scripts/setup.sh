@@ -48,3 +48,7 @@ CNF
   mariadb --socket=$DB_DIR/mysqld.sock -uroot -e "CREATE USER IF NOT EXISTS 'gs'@'127.0.0.1' IDENTIFIED BY 'gs'; CREATE USER IF NOT EXISTS 'gs'@'localhost' IDENTIFIED BY 'gs'; GRANT ALL ON *.* TO 'gs'@'127.0.0.1' WITH GRANT OPTION; GRANT ALL ON *.* TO 'gs'@'localhost' WITH GRANT OPTION; FLUSH PRIVILEGES;"
   ping_db
 fi
+# MySql.Data 6.9 reads SHOW WARNINGS after a statement that leaves a note, and can't read its
+# utf8mb3 columns: notes are off for every session.
+mariadb-admin --protocol=tcp -h127.0.0.1 -P3306 -ugs -pgs ping >/dev/null
+mariadb --protocol=tcp -h127.0.0.1 -P3306 -ugs -pgs -e "SET GLOBAL sql_notes=0"

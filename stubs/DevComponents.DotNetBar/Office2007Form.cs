@@ -1,0 +1,45 @@
+// Stand-in for DevComponents.DotNetBar.Office2007Form: a plain Form that shows TitleText as its caption
+// and fires the keyboard Shortcuts of the ButtonX controls it holds.
+using System.Windows.Forms;
+
+namespace DevComponents.DotNetBar
+{
+    public class Office2007Form : Form
+    {
+        private string _titleText = "";
+
+        /// <summary>Caption text; when set it replaces Text in the title bar.</summary>
+        public string TitleText
+        {
+            get { return _titleText; }
+            set
+            {
+                _titleText = value ?? "";
+                if (_titleText != "") Text = _titleText;
+            }
+        }
+
+        protected override bool ProcessCmdKey(ref Message msg, Keys keyData)
+        {
+            ButtonX button = FindShortcut(this, keyData);
+            if (button != null)
+            {
+                button.PerformClick();
+                return true;
+            }
+            return base.ProcessCmdKey(ref msg, keyData);
+        }
+
+        private static ButtonX FindShortcut(Control parent, Keys keyData)
+        {
+            foreach (Control c in parent.Controls)
+            {
+                ButtonX b = c as ButtonX;
+                if (b != null && b.Visible && b.Enabled && b.Shortcuts.Contains((eShortcut)keyData)) return b;
+                ButtonX inner = FindShortcut(c, keyData);
+                if (inner != null) return inner;
+            }
+            return null;
+        }
+    }
+}
