@@ -7,4 +7,6 @@ End Interface
 
 Public Interface IFormElenco
     Sub LoadGriglia()
+    Sub LoadCboFiltri()
+    Sub FunctionCerca(sender As Object, e As EventArgs)
 End Interface
