@@ -9,7 +9,7 @@ using FEImplementation.DataModel;
 using FEImplementation.Services;
 using System;
 using System.Collections.Generic;
-using System.Data.SqlClient;
+using MySql.Data.MySqlClient;
 using System.IO;
 using System.Xml;
 using FluentValidation.Results;

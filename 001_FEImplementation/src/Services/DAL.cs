@@ -1,7 +1,7 @@
 using FEImplementation.DataModel;
 using System;
 using System.Collections.Generic;
-using System.Data.SqlClient;
+using MySql.Data.MySqlClient;
 using System.Linq;
 
 namespace FEImplementation.Services
@@ -20,14 +20,14 @@ namespace FEImplementation.Services
         }
         public List<FE_SelDatiRiepilogo> GetDatiRiepilogoById(long id)
         {
-            var paramId = new SqlParameter("@ID", id);
-            return model.Database.SqlQuery<FE_SelDatiRiepilogo>("exec FE_SelDatiRiepilogo @ID", paramId).ToList();
+            var paramId = new MySqlParameter("@ID", id);
+            return model.Database.SqlQuery<FE_SelDatiRiepilogo>("CALL FE_SelDatiRiepilogo(@ID)", paramId).ToList();
         }
 
         public List<FE_DatiDettagioLinea> GetDatiDettagioLineaById(long id)
         {
-            var paramId = new SqlParameter("@ID", id);
-            return model.Database.SqlQuery<FE_DatiDettagioLinea>("exec FE_DatiDettagioLinea @ID", paramId).ToList();
+            var paramId = new MySqlParameter("@ID", id);
+            return model.Database.SqlQuery<FE_DatiDettagioLinea>("CALL FE_DatiDettagioLinea(@ID)", paramId).ToList();
         }
 
         /// <summary>
@@ -35,8 +35,8 @@ namespace FEImplementation.Services
         /// </summary>
         public FE_DatiCessionarioCommittente GetDatiCessionarioCommittenteById(long id)
         {
-            var paramId = new SqlParameter("@ID", id);
-            return model.Database.SqlQuery<FE_DatiCessionarioCommittente>("exec FE_DatiCessionarioCommittente @ID", paramId).FirstOrDefault();
+            var paramId = new MySqlParameter("@ID", id);
+            return model.Database.SqlQuery<FE_DatiCessionarioCommittente>("CALL FE_DatiCessionarioCommittente(@ID)", paramId).FirstOrDefault();
         }
 
         /// <summary>
@@ -44,8 +44,8 @@ namespace FEImplementation.Services
         /// </summary>
         public FE_DatiCedentePrestatore GetDatiCedentePrestatore(long id)
         {
-            var paramId = new SqlParameter("@ID", id);
-            return model.Database.SqlQuery<FE_DatiCedentePrestatore>("exec FE_DatiCedentePrestatore @ID", paramId).FirstOrDefault();
+            var paramId = new MySqlParameter("@ID", id);
+            return model.Database.SqlQuery<FE_DatiCedentePrestatore>("CALL FE_DatiCedentePrestatore(@ID)", paramId).FirstOrDefault();
         }
 
         /// <summary>
@@ -53,14 +53,14 @@ namespace FEImplementation.Services
         /// </summary>
         public List<FE_FattureDaInviare> GetFattureDaInviare()
         {
-            return model.Database.SqlQuery<FE_FattureDaInviare>("exec FE_EstraiFatture").ToList();
+            return model.Database.SqlQuery<FE_FattureDaInviare>("CALL FE_EstraiFatture()").ToList();
         }
         /// <summary>
         /// Lists the partners the procedure selects for checking.
         /// </summary>
         public List<FE_FattureDaInviare> GetFatturePartnerDaControllare()
         {
-            return model.Database.SqlQuery<FE_FattureDaInviare>("exec FE_EstraiPartnerDaControllare").ToList();
+            return model.Database.SqlQuery<FE_FattureDaInviare>("CALL FE_EstraiPartnerDaControllare()").ToList();
         }
 
         /// <summary>
@@ -68,11 +68,11 @@ namespace FEImplementation.Services
         /// </summary>
         public void RegistraCreazioneFileXml(long id, string fileName, string status, byte idStatus)
         {
-            var paramId = new SqlParameter("@ID", id);
-            var paramFileName = new SqlParameter("@FileName", fileName);
-            var paramStatus = new SqlParameter("@FEStatus", status);
-            var paramIdStatus = new SqlParameter("@IdStatus", idStatus);
-            model.Database.ExecuteSqlCommand("exec FE_RegistraCreazioneFileXml @ID,@FileName,@FEStatus,@IdStatus", paramId, paramFileName, paramStatus, paramIdStatus);
+            var paramId = new MySqlParameter("@ID", id);
+            var paramFileName = new MySqlParameter("@FileName", fileName);
+            var paramStatus = new MySqlParameter("@FEStatus", status);
+            var paramIdStatus = new MySqlParameter("@IdStatus", idStatus);
+            model.Database.ExecuteSqlCommand("CALL FE_RegistraCreazioneFileXml(@ID,@FileName,@FEStatus,@IdStatus)", paramId, paramFileName, paramStatus, paramIdStatus);
         }
 
         /// <summary>
@@ -80,22 +80,22 @@ namespace FEImplementation.Services
         /// </summary>
         public void UpdateFileXmlInviato(long id, string status, byte idStatus, string externalId, string bookedFileName)
         {
-            var paramId = new SqlParameter("@ID", id);
-            var paramStatus = new SqlParameter("@FEStatus", status);
-            var paramIdStatus = new SqlParameter("@IdStatus", idStatus);
-            var exId = new SqlParameter("@ExternalId", externalId);
-            var bookFileName = new SqlParameter("@BookedFileName", bookedFileName);
-            model.Database.ExecuteSqlCommand("exec FE_UpdateFileXmlInviato @ID,@FEStatus,@IdStatus,@ExternalId,@BookedFileName", paramId, paramStatus, paramIdStatus, exId, bookFileName);
+            var paramId = new MySqlParameter("@ID", id);
+            var paramStatus = new MySqlParameter("@FEStatus", status);
+            var paramIdStatus = new MySqlParameter("@IdStatus", idStatus);
+            var exId = new MySqlParameter("@ExternalId", externalId);
+            var bookFileName = new MySqlParameter("@BookedFileName", bookedFileName);
+            model.Database.ExecuteSqlCommand("CALL FE_UpdateFileXmlInviato(@ID,@FEStatus,@IdStatus,@ExternalId,@BookedFileName)", paramId, paramStatus, paramIdStatus, exId, bookFileName);
         }
         /// <summary>
         /// Records a partner's status text and code.
         /// </summary>
         public void UpdatePartnerStatus(long id, string status, byte idStatus)
         {
-            var paramId = new SqlParameter("@ID", id);
-            var paramStatus = new SqlParameter("@FEStatus", status);
-            var paramIdStatus = new SqlParameter("@IdStatus", idStatus);
-            model.Database.ExecuteSqlCommand("exec FE_UpdatePartnerStatus @ID,@FEStatus,@IdStatus", paramId, paramStatus, paramIdStatus);
+            var paramId = new MySqlParameter("@ID", id);
+            var paramStatus = new MySqlParameter("@FEStatus", status);
+            var paramIdStatus = new MySqlParameter("@IdStatus", idStatus);
+            model.Database.ExecuteSqlCommand("CALL FE_UpdatePartnerStatus(@ID,@FEStatus,@IdStatus)", paramId, paramStatus, paramIdStatus);
         }
 
         public void Dispose()
