@@ -50,7 +50,7 @@ Public Class AziendaStep3
                     End Using
 
                     FrmEleOrdini.Close()
-                    ResetTipoProdotti()
+                    RepoTipoProdotti.ResetTipoProdotti()
                     FrmProdotti.LoadTipologiaProdotti()
 
                 End If

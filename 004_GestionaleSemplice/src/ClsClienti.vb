@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' One customer. The parameterless constructor leaves every field at its type default.
@@ -36,7 +36,7 @@ Public Class ClsClienti
     Sub New(idcliente As Integer)
         Try
             Dim ds As New DataSet
-            Dim adp As New SqlDataAdapter("dbo.Sel_ClienteByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim adp As New MySqlDataAdapter("Sel_ClienteByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@IdCliente", idcliente)
             adp.Fill(ds)

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 
 Public Class ClsFattureAcquisto
     ''' <summary>
@@ -8,7 +8,7 @@ Public Class ClsFattureAcquisto
     Public Shared Function getfattura(idFattura As Integer) As DataRow
         Try
             Dim ds As New DataSet
-            Dim adp As New SqlDataAdapter("dbo.Sel_FatturaAcquistoByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim adp As New MySqlDataAdapter("Sel_FatturaAcquistoByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@idFattura", idFattura)
             adp.Fill(ds)

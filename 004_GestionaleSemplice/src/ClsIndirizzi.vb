@@ -28,7 +28,7 @@ Public Class ClsIndirizzi
     Public Shared Function GetListaIndirizziClienti(idcliente As Integer) As List(Of ClsIndirizzi)
         Try
             Dim data As New DataSet
-            Dim da As New SqlClient.SqlDataAdapter("dbo.Sel_IndirizziCliente", CurrentSession.DbConnection)
+            Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_IndirizziCliente", CurrentSession.DbConnection)
             da.SelectCommand.CommandType = CommandType.StoredProcedure
             da.SelectCommand.Parameters.AddWithValue("@IdCliente", idcliente)
             da.Fill(data)
@@ -73,7 +73,7 @@ Public Class ClsIndirizzi
     Public Shared Function GetListaIndirizziFornitori(idFornitore As Integer) As List(Of ClsIndirizzi)
         Try
             Dim data As New DataSet
-            Dim da As New SqlClient.SqlDataAdapter("dbo.Sel_IndirizziFornitori", CurrentSession.DbConnection)
+            Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_IndirizziFornitori", CurrentSession.DbConnection)
             da.SelectCommand.CommandType = CommandType.StoredProcedure
             da.SelectCommand.Parameters.AddWithValue("@idFornitore", idFornitore)
             da.Fill(data)

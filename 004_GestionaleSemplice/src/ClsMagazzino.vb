@@ -29,7 +29,7 @@ Public Class ClsMagazzino
         Try
 
             Dim ds As New DataSet
-            Dim adp As New SqlClient.SqlDataAdapter("dbo.Sel_MovimentoMagazzinoByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim adp As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_MovimentoMagazzinoByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@id", id)
             adp.Fill(ds)

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 
 Public Class ClsOrdini
 
@@ -8,7 +8,7 @@ Public Class ClsOrdini
     Public Shared Function getOrdine(idOrdine As Integer) As DataRow
         Try
             Dim ds As New DataSet
-            Dim adp As New SqlDataAdapter("dbo.Sel_FatturaByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim adp As New MySqlDataAdapter("Sel_FatturaByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@idOrdine", idOrdine)
             adp.Fill(ds)
@@ -30,7 +30,7 @@ Public Class ClsOrdini
     Public Shared Function getListaDocCliente(idCliente As Integer, IdSottoTipo As Integer, IdTipoDocumento As Integer) As DataTable
         Try
             Dim ds As New DataSet
-            Dim adp As New SqlDataAdapter("dbo.Sel_ListaDocumentiClientePerNuovaFattura", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim adp As New MySqlDataAdapter("Sel_ListaDocumentiClientePerNuovaFattura", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@idCliente", idCliente)
             ' IdSottoTipo is sent under the parameter name @IdTipoFattura.
@@ -54,7 +54,7 @@ Public Class ClsOrdini
     Public Shared Sub DeleteDocAttivo(idOrdine As Integer, IdTipoDocumento As Integer, IdSottoTipoFattura As Integer)
         Try
             Dim ds As New DataSet
-            Dim adp As New SqlDataAdapter("dbo.Del_DocumentiAttivi", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim adp As New MySqlDataAdapter("Del_DocumentiAttivi", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@IdOrdine", idOrdine)
             adp.SelectCommand.Parameters.AddWithValue("@IdTipoDoc", IdTipoDocumento)

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' One product. The parameterless constructor leaves every field at its type default.
@@ -39,7 +39,7 @@ Public Class ClsProdotto
     Public Sub New(idProdotto As Integer)
         Try
             Dim ds As New DataSet
-            Dim adp As New SqlDataAdapter("dbo.Sel_ProdottoByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim adp As New MySqlDataAdapter("Sel_ProdottoByID", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@idProdotto", idProdotto)
             adp.Fill(ds)

@@ -10,11 +10,6 @@ Partial Public Class Fattura
     Inherits DevComponents.DotNetBar.Office2007Form
     Implements ICalledFormSelProdotto
 
-    Private IndexColCheckRitenuta As Integer
-    Private IndexColFlgMovMagazzino As Integer
-    Private IndexColDDT As Integer
-    Private IndexColTipoRow As Integer
-    Private IndexSpostaRiga As Integer
 
 #Region "StockDettagocredo"
 

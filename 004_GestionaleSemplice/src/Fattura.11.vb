@@ -1,20 +1,10 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports SupportUtility
 
 Partial Public Class Fattura
     Inherits DevComponents.DotNetBar.Office2007Form
     Implements ICalledFormSelProdotto
 
-    Private IndexColCheckRitenuta As Integer
-    Private IndexColFlgMovMagazzino As Integer
-    Private IndexColDDT As Integer
-    Private IndexColTipoRow As Integer
-    Private IndexStOrdineCollegato As Integer
-    Private IndexOrdineOriginarioFAcconto As Integer
-    Private IndexProdOrdineAttuale As Integer
-    Private IndexSiglaMisura As Integer
-    Private IndexRiferimento As Integer
-    Private IndexIdIva As Integer
 
     Private Function AggiungiProdottidelDDT() As Boolean
         Try
@@ -53,7 +43,7 @@ Partial Public Class Fattura
 
 
             Dim ds As New DataSet()
-            Dim da As New SqlClient.SqlDataAdapter("dbo.Sel_DettaglioDocumentoClienteDaInserire", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_DettaglioDocumentoClienteDaInserire", GestionaleSempliceDataModels.CurrentSession.DbConnection)
 
             da.SelectCommand.CommandType = CommandType.StoredProcedure
             da.SelectCommand.Parameters.AddWithValue("@idOrdine", SplitIDDDT(1))
@@ -330,7 +320,7 @@ NextElements:
         End Try
     End Sub
 
-    Public Sub selectProdottoFromSearc(ByVal id As Integer) Implements ICalledFormSelProdotto.selectProdottoFromSearc
+    Public Sub selectProdottoFromSearc(ByVal id As Integer)
         SetDropDownValueProdottiLista(CboProdotto, id)
     End Sub
 

@@ -2,14 +2,14 @@ Partial Class Fattura
     Inherits DevComponents.DotNetBar.Office2007Form
 
     Friend WithEvents CboProdotto As System.Windows.Forms.ComboBox
-    Friend WithEvents dgrProdotti As ZalmeLia.GridViewStandard
+    Friend WithEvents dgrProdotti As GridViewStandard
     Friend WithEvents cmdSaveProdotti As System.Windows.Forms.Button
     Friend WithEvents AddSpese As System.Windows.Forms.PictureBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents CboSpese As System.Windows.Forms.ComboBox
     Friend WithEvents txt_importoSpese As System.Windows.Forms.TextBox
     Friend WithEvents CboIvaSpese As System.Windows.Forms.ComboBox
-    Friend WithEvents dgrPagamenti As ZalmeLia.GridViewStandard
+    Friend WithEvents dgrPagamenti As GridViewStandard
     Friend WithEvents txtImportoPagamento As System.Windows.Forms.TextBox
     Friend WithEvents dtScadenzaPagamento As System.Windows.Forms.DateTimePicker
     Friend WithEvents cmdSavePagamento As System.Windows.Forms.Button

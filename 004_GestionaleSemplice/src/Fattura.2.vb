@@ -10,7 +10,7 @@ Imports MigraDoc.DocumentObjectModel.Tables
 Imports License
 Imports DataService
 Imports System.Security.Cryptography
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 #End Region
 
 Partial Public Class Fattura
@@ -20,12 +20,12 @@ Partial Public Class Fattura
 #Region "COSTANTI"
 
     Public MenuNuovo As New ContextMenu
-    Private IdSottoTipoFattura As Integer = 0
+    Public IdSottoTipoFattura As Integer = 0
     Private IBPagamenti As Boolean = True 'i bonifici sono attivi? il true non è utilizzato nel codice (ho solo pagamenti stornare) ma è la discriminante in altre form che utilizzano questa (ad es. statoincassi e all in one invoice)
     Private salvato As Boolean = False ' variabile utilizzata per evitare alert inutili sulla modifica fattura una volta salvata
     Public idOrdineRelativo As Long = 0 'nel caso in cui la fattura derivi direttamente da un ordine questa variabile contiene l'id del documento relativo
     Dim Duplica As Boolean = False
-    Dim FromPagamenti As Boolean = False
+    Public FromPagamenti As Boolean = False
     Dim ListaDelProdotti As New List(Of Integer)
     Public ListaBonificaFattAcconto As New List(Of Long)
     Dim ListaDelPagamenti As New List(Of Integer)
@@ -34,24 +34,24 @@ Partial Public Class Fattura
     Dim YearFattura As Integer = 0
 
     'COSTANTI GRIGLIA INSERIMENTO PRODOTTI
-    Private IndexColImponibile = 11
+    Private IndexColImponibile As Integer = 11
     ''' <summary>
     ''' These are positional indices into the products grid columns and must follow the column order
     ''' set in the designer. Inserting or moving a column means renumbering every index from that
     ''' point on. No index here uses 12.
     ''' </summary>
-    Private IndexColCheckRitenuta = 13
-    Private IndexColFlgMovMagazzino = 14
-    Private IndexColDDT = 15
-    Private IndexColTipoRow = 16
-    Private IndexStOrdineCollegato = 17
-    Private IndexOrdineOriginarioFAcconto = 18
-    Private IndexProdOrdineAttuale = 19
-    Private IndexSiglaMisura = 20
-    Private IndexRiferimento = 21
-    Private IndexTipologiaProdotto = 22
-    Private IndexSpostaRiga = 23
-    Private IndexIdIva = 24
+    Private IndexColCheckRitenuta As Integer = 13
+    Private IndexColFlgMovMagazzino As Integer = 14
+    Private IndexColDDT As Integer = 15
+    Private IndexColTipoRow As Integer = 16
+    Private IndexStOrdineCollegato As Integer = 17
+    Private IndexOrdineOriginarioFAcconto As Integer = 18
+    Private IndexProdOrdineAttuale As Integer = 19
+    Private IndexSiglaMisura As Integer = 20
+    Private IndexRiferimento As Integer = 21
+    Private IndexTipologiaProdotto As Integer = 22
+    Private IndexSpostaRiga As Integer = 23
+    Private IndexIdIva As Integer = 24
 
 #End Region
 

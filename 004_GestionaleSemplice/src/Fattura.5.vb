@@ -37,10 +37,6 @@ Partial Public Class Fattura
     Inherits DevComponents.DotNetBar.Office2007Form
     Implements ICalledFormSelProdotto
 #Region "Dichiarazioni"
-    Private IndexColFlgMovMagazzino As Integer
-    Private IndexColDDT As Integer
-    Private IndexColTipoRow As Integer
-    Private IndexStOrdineCollegato As Integer
 
 #End Region
 #Region "Stampa"

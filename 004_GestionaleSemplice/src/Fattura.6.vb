@@ -157,7 +157,7 @@ Partial Public Class Fattura
             Dim Note As Object = IIf(Not txtNote.Text = "", txtNote.Text, Nothing)
             Dim OtherFields As String = ""
 
-            If Utility.TipologiaAttivita = TipologiaAttivita.Vetreria.ToString Then
+            If Utility.TipologiaAttivita = PrivateModels.Enum.TipologiaAttivita.Vetreria.ToString Then
                 OtherFields = _UsrVetro.GetSetValue 'Rispetto al DB salvo nella forma      nRighe;Luce<br>LargezzaMontante<LarghezzaTraverso<br>LargezzaMontante<LarghezzaTraverso<br>
             End If
 

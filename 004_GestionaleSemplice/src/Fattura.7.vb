@@ -31,7 +31,6 @@ Partial Public Class Fattura
     End Sub
 #End Region
 
-    Private IndexColDDT As Integer
     Private Sub btnNotaCredito_Click(sender As Object, e As System.EventArgs) Handles btnNotaCredito.Click
         Try
             YearFattura = 0
@@ -82,8 +81,6 @@ Partial Public Class Fattura
         Me.Dispose()
     End Sub
 
-    Private IndexOrdineOriginarioFAcconto As Integer
-    Private IndexProdOrdineAttuale As Integer
 
     Private Sub btnEmettiFattura_Click(sender As Object, e As EventArgs) Handles btnEmettiFattura.Click
         Try

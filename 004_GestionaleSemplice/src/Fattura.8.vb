@@ -3,19 +3,9 @@ Imports SupportUtility
 Partial Public Class Fattura
     Inherits DevComponents.DotNetBar.Office2007Form
     Implements ICalledFormSelProdotto
-    Private IndexColCheckRitenuta As Integer
-    Private IndexColFlgMovMagazzino As Integer
-    Private IndexColDDT As Integer
-    Private IndexColTipoRow As Integer
-    Private IndexStOrdineCollegato As Integer
-    Private IndexOrdineOriginarioFAcconto As Integer
-    Private IndexSiglaMisura As Integer
-    Private IndexRiferimento As Integer
-    Private IndexTipologiaProdotto As Integer
-    Private IndexIdIva As Integer
 
     ''' <summary>
-    ''' Fills dgrProdotti from the two result sets of dbo.Sel_DettaglioFatture. Cell positions
+    ''' Fills dgrProdotti from the two result sets of Sel_DettaglioFatture. Cell positions
     ''' written here must match the column order built in InitGrigliaProdotti.
     ''' </summary>
     Private Sub LoadDettagliFattura()
@@ -25,10 +15,10 @@ Partial Public Class Fattura
         ' Clearing first means calling this again reloads the rows instead of adding them twice.
         Me.dgrProdotti.Rows.Clear()
         Dim ds As System.Data.DataSet
-        Dim Da As System.Data.SqlClient.SqlDataAdapter
+        Dim Da As MySql.Data.MySqlClient.MySqlDataAdapter
 
         ds = New System.Data.DataSet
-        Da = New System.Data.SqlClient.SqlDataAdapter("dbo.Sel_DettaglioFatture", CurrentSession.DbConnection)
+        Da = New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_DettaglioFatture", CurrentSession.DbConnection)
         Da.SelectCommand.CommandType = CommandType.StoredProcedure
         ' The form field idOrdine holds the invoice id sent as @idFattura.
         Da.SelectCommand.Parameters.AddWithValue("@idFattura", idOrdine)

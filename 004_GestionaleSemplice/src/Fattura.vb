@@ -146,20 +146,7 @@ Partial Public Class Fattura
     Dim RitenutaAcconto As Boolean
     Dim ContributiSoggettiRitenuta As Boolean
     Dim PrgFattura As Integer
-    Dim IndexColImponibile As Integer
-    Dim IndexColCheckRitenuta As Integer
-    Dim IndexColFlgMovMagazzino As Integer
-    Dim IndexColDDT As Integer
-    Dim IndexColTipoRow As Integer
 
-    Dim IndexStOrdineCollegato As Integer
-    Dim IndexOrdineOriginarioFAcconto As Integer
-    Dim IndexProdOrdineAttuale As Integer
-    Dim IndexSiglaMisura As Integer
-    Dim IndexRiferimento As Integer
-    Dim IndexTipologiaProdotto As Integer
-    Dim IndexSpostaRiga As Integer
-    Dim IndexIdIva As Integer
     Dim _RpClienti As GestionaleSempliceDataModels.RepoClienti
     Dim _BllClienti As BLLClienti
 

@@ -158,7 +158,7 @@ Partial Public Class FatturaAcquisto
 #Region "Pagamenti"
 
     Private RowIndexPagamento As Integer = -1
-    Private FromPagamenti As Boolean = False
+    Public FromPagamenti As Boolean = False
 
     Private Sub dgrPagamenti_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrPagamenti.CellDoubleClick
         Try
@@ -353,7 +353,7 @@ Partial Public Class FatturaAcquisto
         If dgrProdotti.Columns.Count = 0 Then Exit Sub
         dgrProdotti.Rows.Clear()
         Dim dst As New DataSet
-        Dim Adpt As New SqlClient.SqlDataAdapter("dbo.Sel_ProdottiFatturaAcquisto", CurrentSession.DbConnection)
+        Dim Adpt As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_ProdottiFatturaAcquisto", CurrentSession.DbConnection)
         Adpt.SelectCommand.CommandType = CommandType.StoredProcedure
         Adpt.SelectCommand.Parameters.AddWithValue("@idFattura", Me.IdFattura)
 

@@ -137,7 +137,7 @@ Public Class FrmAccount
             ' under its Tag as the key. Load fills a field only when a setting with that key
             ' exists, so a Tag must match its Case label in Opzioni_Load. Hidden fields are saved
             ' too, because visibility is not checked.
-            For Each tab In tabOpzioni.TabPages
+            For Each tab As TabPage In tabOpzioni.TabPages
                 For Each c As Control In tab.Controls
 
                     If TypeOf c Is CheckBox Then

@@ -1,5 +1,5 @@
 Imports System.Data.Entity
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSempliceDataModels
 Public Class FrmAzioni
     Dim RowEdit As Integer
@@ -171,7 +171,7 @@ Public Class FrmAzioni
         Try
 
             Dim ds As New DataSet
-            Dim dad As New SqlClient.SqlDataAdapter("dbo.Sel_Dat_AzioneByID", CurrentSession.DbConnection)
+            Dim dad As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_Dat_AzioneByID", CurrentSession.DbConnection)
             dad.SelectCommand.CommandType = CommandType.StoredProcedure
             dad.SelectCommand.Parameters.AddWithValue("@idazione", idaz)
 
@@ -201,9 +201,9 @@ Public Class FrmAzioni
                 End If
 
                 'Carica la lista dei destinatari
-                listadestinatari.Add(New ClsDestinatariAzione With {.IdDest = TryParse(.Item("idCliente"), 0) + TryParse(.Item("idFornitore"), 0),
-                                 .IsCliente = IIf(TryParse(.Item("idCliente"), "") <> "", True, False),
-                                 .Cellulare = TryParse(.Item("Cellulare"), ""), .Email = TryParse(.Item("Email"), "")})
+                listadestinatari.Add(New ClsDestinatariAzione With {.IdDest = TryParse(ds.Tables(0).Rows(0).Item("idCliente"), 0) + TryParse(ds.Tables(0).Rows(0).Item("idFornitore"), 0),
+                                 .IsCliente = IIf(TryParse(ds.Tables(0).Rows(0).Item("idCliente"), "") <> "", True, False),
+                                 .Cellulare = TryParse(ds.Tables(0).Rows(0).Item("Cellulare"), ""), .Email = TryParse(ds.Tables(0).Rows(0).Item("Email"), "")})
 
                 If TryParse(.Item("dataPreCarico"), "") = "" Then
                     dataPreCarico = Nothing
@@ -810,7 +810,7 @@ Public Class FrmAzioni
 
         dgrAllegati.Rows.Clear()
         Dim ds As New DataTable
-        Dim dad As New SqlClient.SqlDataAdapter("dbo.Sel_Lista_AllegatiAzione", CurrentSession.DbConnection)
+        Dim dad As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_Lista_AllegatiAzione", CurrentSession.DbConnection)
         dad.SelectCommand.CommandType = CommandType.StoredProcedure
         dad.SelectCommand.Parameters.AddWithValue("@idAzione", idazione)
         dad.Fill(ds)
@@ -932,7 +932,7 @@ Public Class FrmAzioni
     ''' </summary>
     Private Function TrovaAllegatoAzione(ByVal percorso As String) As Boolean
         Dim ds As New DataTable
-        Dim dad As New SqlClient.SqlDataAdapter("dbo.Sel_Azioni_ByPercorsoAllegato", CurrentSession.DbConnection)
+        Dim dad As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_Azioni_ByPercorsoAllegato", CurrentSession.DbConnection)
         dad.SelectCommand.CommandType = CommandType.StoredProcedure
         dad.SelectCommand.Parameters.AddWithValue("@idazione", idazione)
         dad.SelectCommand.Parameters.AddWithValue("@percorso", percorso)

@@ -228,7 +228,7 @@ Public Class FrmCercaClientiFornitori
 
     Sub LoadGriglia()
         Dim proc_name As String
-        Dim sAdapter As System.Data.SqlClient.SqlDataAdapter
+        Dim sAdapter As MySql.Data.MySqlClient.MySqlDataAdapter
         Dim ds As DataSet
         Dim rowTot As Integer
 
@@ -237,9 +237,9 @@ Public Class FrmCercaClientiFornitori
         End If
         proc_name = ""
         If rdbCLienti.Checked = True Then
-            proc_name = "dbo.Sel_ListaClientiPaging"
+            proc_name = "Sel_ListaClientiPaging"
         ElseIf rdbFornitori.Checked = True Then
-            proc_name = "dbo.Sel_ListaFornitoriPaging"
+            proc_name = "Sel_ListaFornitoriPaging"
         End If
 
 
@@ -247,7 +247,7 @@ Public Class FrmCercaClientiFornitori
             Exit Sub
         End If
         ds = New DataSet
-        sAdapter = New SqlClient.SqlDataAdapter(proc_name, GestionaleSempliceDataModels.CurrentSession.DbConnection)
+        sAdapter = New MySql.Data.MySqlClient.MySqlDataAdapter(proc_name, GestionaleSempliceDataModels.CurrentSession.DbConnection)
 
         sAdapter.SelectCommand.CommandType = CommandType.StoredProcedure
 

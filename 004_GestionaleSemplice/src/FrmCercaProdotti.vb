@@ -1,6 +1,6 @@
 Imports GestionaleSempliceDataModels
 Imports ZalmeLia
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports SupportUtility
 Imports GestionaleSempliceDataModels.PrivateModels
 Imports DevComponents.DotNetBar
@@ -84,7 +84,7 @@ Public Class FrmCercaProdotti
         Try
             Dim ds = New DataSet
 
-            Dim da As New SqlClient.SqlDataAdapter("dbo.Sel_ListaProdottiPaging", CurrentSession.DbConnection)   ' myConnection
+            Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_ListaProdottiPaging", CurrentSession.DbConnection)   ' myConnection
             da.SelectCommand.CommandType = CommandType.StoredProcedure
 
 

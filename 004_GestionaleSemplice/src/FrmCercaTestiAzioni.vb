@@ -1,5 +1,5 @@
 Imports GestionaleSempliceDataModels
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 
 Public Class FrmCercaTestiAzioni
     Inherits DevComponents.DotNetBar.Office2007Form
@@ -77,7 +77,7 @@ Public Class FrmCercaTestiAzioni
                 End If
             End If
             Dim ds As New DataSet
-            Dim custDA As New SqlDataAdapter("Sel_TestoAzioniPaging", CurrentSession.DbConnection)
+            Dim custDA As New MySqlDataAdapter("Sel_TestoAzioniPaging", CurrentSession.DbConnection)
             custDA.SelectCommand.CommandType = CommandType.StoredProcedure
             custDA.SelectCommand.Parameters.AddWithValue("@intPage", Val(lbl_npage.Text))
             custDA.SelectCommand.Parameters.AddWithValue("@intPageSize", 50)

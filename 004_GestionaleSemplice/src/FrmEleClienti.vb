@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSempliceDataModels
 Imports ZalmeLia
 Imports SupportUtility
@@ -46,7 +46,7 @@ Public Class FrmEleClienti
 
     Private Function LoadDataset(Optional ByVal Pagesize As Integer = -1) As DataSet
         Dim ds As New DataSet()
-        Dim da As New SqlDataAdapter("dbo.Sel_ListaClientiPaging", CurrentSession.DbConnection)
+        Dim da As New MySqlDataAdapter("Sel_ListaClientiPaging", CurrentSession.DbConnection)
         da.SelectCommand.CommandType = CommandType.StoredProcedure
         da.SelectCommand.Parameters.AddWithValue("@intPage", GsGrid.NumeroPagina)
         ' -1 means use the grid's RecordPerPagina (50 by default); any other value, including the

@@ -1,5 +1,5 @@
 Imports GestionaleSempliceDataModels
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports System.Data.Entity
 Imports System.Data.Entity.Infrastructure
 Public Class FrmEleDocPassivi
@@ -62,7 +62,7 @@ Public Class FrmEleDocPassivi
             End If
             'Set Tb
             Dim Tb As New DataSet
-            Dim _Adp As New SqlClient.SqlDataAdapter("dbo.Sel_ListaDocumentiPassiviPaging", CurrentSession.DbConnection)
+            Dim _Adp As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_ListaDocumentiPassiviPaging", CurrentSession.DbConnection)
             _Adp.SelectCommand.CommandType = CommandType.StoredProcedure
             _Adp.SelectCommand.Parameters.AddWithValue("@intPage", GsGrid.NumeroPagina)
             _Adp.SelectCommand.Parameters.AddWithValue("@intPageSize", GsGrid.RecordPerPagina)

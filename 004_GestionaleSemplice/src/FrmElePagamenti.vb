@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Public Class FrmElePagamenti
 
     Dim _ListaTipoPaga As List(Of JalleNor.KeyPairValues(Of Integer))
@@ -116,7 +116,7 @@ Public Class FrmElePagamenti
 
 
             Dim ds As New DataSet
-            Dim da As New SqlDataAdapter("dbo.Sel_ListaPagamentiPaging", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim da As New MySqlDataAdapter("Sel_ListaPagamentiPaging", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             da.SelectCommand.CommandType = CommandType.StoredProcedure
             da.SelectCommand.Parameters.AddWithValue("@intPage", GsGrid.NumeroPagina)
             da.SelectCommand.Parameters.AddWithValue("@intPageSize", IIf(Pagesize = -1, GsGrid.RecordPerPagina, Pagesize))

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports ZalmeLia
 Imports GestionaleSempliceDataModels
 Imports System.Data.Entity.Infrastructure

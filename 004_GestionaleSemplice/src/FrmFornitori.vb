@@ -164,7 +164,7 @@ Public Class FrmFornitori
         If dgLista.Columns.Count <> 0 Then
 
             Dim ds As New DataSet
-            With New SqlClient.SqlDataAdapter("dbo.Sel_ListaFornitoriPaging", CurrentSession.DbConnection)
+            With New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_ListaFornitoriPaging", CurrentSession.DbConnection)
                 .SelectCommand.CommandType = CommandType.StoredProcedure
                 .SelectCommand.Parameters.AddWithValue("@intPage", Val(lbl_npage.Text))
                 ' The page size 50 is repeated in the page count below. Change both together.

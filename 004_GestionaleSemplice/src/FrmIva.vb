@@ -228,7 +228,7 @@ Public Class FrmIva
             If dgrLista.Columns.Count = 0 Then Exit Sub
             dgrLista.Rows.Clear()
             Dim dsGrid As New DataSet
-            Dim PDAdapter As New System.Data.SqlClient.SqlDataAdapter("dbo.Sel_ListaIva", CurrentSession.DbConnection)
+            Dim PDAdapter As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_ListaIva", CurrentSession.DbConnection)
 
             PDAdapter.SelectCommand.CommandType = CommandType.StoredProcedure
 

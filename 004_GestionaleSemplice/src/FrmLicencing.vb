@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports System.ComponentModel
 Imports System.Data.Entity
 Imports GestionaleSemplice.ModelEF

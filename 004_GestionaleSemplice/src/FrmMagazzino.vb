@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSempliceDataModels
 Imports GestionaleSempliceDataModels.PrivateModels
 
@@ -110,7 +110,7 @@ Public Class FrmMagazzino
         Dim totalHits As Integer
 
         dsDati = New DataSet
-        Dim da As New SqlClient.SqlDataAdapter("dbo.Sel_ListaMovimentiPaging", CurrentSession.DbConnection)
+        Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_ListaMovimentiPaging", CurrentSession.DbConnection)
         da.SelectCommand.CommandType = CommandType.StoredProcedure
         da.SelectCommand.Parameters.AddWithValue("@intPage", Val(lbl_npage.Text))
         ' Page size 50 must match the divisor used for lbl_totpage below.

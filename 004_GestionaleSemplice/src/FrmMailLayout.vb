@@ -1,5 +1,5 @@
 Imports GSBLL
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports System.IO
 Imports PdfSharp.Pdf
 Imports PdfSharp.Drawing
@@ -214,7 +214,7 @@ Public Class FrmMailLayout
             End Select
             'CARICAMENTO PER NUMEROR ORDINE
             DTSet = New DataSet
-            Dim DA As New SqlDataAdapter(objValue, CurrentSession.DbConnection)
+            Dim DA As New MySqlDataAdapter(objValue, CurrentSession.DbConnection)
             DA.SelectCommand.Parameters.AddWithValue("@idOrdine", idOrdine)
             DA.Fill(DTSet)
             ' Only the first returned row fills the placeholders. With no row a generic phrase is

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSempliceDataModels
 Public Class FrmNazioni
     Private btnEsci As Button
@@ -47,7 +47,7 @@ Public Class FrmNazioni
             If e.ColumnIndex = 2 Then
                 fillDettaglio(e.RowIndex)
             End If
-        Catch ex As SqlException
+        Catch ex As MySqlException
             MessageBox.Show("Impossibile eliminare la voce!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
             Utility.mostraErrore(ex)

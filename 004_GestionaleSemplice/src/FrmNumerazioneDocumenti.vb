@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSempliceDataModels
 Public Class FrmNumerazioneDocumenti
 
@@ -69,7 +69,7 @@ Public Class FrmNumerazioneDocumenti
                 fillDettaglio(e.RowIndex)
             End If
 
-        Catch esq As SqlException
+        Catch esq As MySqlException
             MessageBox.Show("Impossibile eliminare la voce!", projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
             Utility.mostraErrore(ex)
@@ -229,7 +229,7 @@ Public Class FrmNumerazioneDocumenti
     Private Function CheckIfExistsDocumentiAssociati(ByVal IdnumDoc As Integer) As Boolean
         Try
             Dim ds As New DataSet
-            Dim adp As New SqlDataAdapter("dbo.Sel_CheckExistsDocAssociato", CurrentSession.DbConnection)
+            Dim adp As New MySqlDataAdapter("Sel_CheckExistsDocAssociato", CurrentSession.DbConnection)
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@IdNumDoc", IdnumDoc)
             adp.Fill(ds)
@@ -252,7 +252,7 @@ Public Class FrmNumerazioneDocumenti
             If dgrLista.Columns.Count = 0 Then Exit Sub
             dgrLista.Rows.Clear()
             Dim ds As New DataSet
-            Dim adp As New SqlDataAdapter("dbo.Sel_ListaNumerazioneDocumenti", CurrentSession.DbConnection)
+            Dim adp As New MySqlDataAdapter("Sel_ListaNumerazioneDocumenti", CurrentSession.DbConnection)
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.Fill(ds)
 

@@ -3,7 +3,7 @@ Imports GestionaleSempliceDataModels.PrivateModels
 Imports GestionaleSempliceDataModels.ViewModels
 Imports DevComponents.DotNetBar
 Imports System.Data
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSempliceDataModels.BusinessManager
 Partial Public Class FrmProsLiqIVA
     Inherits DevComponents.DotNetBar.Office2007Form
@@ -82,7 +82,7 @@ Partial Public Class FrmProsLiqIVA
                     .dgrAcquisti.Rows.Clear()
 
                     Dim ds As New DataSet
-                    Dim da As New SqlDataAdapter("dbo.Sel_Lista_Documenti_LiquidazioneIVA", CurrentSession.DbConnection)
+                    Dim da As New MySqlDataAdapter("Sel_Lista_Documenti_LiquidazioneIVA", CurrentSession.DbConnection)
 
                     da.SelectCommand.CommandType = CommandType.StoredProcedure
                     ' Period and year are sent even in date-range mode. The procedure receives

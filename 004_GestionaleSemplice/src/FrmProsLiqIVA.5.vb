@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSempliceDataModels
 Imports GestionaleSempliceDataModels.PrivateModels
 Imports DevComponents.DotNetBar
@@ -274,7 +274,7 @@ Partial Public Class FrmProsLiqIVA
                 strNomeFile = fileDlg.FileName
 
                 Dim ds As New DataSet
-                Dim da As New SqlDataAdapter("dbo.Sel_Lista_Documenti_LiquidazioneIVA", CurrentSession.DbConnection)
+                Dim da As New MySqlDataAdapter("Sel_Lista_Documenti_LiquidazioneIVA", CurrentSession.DbConnection)
                 da.SelectCommand.CommandType = CommandType.StoredProcedure
                 da.SelectCommand.Parameters.AddWithValue("@Partizione", PrgMese)
                 da.SelectCommand.Parameters.AddWithValue("@Anno", PrgAnno)
@@ -517,7 +517,7 @@ Partial Public Class FrmProsLiqIVA
         Try
             Dim PchStr As String
             Dim DataSet As New DataSet
-            Dim cmdDatas As New SqlDataAdapter("dbo.Sel_DatExportPCH4", CurrentSession.DbConnection)
+            Dim cmdDatas As New MySqlDataAdapter("Sel_DatExportPCH4", CurrentSession.DbConnection)
             cmdDatas.SelectCommand.CommandType = CommandType.StoredProcedure
 
             cmdDatas.Fill(DataSet)
@@ -542,7 +542,7 @@ Partial Public Class FrmProsLiqIVA
         Try
             Dim PchStr As String = ""
             Dim DataSet As New DataSet
-            Dim cmdDatas As New SqlDataAdapter("dbo.Sel_DatExportPCH4", CurrentSession.DbConnection)
+            Dim cmdDatas As New MySqlDataAdapter("Sel_DatExportPCH4", CurrentSession.DbConnection)
             cmdDatas.SelectCommand.CommandType = CommandType.StoredProcedure
 
             cmdDatas.Fill(DataSet)

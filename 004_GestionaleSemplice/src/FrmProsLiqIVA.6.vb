@@ -3,7 +3,7 @@ Imports GestionaleSempliceDataModels
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports Ionic.Zip
 Imports GestionaleSempliceDataModels.CurrentSession
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GS.Module
 Imports GS.Module.Data.Object
 Imports System.Net.Mail
@@ -38,7 +38,7 @@ Partial Public Class FrmProsLiqIVA
             c = c + 1
         Next
         Dim ds As New DataSet
-        Dim da As New SqlClient.SqlDataAdapter("dbo.Update_FattureEsportatePCH4", CurrentSession.DbConnection)
+        Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter("Update_FattureEsportatePCH4", CurrentSession.DbConnection)
         da.SelectCommand.CommandType = CommandType.StoredProcedure
         da.SelectCommand.Parameters.AddWithValue("@gruppo", gruppo)
         da.SelectCommand.Parameters.AddWithValue("@dataprog", updateExp)

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSempliceDataModels
 
 
@@ -64,7 +64,7 @@ Public Class FrmSpese
             If e.ColumnIndex = 2 Then
                 fillDettaglio(e.RowIndex)
             End If
-        Catch sqlex As SqlException
+        Catch sqlex As MySqlException
             MessageBox.Show("Impossibile eliminare la voce!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
             Utility.mostraErrore(ex)
@@ -225,7 +225,7 @@ Public Class FrmSpese
     Private Function CheckIfExistsDocumentiAssociati(ByVal IdnumDoc As Integer) As Boolean
         Try
             Dim ds As New DataSet
-            Dim da As New SqlDataAdapter("dbo.Sel_CheckExistsDocAssociato", CurrentSession.DbConnection)
+            Dim da As New MySqlDataAdapter("Sel_CheckExistsDocAssociato", CurrentSession.DbConnection)
             da.SelectCommand.CommandType = CommandType.StoredProcedure
             da.SelectCommand.Parameters.AddWithValue("@IdNumDoc", IdnumDoc)
             da.Fill(ds)
@@ -249,7 +249,7 @@ Public Class FrmSpese
             dgrLista.Rows.Clear()
 
             Dim ds As New DataSet
-            Dim da As New SqlDataAdapter("dbo.Sel_ListaSpese", CurrentSession.DbConnection)
+            Dim da As New MySqlDataAdapter("Sel_ListaSpese", CurrentSession.DbConnection)
             da.SelectCommand.CommandType = CommandType.StoredProcedure
             da.Fill(ds)
             If Not ds Is Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then

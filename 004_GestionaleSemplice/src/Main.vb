@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Threading
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports System.Data.Common
 Imports System.Web
 

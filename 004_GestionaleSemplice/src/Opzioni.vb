@@ -1,8 +1,8 @@
 Imports GestionaleSempliceDataModels.Service.DBCoreUtenti
 Imports JalleNor.DBCoreUtenti.Database
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Public Class Opzioni
-    Dim objConn As SqlConnection
+    Dim objConn As MySqlConnection
     Dim settings() As Setting
     Dim listanazioniidCE As New List(Of Integer)
     Dim listanazioniidEXC As New List(Of Integer)

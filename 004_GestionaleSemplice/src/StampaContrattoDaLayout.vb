@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports PdfSharp.Fonts
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
@@ -37,7 +37,7 @@ Public Class StampaContrattoDaLayout
         End If
 
         Me.idTipologia = IdTipologia
-        Dim cn As New SqlConnection
+        Dim cn As New MySqlConnection
         cn.ConnectionString = CurrentSession.DbConnection
 
         Try
@@ -47,15 +47,15 @@ Public Class StampaContrattoDaLayout
             ' idAutoSost 0 selects the normal contract. Any other value selects the substitute-car
             ' contract for that order.
             If idAutoSost = 0 Then
-                sSql = "dbo.Sel_ContrattoStampa_byID"
+                sSql = "Sel_ContrattoStampa_byID"
             Else
-                sSql = "dbo.Sel_ContrattoAutoSostStampa_byIDAutoOrd"
+                sSql = "Sel_ContrattoAutoSostStampa_byIDAutoOrd"
             End If
 
 
             Dim ds As New DataSet()
 
-            Dim da As New SqlDataAdapter(sSql, CurrentSession.DbConnection)
+            Dim da As New MySqlDataAdapter(sSql, CurrentSession.DbConnection)
             da.SelectCommand.CommandType = CommandType.StoredProcedure
 
             ' The substitute-car procedure also takes @IdAutoSost. @IdOrdine is passed to both
@@ -74,7 +74,7 @@ Public Class StampaContrattoDaLayout
 
             'lettura parametri di stampa dal db
             Dim ds2 As New DataSet
-            Dim da2 As New SqlDataAdapter("dbo.Sel_LayoutStampa", CurrentSession.DbConnection)
+            Dim da2 As New MySqlDataAdapter("Sel_LayoutStampa", CurrentSession.DbConnection)
             da2.SelectCommand.CommandType = CommandType.StoredProcedure
             da2.SelectCommand.Parameters.AddWithValue("@idLayout", idlayout)
             da2.SelectCommand.Parameters.AddWithValue("@IdTipologia", IdTipologia)

@@ -19,7 +19,7 @@ Imports System.Web
 
 Imports GestionaleSempliceDataModels
 Imports GestionaleSempliceShared
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSemplice.Anagrafiche.Managers
 
 Partial Public Class StampaDaLayout

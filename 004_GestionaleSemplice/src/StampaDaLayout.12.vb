@@ -8,7 +8,7 @@ Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
 Imports System
 Imports System.Data.Entity.Core
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 
 
 Imports System.Net.Mail

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports EntityFramework.Extensions
 Imports GestionaleSemplice.MobytSDK
 Imports GestionaleSemplice.NormalizzazioneIndirizzo

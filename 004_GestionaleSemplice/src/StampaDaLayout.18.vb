@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSemplice.Utility
 Imports Ionic.Zip
 Imports MigraDoc.DocumentObjectModel

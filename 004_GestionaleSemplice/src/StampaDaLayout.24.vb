@@ -220,8 +220,8 @@ Partial Public Class StampaDaLayout
     Private Function DeterminaMaxWidth(tb As Table) As Double
         Dim maxWidth As Double = 0
         For index = 0 To tb.Columns.Count - 1
-            If tb.Columns(index).Width.Mm >= maxWidth Then
-                maxWidth = tb.Columns(index).Width.Mm
+            If tb.Columns(index).Width.Millimeter >= maxWidth Then
+                maxWidth = tb.Columns(index).Width.Millimeter
             End If
         Next
         Return maxWidth

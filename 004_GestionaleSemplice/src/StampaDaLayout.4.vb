@@ -1,5 +1,5 @@
 Imports GestionaleSempliceDataModels
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports System.Drawing
 Imports PdfSharp.Drawing
 Imports MigraDoc.DocumentObjectModel
@@ -260,7 +260,6 @@ Partial Public Class StampaDaLayout
                     NumProd = 1
                 End If
                 Dim testo As String = clearString(Utility.TryParse(dr("nome"), ""))
-                Dim mt As New MigraDoc.DocumentObjectModel.TextMeasurement(styleDes.Font)
                 'verifico il numero di righe del nome prodotto
                 Dim righeDes As String() = testo.Split(vbCrLf)
                 Dim dt As SizeF
@@ -270,7 +269,7 @@ Partial Public Class StampaDaLayout
                 Dim rows As Integer = 0
                 For Each riga As String In righeDes
 
-                    dt = mt.MeasureString(riga, MigraDoc.DocumentObjectModel.UnitType.Millimeter)
+                    dt = MisuraTesto(riga, styleDes.Font)
                     w = Utility.tryparseDouble(dt.Width, 0.0)
                     If w > 0 Then
                         ' Wrapped rows for this line. A 90mm line in a 60mm column gives

@@ -7,7 +7,7 @@ Imports System.Math
 Imports System.IO
 Imports GestionaleSempliceDataModels
 Imports MigraDoc.DocumentObjectModel.Shapes
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports PdfSharp.Fonts
 Imports Quartz
 Imports MigraDoc.RtfRendering

@@ -5,7 +5,7 @@ Imports MigraDoc.DocumentObjectModel.Tables
 Imports System.Math
 Imports ZalmeLia
 Imports System.Runtime.InteropServices.ComTypes
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports GestionaleSemplice.BaseType
 Imports DevComponents.DotNetBar
 
@@ -17,8 +17,6 @@ Partial Public Class StampaDaLayout
     ''' </summary>
     Private Function RestituisciNumeroRighe(ByVal value As String, font As Font, tab As Table) As Integer
         Dim p_Value = clearString(value)
-        ' Create a TextMeasurement object.
-        Dim testMeasurement As New TextMeasurement(font)
 
         ' Retreive suitable strings to meassure from the text passed into this function.
         Dim testString() As String
@@ -38,7 +36,7 @@ Partial Public Class StampaDaLayout
         For Each s2 As String In testString
             ' Widths are measured in millimetres, so the column width they are compared with must
             ' be in millimetres too.
-            s = testMeasurement.MeasureString(s2, UnitType.Millimeter)
+            s = MisuraTesto(s2, font)
             lunghezza = Utility.tryparseDouble(s.Width, 0)
             If lunghezza > 0 Then
                 maxwidth = DeterminaMaxWidth(tab)

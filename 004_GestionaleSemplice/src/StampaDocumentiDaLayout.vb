@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports PdfSharp.Drawing
 Imports PdfSharp
 Imports PdfSharp.Pdf
@@ -64,7 +64,7 @@ Public Class StampaDocumentiDaLayout
                                       idlayout As Integer, Optional ApriDocumento As Boolean = True)
         Dim myrow As DataRow
         Dim rowOtherFields As DataRow
-        Dim Connection As New SqlConnection
+        Dim Connection As New MySqlConnection
         Try
             ' Ownership rule: only when both pdfdoc and pdfpage are Nothing does this call create
             ' the document, and only then does it save and open it further down. Otherwise it
@@ -82,7 +82,7 @@ Public Class StampaDocumentiDaLayout
             Dim DsMain As New DataSet
             ' SqlDataAdapter.Fill opens the session connection if it is closed and closes it again
             ' afterwards, so each query here leaves it as it found it.
-            Dim Da = New SqlDataAdapter("dbo.Sel_DocumentoStampa_byID",
+            Dim Da = New MySqlDataAdapter("Sel_DocumentoStampa_byID",
                                         GestionaleSempliceDataModels.CurrentSession.DbConnection)
             Da.SelectCommand.CommandType = CommandType.StoredProcedure
             Da.SelectCommand.Parameters.AddWithValue("@IdTipologia", IdTipologia)
@@ -98,32 +98,32 @@ Public Class StampaDocumentiDaLayout
             End If
 
             Dim DsProdotti As DataSet = New DataSet
-            Dim dap = New SqlDataAdapter("dbo.Sel_ProdottiPerStampa",
+            Dim dap = New MySqlDataAdapter("Sel_ProdottiPerStampa",
                                          GestionaleSempliceDataModels.CurrentSession.DbConnection)
             dap.SelectCommand.CommandType = CommandType.StoredProcedure
             dap.SelectCommand.Parameters.AddWithValue("@IdTipologia", IdTipologia)
             dap.SelectCommand.Parameters.AddWithValue("@IdOrdine", IdOrdine)
             dap.Fill(DsProdotti)
             Dim DsSpese As DataSet = New DataSet
-            Dim das = New SqlDataAdapter("dbo.Sel_SpesePerStampa",
+            Dim das = New MySqlDataAdapter("Sel_SpesePerStampa",
                                          GestionaleSempliceDataModels.CurrentSession.DbConnection)
             das.SelectCommand.CommandType = CommandType.StoredProcedure
             das.SelectCommand.Parameters.AddWithValue("@IdOrdine", IdOrdine)
             das.Fill(DsSpese)
             Dim DsPag As DataSet = New DataSet
-            Dim daPag = New SqlDataAdapter("dbo.Sel_PagamentiPerStampa",
+            Dim daPag = New MySqlDataAdapter("Sel_PagamentiPerStampa",
                                            GestionaleSempliceDataModels.CurrentSession.DbConnection)
             daPag.SelectCommand.CommandType = CommandType.StoredProcedure
             daPag.SelectCommand.Parameters.AddWithValue("@IdOrdine", IdOrdine)
             daPag.Fill(DsPag)
             Dim DsOtherFields As DataSet = New DataSet
-            Dim daOther = New SqlDataAdapter("dbo.Sel_OtherFields",
+            Dim daOther = New MySqlDataAdapter("Sel_OtherFields",
                                            GestionaleSempliceDataModels.CurrentSession.DbConnection)
             daOther.SelectCommand.CommandType = CommandType.StoredProcedure
             daOther.SelectCommand.Parameters.AddWithValue("@IdOrdine", IdOrdine)
             daOther.Fill(DsOtherFields)
             Dim DsLayouts As DataSet = New DataSet
-            Dim daLayouts = New SqlDataAdapter("dbo.Sel_LayoutStampa",
+            Dim daLayouts = New MySqlDataAdapter("Sel_LayoutStampa",
                                            GestionaleSempliceDataModels.CurrentSession.DbConnection)
             daLayouts.SelectCommand.CommandType = CommandType.StoredProcedure
             daLayouts.SelectCommand.Parameters.AddWithValue("@idLayout", idlayout)

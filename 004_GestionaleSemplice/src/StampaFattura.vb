@@ -3,7 +3,7 @@ Imports MigraDoc.Rendering
 Imports PdfSharp
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' Draws a sales document for one order on a PDFsharp page. It either uses a new document that it
@@ -57,7 +57,7 @@ Public Class StampaFattura
     ''' <remarks></remarks>
     Public Sub StampaDocumento(IdOrdine As Integer, IdTipologia As Integer, fileSalv As String, ByRef pdfdoc As PdfDocument, ByRef pdfpage As PdfPage, ByRef gfx As XGraphics)
 
-        Dim _connection As New SqlConnection
+        Dim _connection As New MySqlConnection
 
         Try
 
@@ -85,7 +85,7 @@ Public Class StampaFattura
             Dim _dsdocumento As New DataSet
             ' The LEFT JOIN to Pagamento yields one row per payment of the order. Only Rows(0) is
             ' read below, so the header's payment fields come from the first row returned.
-            Dim _daDocumento As New SqlDataAdapter("SELECT	O.totale as TotaleOrdine,O.imposta as TotaleIva, O.note , TPaga.nome as DesTipoPaga,Tpaga.descrizione as DesDescrizione, convert(varchar(10),O.dataOrdine,103) as DataFattura, O.Protocollo as NumeroFattura , CL.pIva as IvaCli, CL.Cf as CFCli, IndProv.Sigla ,IndCom.Nome as DesComune,IndCom.Cap, Inc.Indirizzo, InS.indirizzo as indSpedizione, IndProvS.Sigla as provS, IndComS.Nome as DescomuneS, IndComS.Cap as CapS, CL.RagioneSociale,  O.idOrdine, CL.titolo, CL.nome, CL.cognome, DesAspBeni AS AspettoBeni, DesCauTras as CausaleTrasporto, DesIncTras as incaricatoTrasporto, DesPorto as PortoTrasporto, DesTipoDdt as TipoDDT, O.DataOraIniTrasp, O.colli, O.peso, O.pesoNetto, V.nome AS Vettore, O.Annotazioni, o.IdSTFattura, o.FlgDocEsenteIva, O.IdSTFattura FROM	Ordine O INNER JOIN  Cliente CL ON O.idCliente = CL.idCliente LEFT JOIN IndirizzoCliente InC ON O.IdIndirizzoFatturazione = InC.IdIndirizzoCliente LEFT JOIN Comune IndCom ON IndCom.IdComune = InC.IdComune LEFT JOIN Provincia IndProv ON IndCom.IdProvincia = IndProv.IdProvincia LEFT JOIN IndirizzoCliente InS ON O.idIndirizzoSpedizione = InS.IdIndirizzoCliente LEFT JOIN Comune IndComS ON IndComS.IdComune = InS.IdComune LEFT JOIN Provincia IndProvS ON IndComS.IdProvincia = IndProvS.IdProvincia LEFT JOIN ( PAGAMENTO Pag INNER JOIN TIPOPagamento TPaga ON Pag.IdTipoPagamento =  TPaga.IdTipoPagamento)  ON Pag.idOrdine  = O.idOrdine LEFT JOIN Bas_AspettoBeni AB ON AB.IdApsBeni = O.IdApsBeni LEFT JOIN Bas_CausaliTrasporto CT ON CT.IdCauTras = O.IdCauTras LEFT JOIN Bas_IncaricatoTrasporto IT ON IT.IdIncTras = O.IdIncTras LEFT JOIN Bas_PortoTrasporto PT ON PT.IdPorto =O.IdPorto LEFT JOIN Bas_TipoDDT TD ON TD.IdTipoddt = O.IdTipoDDT LEFT JOIN Vettore V ON V.idVettore = O.idVettore WHERE	O.IdOrdine = @IdOrdine", _connection)
+            Dim _daDocumento As New MySqlDataAdapter("SELECT	O.totale as TotaleOrdine,O.imposta as TotaleIva, O.note , TPaga.nome as DesTipoPaga,Tpaga.descrizione as DesDescrizione, DATE_FORMAT(O.dataOrdine,'%d/%m/%Y') as DataFattura, O.Protocollo as NumeroFattura , CL.pIva as IvaCli, CL.Cf as CFCli, IndProv.Sigla ,IndCom.Nome as DesComune,IndCom.Cap, Inc.Indirizzo, InS.indirizzo as indSpedizione, IndProvS.Sigla as provS, IndComS.Nome as DescomuneS, IndComS.Cap as CapS, CL.RagioneSociale,  O.idOrdine, CL.titolo, CL.nome, CL.cognome, DesAspBeni AS AspettoBeni, DesCauTras as CausaleTrasporto, DesIncTras as incaricatoTrasporto, DesPorto as PortoTrasporto, DesTipoDdt as TipoDDT, O.DataOraIniTrasp, O.colli, O.peso, O.pesoNetto, V.nome AS Vettore, O.Annotazioni, o.IdSTFattura, o.FlgDocEsenteIva, O.IdSTFattura FROM	Ordine O INNER JOIN  Cliente CL ON O.idCliente = CL.idCliente LEFT JOIN IndirizzoCliente InC ON O.IdIndirizzoFatturazione = InC.IdIndirizzoCliente LEFT JOIN Comune IndCom ON IndCom.IdComune = InC.IdComune LEFT JOIN Provincia IndProv ON IndCom.IdProvincia = IndProv.IdProvincia LEFT JOIN IndirizzoCliente InS ON O.idIndirizzoSpedizione = InS.IdIndirizzoCliente LEFT JOIN Comune IndComS ON IndComS.IdComune = InS.IdComune LEFT JOIN Provincia IndProvS ON IndComS.IdProvincia = IndProvS.IdProvincia LEFT JOIN ( PAGAMENTO Pag INNER JOIN TIPOPagamento TPaga ON Pag.IdTipoPagamento =  TPaga.IdTipoPagamento)  ON Pag.idOrdine  = O.idOrdine LEFT JOIN Bas_AspettoBeni AB ON AB.IdApsBeni = O.IdApsBeni LEFT JOIN Bas_CausaliTrasporto CT ON CT.IdCauTras = O.IdCauTras LEFT JOIN Bas_IncaricatoTrasporto IT ON IT.IdIncTras = O.IdIncTras LEFT JOIN Bas_PortoTrasporto PT ON PT.IdPorto =O.IdPorto LEFT JOIN Bas_TipoDDT TD ON TD.IdTipoddt = O.IdTipoDDT LEFT JOIN Vettore V ON V.idVettore = O.idVettore WHERE	O.IdOrdine = @IdOrdine", _connection)
             _daDocumento.SelectCommand.Parameters.AddWithValue("@IdOrdine", IdOrdine)
             _daDocumento.Fill(_dsdocumento)
 
@@ -97,7 +97,7 @@ Public Class StampaFattura
             ' 100 and 50, plus one at 10% with 30, give rows (22, 150) and (10, 30).
             Dim SQLTAB As String = " SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura, PO.imponibile, Po.Lordo " &
                 " FROM ProdottoOrdine PO " &
-                " where IdOrdine = @IdOrdine " &
+                " where IdOrdine = @IdOrdine; " &
                 " SELECT Iva as PIva, SUM(imponibile) AS SubImponibile " &
                 " FROM ( " &
                 " SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura, PO.imponibile, Po.Lordo  " &
@@ -105,7 +105,7 @@ Public Class StampaFattura
                 " WHERE IdOrdine = @IdOrdine " &
                 " ) AS TBL " &
                 " GROUP BY Iva "
-            Dim _daIva As New SqlDataAdapter(SQLTAB, _connection)
+            Dim _daIva As New MySqlDataAdapter(SQLTAB, _connection)
             _daIva.SelectCommand.Parameters.AddWithValue("@IdOrdine", IdOrdine)
             _daIva.Fill(_dtIva)
 
@@ -114,7 +114,7 @@ Public Class StampaFattura
             ' SpeseConIva adds VAT to the expense amount, so ImportoSpese 50 at tasso 22 gives
             ' 50*22/100 + 50 = 61. The inner joins return no row when the order has no expense
             ' type or no VAT rate.
-            Dim _daAltreSpese As New SqlDataAdapter(" SELECT BS.*, IVA.tasso, IVA.descrizione, O.ImportoSpese, (o.ImportoSpese *iva.tasso/100 + o.ImportoSpese) as SpeseConIva " &
+            Dim _daAltreSpese As New MySqlDataAdapter(" SELECT BS.*, IVA.tasso, IVA.descrizione, O.ImportoSpese, (o.ImportoSpese *iva.tasso/100 + o.ImportoSpese) as SpeseConIva " &
                                " FROM  ORDINE O INNER JOIN Bas_Spese BS ON O.IdSpese = BS.IdSpese " &
                                " INNER JOIN Iva ON O.IdIvaSpese = IVA.idIva " &
                                " where IdOrdine = @IdOrdine ", _connection)
@@ -123,7 +123,7 @@ Public Class StampaFattura
 
             ' 4. CERCO IL PAGAMENTO
             Dim _dtPagamento As New DataSet
-            Dim _daPagamento As New SqlDataAdapter("SELECT	P.data, P.importo, TP.nome, TP.descrizione " &
+            Dim _daPagamento As New MySqlDataAdapter("SELECT	P.data, P.importo, TP.nome, TP.descrizione " &
                                "FROM	Pagamento P " &
                                "LEFT JOIN TipoPagamento TP ON P.idTipoPagamento = TP.idTipoPagamento " &
                                "WHERE	idOrdine = @IdOrdine ", _connection)

@@ -4,7 +4,7 @@ Imports MigraDoc.Rendering
 Imports PdfSharp
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' Prints warehouse stock at a given date as a paginated PDF table, then saves it under
@@ -28,7 +28,7 @@ Public Class StampaGiacenze
 
     Public Sub StampaDocumento(DataGiagenza As Date)
 
-        Dim _connection As New SqlConnection
+        Dim _connection As New MySqlConnection
         ' This is the maximum number of data rows per page; the heading row that CreaTabella adds
         ' to each table is not counted.
         Dim maxRow As Integer = 35
@@ -39,7 +39,7 @@ Public Class StampaGiacenze
             _connection.Open()
 
             Dim _dsdocumento As New DataSet
-            Dim _da As New SqlDataAdapter("dbo.joinGiacenze", _connection)
+            Dim _da As New MySqlDataAdapter("joinGiacenze", _connection)
             _da.SelectCommand.CommandType = Data.CommandType.StoredProcedure
             _da.SelectCommand.Parameters.AddWithValue("@fine", DataGiagenza)
             _da.Fill(_dsdocumento)
@@ -136,8 +136,8 @@ Public Class StampaGiacenze
                 ' pathassoluto is joined to the file name without a separator, so it has to end
                 ' with one. The name depends only on the date, so printing the same date again
                 ' targets the same path.
-                If Not IO.Directory.Exists(pathassoluto) Then
-                    IO.Directory.CreateDirectory(pathassoluto)
+                If Not System.IO.Directory.Exists(pathassoluto) Then
+                    System.IO.Directory.CreateDirectory(pathassoluto)
                 End If
                 mydoc.Save(pathassoluto & "giacenza_" & Utility.DateOutput(DataGiagenza) & ".pdf")
                 Process.Start(pathassoluto & "giacenza_" & Utility.DateOutput(DataGiagenza) & ".pdf")

@@ -1,6 +1,6 @@
 Imports GestionaleSemplice.Stampa
 Imports System.Data
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports PdfSharp
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
@@ -41,7 +41,7 @@ Public Class StampaNotaCredito
     Public Sub StampaDocumento(ByVal IdOrdine As Integer, ByVal IdTipologia As Integer, ByVal fileSalv As String, ByRef pdfdoc As PdfDocument, ByRef pdfpage As PdfPage, ByRef gfx As XGraphics)
 
 
-        Dim cn As New SqlConnection()
+        Dim cn As New MySqlConnection()
 
 
         Try
@@ -66,13 +66,13 @@ Public Class StampaNotaCredito
             ' FatturaRif comes from GetRifFatturaNC for idOrdineRelativo. When that returns NULL,
             ' O.note is used instead, so the column is NULL only if both are. The payment LEFT
             ' JOIN still gives one row per payment, and only the first is read.
-            Dim daIntCli As New SqlDataAdapter("SELECT	O.totale as TotaleOrdine,O.imposta as TotaleIva, O.note , TPaga.nome as DesTipoPaga," _
-                  & "Tpaga.descrizione as DesDescrizione, convert(varchar(10),O.dataOrdine,103) as DataFattura, O.Protocollo as NumeroFattura ," _
+            Dim daIntCli As New MySqlDataAdapter("SELECT	O.totale as TotaleOrdine,O.imposta as TotaleIva, O.note , TPaga.nome as DesTipoPaga," _
+                  & "Tpaga.descrizione as DesDescrizione, DATE_FORMAT(O.dataOrdine,'%d/%m/%Y') as DataFattura, O.Protocollo as NumeroFattura ," _
                   & " CL.pIva as IvaCli, CL.Cf as CFCli, IndProv.Sigla ,IndCom.Nome as DesComune,IndCom.Cap, Inc.Indirizzo, InS.indirizzo as indSpedizione," _
                   & " IndProvS.Sigla as provS, IndComS.Nome as DescomuneS, IndComS.Cap as CapS, CL.RagioneSociale,  O.idOrdine, CL.titolo," _
                   & " CL.nome, CL.cognome, DesAspBeni AS AspettoBeni, " _
                   & "DesCauTras as CausaleTrasporto, DesIncTras as incaricatoTrasporto, DesPorto as PortoTrasporto, DesTipoDdt as TipoDDT," _
-                  & " O.DataOraIniTrasp, O.colli, O.peso, O.pesoNetto, V.nome AS Vettore, O.Annotazioni, o.IdSTFattura, o.FlgDocEsenteIva, ISNULL(dbo.GetRifFatturaNC(O.idOrdineRelativo), O.note) as FatturaRif" _
+                  & " O.DataOraIniTrasp, O.colli, O.peso, O.pesoNetto, V.nome AS Vettore, O.Annotazioni, o.IdSTFattura, o.FlgDocEsenteIva, IFNULL(GetRifFatturaNC(O.idOrdineRelativo), O.note) as FatturaRif" _
                   & " FROM	Ordine O INNER JOIN " _
                   & " Cliente CL ON O.idCliente = CL.idCliente LEFT JOIN" _
                   & " IndirizzoCliente InC ON O.IdIndirizzoFatturazione = InC.IdIndirizzoCliente LEFT JOIN" _
@@ -98,10 +98,10 @@ Public Class StampaNotaCredito
 
             ' Fill puts the lines in Tables(0) and the per-VAT totals in Tables(1), summing each
             ' line's imponibile by rate. Example: 30 and 12 at rate 22 give 42.
-            Dim daSubTot As New SqlDataAdapter(" SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura," _
+            Dim daSubTot As New MySqlDataAdapter(" SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura," _
                  & " PO.imponibile, Po.Lordo " _
                   & " FROM ProdottoOrdine PO " _
-                  & " where IdOrdine = @IdOrdine " _
+                  & " where IdOrdine = @IdOrdine; " _
               & " SELECT Iva as PIva, SUM(imponibile) AS SubImponibile " _
                 & " FROM ( " _
                 & " SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura," _
@@ -119,7 +119,7 @@ Public Class StampaNotaCredito
 
             ' Returns no row without both an expense and its VAT. Example: ImportoSpese 50 at
             ' tasso 22 gives 61.
-            Dim daSpese As New SqlDataAdapter(" SELECT BS.*, IVA.tasso, IVA.descrizione, O.ImportoSpese, (o.ImportoSpese *iva.tasso/100 + o.ImportoSpese) as SpeseConIva " _
+            Dim daSpese As New MySqlDataAdapter(" SELECT BS.*, IVA.tasso, IVA.descrizione, O.ImportoSpese, (o.ImportoSpese *iva.tasso/100 + o.ImportoSpese) as SpeseConIva " _
                   & " FROM  ORDINE O INNER JOIN Bas_Spese BS ON O.IdSpese = BS.IdSpese " _
                   & " INNER JOIN Iva ON O.IdIvaSpese = IVA.idIva " _
                   & " where IdOrdine = @IdOrdine ", cn)

@@ -1,6 +1,6 @@
 Imports GestionaleSemplice.Stampa
 Imports System.Data
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports PdfSharp
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
@@ -46,7 +46,7 @@ Public Class StampaOrdine
     Public Sub StampaDocumento(ByVal IdOrdine As Integer, ByVal IdTipologia As Integer, ByVal fileSalv As String, ByRef pdfdoc As PdfDocument, ByRef pdfpage As PdfPage, ByRef gfx As XGraphics)
 
 
-        Dim cn As New SqlConnection()
+        Dim cn As New MySqlConnection()
 
 
         Try
@@ -71,8 +71,8 @@ Public Class StampaOrdine
             Dim dsIntCli As New DataSet
             ' The LEFT JOIN on payments gives one row per payment, and only the first row is read
             ' below.
-            Dim daIntCli As New SqlDataAdapter("SELECT	O.totale as TotaleOrdine,O.imposta as TotaleIva, O.note , TPaga.nome as DesTipoPaga," _
-                 & "Tpaga.descrizione as DesDescrizione, convert(varchar(10),O.dataOrdine,103) as DataFattura, O.Protocollo as NumeroFattura ," _
+            Dim daIntCli As New MySqlDataAdapter("SELECT	O.totale as TotaleOrdine,O.imposta as TotaleIva, O.note , TPaga.nome as DesTipoPaga," _
+                 & "Tpaga.descrizione as DesDescrizione, DATE_FORMAT(O.dataOrdine,'%d/%m/%Y') as DataFattura, O.Protocollo as NumeroFattura ," _
                  & " CL.pIva as IvaCli, CL.Cf as CFCli, IndProv.Sigla ,IndCom.Nome as DesComune,IndCom.Cap, Inc.Indirizzo, InS.indirizzo as indSpedizione," _
                  & " IndProvS.Sigla as provS, IndComS.Nome as DescomuneS, IndComS.Cap as CapS, CL.RagioneSociale,  O.idOrdine, CL.titolo," _
                  & " CL.nome, CL.cognome, DesAspBeni AS AspettoBeni, " _
@@ -106,10 +106,10 @@ Public Class StampaOrdine
             ' Tables(1). Here the subtotal is price times quantity with no discount applied, and
             ' lines without a matching product are left out. Example: at rate 22, 3 x 10 and 2 x 5
             ' give 40.
-            Dim daSubTot As New SqlDataAdapter(" SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura," _
+            Dim daSubTot As New MySqlDataAdapter(" SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura," _
                   & " PO.imponibile, Po.Lordo" _
                   & " FROM ProdottoOrdine PO" _
-                  & " where IdOrdine = @IdOrdine " _
+                  & " where IdOrdine = @IdOrdine; " _
               & " SELECT Iva as PIva, SUM(PREZZO*qta) AS SubImponibile " _
                 & " FROM ( " _
                 & " SELECT PR.Riferimento, Po.Iva,Po.qta,PR.nome,PO.Sconto,PO.Prezzo, M.sigla as misura " _
@@ -128,7 +128,7 @@ Public Class StampaOrdine
 
             ' The inner joins return no row when the order has no expense or no VAT for it.
             ' Example: ImportoSpese 50 at tasso 22 gives 50*22/100+50 = 61.
-            Dim daSpese As New SqlDataAdapter(" SELECT BS.*, IVA.tasso, IVA.descrizione, O.ImportoSpese, (o.ImportoSpese *iva.tasso/100 + o.ImportoSpese) as SpeseConIva " _
+            Dim daSpese As New MySqlDataAdapter(" SELECT BS.*, IVA.tasso, IVA.descrizione, O.ImportoSpese, (o.ImportoSpese *iva.tasso/100 + o.ImportoSpese) as SpeseConIva " _
                   & " FROM  ORDINE O INNER JOIN Bas_Spese BS ON O.IdSpese = BS.IdSpese " _
                   & " INNER JOIN Iva ON O.IdIvaSpese = IVA.idIva " _
                   & " where IdOrdine = @IdOrdine ", cn)
@@ -137,7 +137,7 @@ Public Class StampaOrdine
 
             Dim dsPag As New DataSet
 
-            Dim daPag As New SqlDataAdapter("SELECT	P.data, P.importo, TP.nome, TP.descrizione" &
+            Dim daPag As New MySqlDataAdapter("SELECT	P.data, P.importo, TP.nome, TP.descrizione" &
               " FROM	Pagamento P" &
               " LEFT JOIN TipoPagamento TP ON P.idTipoPagamento =" &
               " TP.idTipoPagamento" &

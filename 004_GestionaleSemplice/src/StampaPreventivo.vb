@@ -1,6 +1,6 @@
 Imports GestionaleSemplice.Stampa
 Imports System.Data
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports PdfSharp
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
@@ -41,7 +41,7 @@ Public Class StampaPreventivo
     Public Sub StampaDocumento(ByVal IdOrdine As Integer, ByVal IdTipologia As Integer, ByVal fileSalv As String, ByRef pdfdoc As PdfDocument, ByRef pdfpage As PdfPage, ByRef gfx As XGraphics)
 
 
-        Dim cn As New SqlConnection()
+        Dim cn As New MySqlConnection()
 
 
         Try
@@ -64,8 +64,8 @@ Public Class StampaPreventivo
 
             Dim dsIntCli As New DataSet
             ' The payment LEFT JOIN gives one row per payment, and only the first is read below.
-            Dim daIntCli As New SqlDataAdapter("SELECT	O.totale as TotaleOrdine,O.imposta as TotaleIva, O.note , TPaga.nome as DesTipoPaga," _
-                 & "Tpaga.descrizione as DesDescrizione, convert(varchar(10),O.dataOrdine,103) as DataFattura, O.Protocollo as NumeroFattura ," _
+            Dim daIntCli As New MySqlDataAdapter("SELECT	O.totale as TotaleOrdine,O.imposta as TotaleIva, O.note , TPaga.nome as DesTipoPaga," _
+                 & "Tpaga.descrizione as DesDescrizione, DATE_FORMAT(O.dataOrdine,'%d/%m/%Y') as DataFattura, O.Protocollo as NumeroFattura ," _
                  & " CL.pIva as IvaCli, CL.Cf as CFCli, IndProv.Sigla ,IndCom.Nome as DesComune,IndCom.Cap, Inc.Indirizzo, InS.indirizzo as indSpedizione," _
                  & " IndProvS.Sigla as provS, IndComS.Nome as DescomuneS, IndComS.Cap as CapS, CL.RagioneSociale,  O.idOrdine, CL.titolo," _
                  & " CL.nome, CL.cognome, DesAspBeni AS AspettoBeni, " _
@@ -97,10 +97,10 @@ Public Class StampaPreventivo
             ' Fill puts the lines in Tables(0) and the per-VAT totals in Tables(1). The subtotal
             ' sums each line's stored imponibile, not price times quantity. Example: imponibile 30
             ' and 12 at rate 22 give 42 for that rate.
-            Dim daSubTot As New SqlDataAdapter(" SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura," _
+            Dim daSubTot As New MySqlDataAdapter(" SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura," _
                  & " PO.imponibile, Po.Lordo " _
                   & " FROM ProdottoOrdine PO " _
-                  & " where IdOrdine = @IdOrdine " _
+                  & " where IdOrdine = @IdOrdine; " _
               & " SELECT Iva as PIva, SUM(imponibile) AS SubImponibile " _
                 & " FROM ( " _
                 & " SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura," _
@@ -118,7 +118,7 @@ Public Class StampaPreventivo
 
             ' Returns no row when the quote has no expense or no expense VAT. Example:
             ' ImportoSpese 20 at tasso 10 gives 20*10/100+20 = 22.
-            Dim daSpese As New SqlDataAdapter(" SELECT BS.*, IVA.tasso, IVA.descrizione, O.ImportoSpese, (o.ImportoSpese *iva.tasso/100 + o.ImportoSpese) as SpeseConIva " _
+            Dim daSpese As New MySqlDataAdapter(" SELECT BS.*, IVA.tasso, IVA.descrizione, O.ImportoSpese, (o.ImportoSpese *iva.tasso/100 + o.ImportoSpese) as SpeseConIva " _
                   & " FROM  ORDINE O INNER JOIN Bas_Spese BS ON O.IdSpese = BS.IdSpese " _
                   & " INNER JOIN Iva ON O.IdIvaSpese = IVA.idIva " _
                   & " where IdOrdine = @IdOrdine ", cn)
@@ -127,7 +127,7 @@ Public Class StampaPreventivo
 
             Dim dsPag As New DataSet
 
-            Dim daPag As New SqlDataAdapter("SELECT	P.data, P.importo, TP.nome, TP.descrizione" &
+            Dim daPag As New MySqlDataAdapter("SELECT	P.data, P.importo, TP.nome, TP.descrizione" &
               " FROM	Pagamento P" &
               " LEFT JOIN TipoPagamento TP ON P.idTipoPagamento =" &
               " TP.idTipoPagamento" &

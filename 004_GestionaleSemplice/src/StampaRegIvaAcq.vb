@@ -1,5 +1,5 @@
 Imports System.IO
-Imports System.Data.SqlClient
+Imports MySql.Data.MySqlClient
 Imports MigraDoc.DocumentObjectModel
 Imports MigraDoc.DocumentObjectModel.Tables
 Imports MigraDoc.Rendering
@@ -90,7 +90,7 @@ Public Class StampaRegIvaAcq
             numeroPagina = 1
             Dim ds As New DataSet
             'recupero la lista delle fatture 
-            Dim da As New SqlDataAdapter("dbo.Sel_Lista_Documenti_RegistroIvaAcq", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim da As New MySqlDataAdapter("Sel_Lista_Documenti_RegistroIvaAcq", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             da.SelectCommand.CommandType = CommandType.StoredProcedure
             da.SelectCommand.Parameters.AddWithValue("@Partizione", partizione)
             da.SelectCommand.Parameters.AddWithValue("@Anno", anno)

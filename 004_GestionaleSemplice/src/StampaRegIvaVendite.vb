@@ -55,7 +55,7 @@ Public Class StampaRegIvaVendite
             Dim ds As New DataSet()
             ' The procedure must return four result sets: 0 the invoices, 1 their VAT lines, 2 the
             ' per-invoice totals and 3 the summary by rate. Only the first is checked before use.
-            Dim da As New Data.SqlClient.SqlDataAdapter("dbo.Sel_Lista_Documenti_RegistroIvaVendite", CurrentSession.DbConnection)
+            Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_Lista_Documenti_RegistroIvaVendite", CurrentSession.DbConnection)
             da.SelectCommand.CommandType = Data.CommandType.StoredProcedure
             da.SelectCommand.Parameters.AddWithValue("@Partizione", partizione)
             da.SelectCommand.Parameters.AddWithValue("@Anno", anno)
@@ -73,7 +73,7 @@ Public Class StampaRegIvaVendite
             End If
             mydoc.Save(filesalv)
             ' Opens the saved file with the program associated with its extension.
-            Diagnostics.Process.Start(filesalv)
+            System.Diagnostics.Process.Start(filesalv)
         Catch ex As Exception
             Throw ex
         End Try

@@ -68,7 +68,7 @@ Public Class StampaRegistriSpese
             ' after every page.
             numeroPagina = 1
             Dim dsRegistroSpese As New DataSet
-            Dim DataAdapter As New SqlClient.SqlDataAdapter("dbo.Sel_Lista_Documenti_RegistroIvaAcq_PerConto", GestionaleSempliceDataModels.CurrentSession.DbConnection)
+            Dim DataAdapter As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_Lista_Documenti_RegistroIvaAcq_PerConto", GestionaleSempliceDataModels.CurrentSession.DbConnection)
             DataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure
             DataAdapter.SelectCommand.Parameters.AddWithValue("@dataDal", dataDal)
             DataAdapter.SelectCommand.Parameters.AddWithValue("@dataAl", dataAl)
@@ -125,7 +125,7 @@ Public Class StampaRegistriSpese
             'STAMPA LOGO E INTESTAZIONE CEDENTE :
             Dim pr As New Stampa
 
-            If IO.File.Exists(immagine) Then
+            If System.IO.File.Exists(immagine) Then
                 ' wlogo is a field. Without the image it keeps the width set by an earlier call,
                 ' or 0 the first time, and the header is shifted by that amount.
                 wlogo = pr.StampaLogoCedente(mygfx, XmargineS, Yrow + 30)
@@ -171,7 +171,7 @@ Public Class StampaRegistriSpese
                     t_renderer.RenderObject(mygfx, XmargineS, Yrow, (mygfx.PageSize.Width - XmargineS - XmargineD), paragrafon)
 
                     'STAMPA LOGO E INTESTAZIONE CEDENTE :
-                    If IO.File.Exists(immagine) Then
+                    If System.IO.File.Exists(immagine) Then
                         wlogo = pr.StampaLogoCedente(mygfx, XmargineS, Yrow + 30)
                     End If
                     pr.StampaIntestazioneCedente(Nothing, mygfx, XmargineS + wlogo + 10, Yrow + 30, wIntCed)
@@ -275,7 +275,7 @@ Public Class StampaRegistriSpese
             'STAMPA LOGO E INTESTAZIONE CEDENTE :
             Dim pr As New Stampa
 
-            If IO.File.Exists(immagine) Then
+            If System.IO.File.Exists(immagine) Then
                 wlogo = pr.StampaLogoCedente(mygfx, XmargineS, Yrow + 30)
             End If
             pr.StampaIntestazioneCedente(Nothing, mygfx, XmargineS + wlogo + 10, Yrow + 30, wIntCed)
@@ -316,7 +316,7 @@ Public Class StampaRegistriSpese
                     t_renderer.RenderObject(mygfx, XmargineS, Yrow, (mygfx.PageSize.Width - XmargineS - XmargineD), paragrafon)
 
                     'STAMPA LOGO E INTESTAZIONE CEDENTE :
-                    If IO.File.Exists(immagine) Then
+                    If System.IO.File.Exists(immagine) Then
                         wlogo = pr.StampaLogoCedente(mygfx, XmargineS, Yrow + 30)
                     End If
                     pr.StampaIntestazioneCedente(Nothing, mygfx, XmargineS + wlogo + 10, Yrow + 30, wIntCed)
@@ -367,7 +367,7 @@ Public Class StampaRegistriSpese
                         t_renderer.RenderObject(mygfx, XmargineS, Yrow, (mygfx.PageSize.Width - XmargineS - XmargineD), paragrafon)
 
                         'STAMPA LOGO E INTESTAZIONE CEDENTE :
-                        If IO.File.Exists(immagine) Then
+                        If System.IO.File.Exists(immagine) Then
                             wlogo = pr.StampaLogoCedente(mygfx, XmargineS, Yrow + 30)
                         End If
                         pr.StampaIntestazioneCedente(Nothing, mygfx, XmargineS + wlogo + 10, Yrow + 30, wIntCed)

@@ -35,7 +35,7 @@ Public Class StampaResoFornitore
     ''' to the caller.
     ''' </summary>
     Public Sub StampaDocumento(IdOrdine As Integer, IdTipologia As Integer, fileSalv As String, ByRef pdfdoc As PdfSharp.Pdf.PdfDocument, ByRef pdfpage As PdfSharp.Pdf.PdfPage, ByRef gfx As PdfSharp.Drawing.XGraphics)
-        Dim Conn As New SqlClient.SqlConnection
+        Dim Conn As New MySql.Data.MySqlClient.MySqlConnection
         Try
             If pdfdoc Is Nothing And pdfpage Is Nothing Then
                 mydoc = New PdfSharp.Pdf.PdfDocument
@@ -54,11 +54,11 @@ Public Class StampaResoFornitore
             Dim ds As New DataSet
             ' The LEFT JOINs keep the header row even when there is no shipping address or
             ' payment. FatturaRif falls back to the note when GetRifFatturaRF returns NULL.
-            Dim da As New SqlClient.SqlDataAdapter(" " _
+            Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter(" " _
                                                 & " SELECT O.totale as TotaleOrdine,O.imposte as TotaleIva, O.note , TPaga.nome as DesTipoPaga,Tpaga.descrizione as DesDescrizione, " _
-                                                & " convert(varchar(10),O.data,103) as DataFattura, O.Protocollo as NumeroFattura , CL.pIva as IvaCli, CL.Cf as CFCli, " _
+                                                & " DATE_FORMAT(O.data,'%d/%m/%Y') as DataFattura, O.Protocollo as NumeroFattura , CL.pIva as IvaCli, CL.Cf as CFCli, " _
                                                 & " IndProv.Sigla as provS, IndCom.Nome as DesComuneS,IndCom.Cap as CapS, Inc.Indirizzo as IndSpedizione, " _
-                                                & " CL.RagioneSociale,  CL.nome, CL.cognome,ISNULL(dbo.GetRifFatturaRF(O.IdFattRelativa), O.note) as FatturaRif " _
+                                                & " CL.RagioneSociale,  CL.nome, CL.cognome,IFNULL(GetRifFatturaRF(O.IdFattRelativa), O.note) as FatturaRif " _
                                                 & " FROM FatturaAcquisto O INNER JOIN " _
                                                 & " Fornitore CL ON O.idFornitore = CL.idFornitore " _
                                                 & " LEFT JOIN IndirizzoFornitore InC ON O.IdIndirizzoSpedizione = InC.idIndirizzoFornitore " _
@@ -72,10 +72,10 @@ Public Class StampaResoFornitore
             'Dichiarazione e inizializzazione delle variabili "Dataset" e "SqlDataAdapter" che 
             'salveranno le informazioni presenti nel database
             Dim ds1 As New DataSet
-            Dim da1 As New SqlClient.SqlDataAdapter("SELECT PR.Riferimento, Po.Iva,Po.qta,PR.nome,PO.Prezzo, M.sigla as misura  FROM ProdottoFatturaAcquisto PO INNER JOIN" _
+            Dim da1 As New MySql.Data.MySqlClient.MySqlDataAdapter("SELECT PR.Riferimento, Po.Iva,Po.qta,PR.nome,PO.Prezzo, M.sigla as misura  FROM ProdottoFatturaAcquisto PO INNER JOIN" _
                                                     & "  Prodotto PR ON PO.idProdotto = PR.idProdotto " _
                                                     & " 	LEFT JOIN Misura M ON M.IdMisura = PR.idMisura " _
-                                                    & " where IDFatturaAcquisto = @IdOrdine SELECT Iva as PIva, SUM(PREZZO*qta) AS SubImponibile " _
+                                                    & " where IDFatturaAcquisto = @IdOrdine; SELECT Iva as PIva, SUM(PREZZO*qta) AS SubImponibile " _
                                                     & " FROM ( SELECT PR.Riferimento, Po.Iva,Po.qta,PR.nome,PO.Prezzo, M.sigla as misura  FROM ProdottoFatturaAcquisto PO INNER JOIN " _
                                                     & " Prodotto PR ON PO.idProdotto = PR.idProdotto " _
                                                     & " 	LEFT JOIN Misura M ON M.IdMisura = PR.idMisura " _

@@ -26,7 +26,7 @@ Public Class InviaEmailFE
 
         Using dal As New FEImplementation.Services.DAL(GSF.ConnectionString)
             Dim ListFileInvio = dal.GetFattureDaInviare
-            For Each file As FE_FattureDaInviare In ListFileInvio
+            For Each file As DataModel.FE_FattureDaInviare In ListFileInvio
                 Dim stato = "Inviata PEC"
                 Dim statusId As Byte = 1
                 Try
