@@ -14,13 +14,13 @@ namespace GestionaleSempliceDataModels
         /// numeric columns keep exact decimal values; quantity, price and VAT are required, while
         /// the discount may be null, meaning no discount.
         /// </summary>
-        [Column(TypeName="numeric")]
+        [Column(TypeName="decimal")]
         public decimal qta { get; set; }
-        [Column(TypeName="numeric")]
+        [Column(TypeName="decimal")]
         public decimal prezzo { get; set; }
-        [Column(TypeName="numeric")]
+        [Column(TypeName="decimal")]
         public decimal iva { get; set; }
-        [Column(TypeName="numeric")]
+        [Column(TypeName="decimal")]
         public Nullable<decimal> sconto { get; set; }
         public virtual Bas_GruppiFatturazione Bas_GruppiFatturazione { get; set; }
         public virtual Prodotto Prodotto { get; set; }

@@ -19,7 +19,7 @@ namespace GestionaleSempliceDataModels
         [Required]
         [StringLength(50)]
         public string DesSpese { get; set; }
-        [Column(TypeName="numeric")]
+        [Column(TypeName="decimal")]
         public decimal Importo { get; set; }
         public int IdIva { get; set; }
         public byte FlgAttivo { get; set; }

@@ -90,7 +90,7 @@ namespace GestionaleSempliceDataModels
         /// <summary>
         /// numeric column so the discount is stored exactly; null means no discount set.
         /// </summary>
-        [Column(TypeName="numeric")]
+        [Column(TypeName="decimal")]
         public Nullable<decimal> sconto { get; set; }
         
         [StringLength(512)]

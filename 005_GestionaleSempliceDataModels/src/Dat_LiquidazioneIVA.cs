@@ -36,7 +36,7 @@ namespace GestionaleSempliceDataModels
         /// <summary>
         /// Mapped to SQL numeric, so scale follows the column, not the C# decimal.
         /// </summary>
-        [Column(TypeName = "numeric")]
+        [Column(TypeName = "decimal")]
         public decimal Importo
         {
             get; set;

@@ -38,13 +38,13 @@ namespace GestionaleSempliceDataModels
         /// Amounts are nullable: an unsaved or incomplete invoice may lack them, so sums must treat
         /// null explicitly rather than as zero.
         /// </summary>
-        [Column(TypeName = "numeric")]
+        [Column(TypeName = "decimal")]
         public decimal? imponibile { get; set; }
 
-        [Column(TypeName = "numeric")]
+        [Column(TypeName = "decimal")]
         public decimal? imposte { get; set; }
 
-        [Column(TypeName = "numeric")]
+        [Column(TypeName = "decimal")]
         public decimal? totale { get; set; }
 
         public int? idFornitore { get; set; }
@@ -67,10 +67,10 @@ namespace GestionaleSempliceDataModels
         /// ImportoDaSaldare and ImportoSaldato are stored separately; nothing here keeps them
         /// consistent with totale or with the Pagamento rows.
         /// </summary>
-        [Column(TypeName = "numeric")]
+        [Column(TypeName = "decimal")]
         public decimal? ImportoDaSaldare { get; set; }
 
-        [Column(TypeName = "numeric")]
+        [Column(TypeName = "decimal")]
         public decimal? ImportoSaldato { get; set; }
 
         /// <summary>

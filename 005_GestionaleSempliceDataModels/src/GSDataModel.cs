@@ -2,6 +2,8 @@ namespace GestionaleSempliceDataModels
 {
     using System.Data.Entity;
     using System.ComponentModel.DataAnnotations.Schema;
+    using System.Data.Entity.ModelConfiguration.Conventions;
+    using GestionaleSempliceDataModels.DBCoreUtenti;
     
     /// <summary>
     /// Context for the whole management database. Its constructor takes the connection from
@@ -82,6 +84,9 @@ namespace GestionaleSempliceDataModels
             // The database must already match this mapping, and a property added here without its
             // column fails only when a query first touches it.
             Database.SetInitializer<GSDataModel>(null);
+
+            // Tables are named as their classes, not in EF's English plural.
+            modelBuilder.Conventions.Remove<PluralizingTableNameConvention>();
     
             // IsUnicode(false) maps the column to varchar instead of nvarchar, so characters
             // outside the database code page can be lost on save. Every IsUnicode(false) below

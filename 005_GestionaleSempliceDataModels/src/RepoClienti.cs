@@ -1,7 +1,7 @@
 using GestionaleSempliceDataModels.PrivateModels;
 using System;
 using System.Collections.Generic;
-using System.Data.SqlClient;
+using MySql.Data.MySqlClient;
 using System.Linq;
 
 
@@ -71,10 +71,10 @@ namespace GestionaleSempliceDataModels
             // Address id is sent as 0, so this call selects by customer and address type.
             int idIndirizzo = 0;
 
-            return _db.Database.SqlQuery<IndirizziDocumenti>("exec Sel_IndirizziClientiDocumenti @idCliente,@idIndirizzo,@IdTipoIndirizzo ",
-                                                                new SqlParameter("idCliente", idCliente),
-                                                                new SqlParameter("idIndirizzo", idIndirizzo),
-                                                                new SqlParameter("IdTipoIndirizzo", IdTipoIndirizzo)
+            return _db.Database.SqlQuery<IndirizziDocumenti>("CALL Sel_IndirizziClientiDocumenti(@idCliente,@idIndirizzo,@IdTipoIndirizzo) ",
+                                                                new MySqlParameter("idCliente", idCliente),
+                                                                new MySqlParameter("idIndirizzo", idIndirizzo),
+                                                                new MySqlParameter("IdTipoIndirizzo", IdTipoIndirizzo)
                                                               )
                 .ToList();
         }
@@ -103,15 +103,15 @@ namespace GestionaleSempliceDataModels
             // row comes back.
             int idCliente = 0;
             int tipoIndirizzi = 0;
-            var param = new SqlParameter[]
+            var param = new MySqlParameter[]
             {
-                new SqlParameter("idCliente", idCliente),
-                new SqlParameter("idIndirizzo", idIndirizzo),
-                new SqlParameter("IdTipoIndirizzo", tipoIndirizzi)
+                new MySqlParameter("idCliente", idCliente),
+                new MySqlParameter("idIndirizzo", idIndirizzo),
+                new MySqlParameter("IdTipoIndirizzo", tipoIndirizzi)
             };
 
 
-            return _db.Database.SqlQuery<IndirizziDocumenti>("EXEC dbo.Sel_IndirizziClientiDocumenti @idCliente,@idIndirizzo,@IdTipoIndirizzo ", param)
+            return _db.Database.SqlQuery<IndirizziDocumenti>("CALL Sel_IndirizziClientiDocumenti(@idCliente,@idIndirizzo,@IdTipoIndirizzo) ", param)
                 .FirstOrDefault();
         }
 

@@ -69,7 +69,7 @@ namespace GestionaleSempliceDataModels
                 {
                     // Every supplier's addresses are loaded in one call. The lookups below filter
                     // this cached list in memory.
-                    stlistaIndirizziFornitori = _db.Database.SqlQuery<GestionaleSempliceDataModels.PrivateModels.IndirizziDocumenti>("exec Sel_TuttiIndirizziFornitori ").ToList();
+                    stlistaIndirizziFornitori = _db.Database.SqlQuery<GestionaleSempliceDataModels.PrivateModels.IndirizziDocumenti>("CALL Sel_TuttiIndirizziFornitori() ").ToList();
                 }
                 return stlistaIndirizziFornitori;
             }

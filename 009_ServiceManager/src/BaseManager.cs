@@ -30,6 +30,28 @@ namespace ServiceManager
             return Mapper.Map<List<TMap>>(_service.GetAll());
         }
 
+        /// <summary>
+        /// Maps the input to TObject, stores it through the service and maps the stored entity
+        /// back, so generated keys reach the caller.
+        /// </summary>
+        public virtual TMap Add(TMap t)
+        {
+            return Mapper.Map<TMap>(_service.Add(Mapper.Map<TObject>(t)));
+        }
+
+        public virtual TMap AddOrUpdate(TMap t)
+        {
+            return Mapper.Map<TMap>(_service.AddOrUpdate(Mapper.Map<TObject>(t)));
+        }
+
+        /// <summary>
+        /// Returns null when no row has the key.
+        /// </summary>
+        public virtual TMap Update(TMap updated, long key)
+        {
+            return Mapper.Map<TMap>(_service.Update(Mapper.Map<TObject>(updated), key));
+        }
+
         public virtual TMap Get(long id)
         {
             return Mapper.Map<TMap>(_service.Get(id));

@@ -9,6 +9,7 @@ using System.Data.Entity.Infrastructure;
 using System.Data.Entity.Core;
 using System.Data.Entity.Core.Objects;
 using System.Data.Entity.Core.Objects.DataClasses;
+using System.Data.Entity.Core.Metadata.Edm;
 
 
 
@@ -43,7 +44,7 @@ namespace ServiceManager
         {
             // Find looks in the local tracked entities before querying, and returns null when
             // nothing matches.
-            return _context.Set<TObject>().Find(id);
+            return _context.Set<TObject>().Find(KeyValue(id));
         }
 
         public virtual ICollection<TObject> GetAll()
@@ -127,7 +128,7 @@ namespace ServiceManager
             if (updated == null)
                 return null;
 
-            TObject existing = _context.Set<TObject>().Find(key);
+            TObject existing = _context.Set<TObject>().Find(KeyValue(key));
 
             if (existing != null)
             {
@@ -194,6 +195,15 @@ namespace ServiceManager
         {
             IQueryable<TObject> query = GetInclude(include);
             return query.Where(match).ToList();
+        }
+        /// <summary>
+        /// Find matches tracked entities by key value and type, so an id for an int, short or
+        /// byte key is converted from long to the key's own type.
+        /// </summary>
+        private object KeyValue(long id)
+        {
+            var keyType = (PrimitiveType)objectSet.EntitySet.ElementType.KeyMembers[0].TypeUsage.EdmType;
+            return Convert.ChangeType(id, keyType.ClrEquivalentType);
         }
         /// <summary>
         /// Gets get the entity key

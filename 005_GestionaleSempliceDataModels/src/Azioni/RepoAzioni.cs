@@ -3,7 +3,7 @@ namespace GestionaleSempliceDataModels.Azioni
     using GestionaleSempliceDataModels.PrivateModels.Azioni;
     using System;
     using System.Collections.Generic;
-    using System.Data.SqlClient;
+    using MySql.Data.MySqlClient;
     using System.Linq;
 
     /// <summary>
@@ -39,7 +39,7 @@ namespace GestionaleSempliceDataModels.Azioni
         }
 
         /// <summary>
-        /// The exec text passes values by position, so its parameter order must match the stored
+        /// The CALL text passes values by position, so its parameter order must match the stored
         /// procedure's declared order. The array order does not matter, because values bind by
         /// name.
         /// </summary>
@@ -49,17 +49,17 @@ namespace GestionaleSempliceDataModels.Azioni
             {
                 // The last three filters start as DBNull so that an absent value reaches the
                 // procedure as SQL NULL. Indexes 5–7 below must stay in step with this array.
-                SqlParameter[] array = new SqlParameter[] { new SqlParameter("@intPage", Pagina), new SqlParameter("@intPageSize", PageSze), new SqlParameter("@OrderBY", orderby),
-                new SqlParameter("@varchar", filtro), new SqlParameter("@Evase", Evase),
-                new SqlParameter("@idTipoAzione", System.DBNull.Value), new SqlParameter("@DataDal", System.DBNull.Value),
-                new SqlParameter("@DataAl", System.DBNull.Value)};
+                MySqlParameter[] array = new MySqlParameter[] { new MySqlParameter("@intPage", Pagina), new MySqlParameter("@intPageSize", PageSze), new MySqlParameter("@OrderBY", orderby),
+                new MySqlParameter("@varchar", filtro), new MySqlParameter("@Evase", Evase),
+                new MySqlParameter("@idTipoAzione", System.DBNull.Value), new MySqlParameter("@DataDal", System.DBNull.Value),
+                new MySqlParameter("@DataAl", System.DBNull.Value)};
                 if (idtipoazione != null)
                     array[5].Value = idtipoazione;
                 if (dataAzioneDal != null)
                     array[6].Value = dataAzioneDal;
                 if (dataAzioneAl != null)
                     array[7].Value = dataAzioneAl;
-                return _db.Database.SqlQuery<AzioneLista>("exec Sel_ListaAzioniPaging @intPage,@intPageSize,@OrderBY,@varchar,@DataDal,@DataAl,@Evase,@idTipoAzione", array).ToList();
+                return _db.Database.SqlQuery<AzioneLista>("CALL Sel_ListaAzioniPaging(@intPage,@intPageSize,@OrderBY,@varchar,@DataDal,@DataAl,@Evase,@idTipoAzione)", array).ToList();
             }
             catch (Exception)
             {

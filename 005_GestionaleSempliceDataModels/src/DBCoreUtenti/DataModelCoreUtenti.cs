@@ -3,6 +3,7 @@ namespace GestionaleSempliceDataModels.DBCoreUtenti
     using System.ComponentModel.DataAnnotations;
     using System.ComponentModel.DataAnnotations.Schema;
     using System.Data.Entity;
+    using System.Data.Entity.ModelConfiguration.Conventions;
     using GestionaleSempliceDataModels.PrivateModels;
 
     /// <summary>
@@ -22,6 +23,9 @@ namespace GestionaleSempliceDataModels.DBCoreUtenti
 
         protected override void OnModelCreating(DbModelBuilder modelBuilder)
         {
+            // Tables are named as their classes, not in EF's English plural.
+            modelBuilder.Conventions.Remove<PluralizingTableNameConvention>();
+
             // IsUnicode(false) maps these columns as varchar rather than nvarchar. Characters
             // outside the column's code page are not kept.
             modelBuilder.Entity<Bas_DataBase>()

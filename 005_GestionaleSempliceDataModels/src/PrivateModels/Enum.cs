@@ -69,9 +69,21 @@ namespace GestionaleSempliceDataModels.PrivateModels
             Sms = 3
         }
 
+        /// <summary>
+        /// Row kinds of a document grid (ProdottoOrdine.IdTipologiaRow): a catalogue product and
+        /// a free-text row. The other kinds are 004's TipoRige.
+        /// </summary>
+        public enum TipoDettaglioFattura
+        {
+            NORMALE = 1,
+            SIMBOLO = 5
+        }
+
         public enum TipologiaAttivita
         {
             VETRO = 0,
+            AUTN,
+            VETRERIA
         }
     }
 }

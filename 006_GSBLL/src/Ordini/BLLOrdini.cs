@@ -4,7 +4,7 @@ using JalleNor.Ordini;
 using ServiceManager;
 using System;
 using System.Data;
-using System.Data.SqlClient;
+using MySql.Data.MySqlClient;
 
 namespace GSBLL.Ordini
 {
@@ -12,7 +12,7 @@ namespace GSBLL.Ordini
     {
         public DataSet getLista(DTOListaOrdiniFiltri filtri) {
             DataSet res = new DataSet();
-            SqlDataAdapter da = new SqlDataAdapter("dbo.Sel_ListaOrdiniPaging"
+            MySqlDataAdapter da = new MySqlDataAdapter("Sel_ListaOrdiniPaging"
                                                     ,CurrentSession.DbConnection);
             da.SelectCommand.CommandType = CommandType.StoredProcedure;
 

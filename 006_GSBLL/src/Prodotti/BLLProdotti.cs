@@ -4,7 +4,7 @@ using JalleNor.Prodotti;
 using ServiceManager;
 using System;
 using System.Data;
-using System.Data.SqlClient;
+using MySql.Data.MySqlClient;
 
 namespace GSBLL.Prodotti
 {
@@ -14,7 +14,7 @@ namespace GSBLL.Prodotti
         {
             DataSet res = new DataSet();
              
-            SqlDataAdapter da = new SqlDataAdapter("dbo.Sel_ListaProdottiPaging"
+            MySqlDataAdapter da = new MySqlDataAdapter("Sel_ListaProdottiPaging"
                                                     , CurrentSession.DbConnection);
             da.SelectCommand.CommandType = CommandType.StoredProcedure;
             da.SelectCommand.Parameters.AddWithValue("@intPage", filtri.NPagina);

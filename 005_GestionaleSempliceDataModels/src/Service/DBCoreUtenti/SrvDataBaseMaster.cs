@@ -1,5 +1,5 @@
 using System.Data.Entity;
-using System.Data.SqlClient;
+using MySql.Data.MySqlClient;
 using System.Data.Entity.Core.EntityClient;
 using Newtonsoft.Json;
 using System.IO;
