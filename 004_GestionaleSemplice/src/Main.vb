@@ -564,7 +564,7 @@ Public Class Main
 
     End Sub
 
-    Private Sub RestoreToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Friend Sub RestoreToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Try
             If MessageBox.Show("Questa operazione provocherà la chiusura di tutte le maschere attive. Procedere?", Utility.projectName, MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Cancel Then Exit Sub
             '--------------------------------------------------------------------------

@@ -1,0 +1,193 @@
+Imports GestionaleSempliceDataModels
+''' <summary>
+''' Fiscal regimes (Bas_Regimi). Grid columns by index: 0 hidden id, 1 delete icon, 2 edit icon,
+''' 3 Etichetta, 4 Testo Stampa, 5 Predefinito.
+''' </summary>
+Public Class FrmRegimi
+    ''' <summary>-1 means add mode; otherwise the grid row index being edited.</summary>
+    Private RowEdit As Integer
+    Private btnEsci As Button
+
+    Private Sub dgrLista_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrLista.CellDoubleClick
+        Try
+            If e.RowIndex = -1 Then Exit Sub
+            fillDettaglio(e.RowIndex)
+        Catch ex As Exception
+            Utility.mostraErrore(ex)
+        End Try
+    End Sub
+
+    Private Sub dgrLista_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrLista.CellClick
+        Try
+            If e.RowIndex = -1 Then Exit Sub
+            If e.ColumnIndex = 1 Then
+                If MessageBox.Show("Sicuro di voler procedere con la cancellazione?", Utility.projectName, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.No Then Exit Sub
+                Dim id As Byte = Utility.TryParseByte(dgrLista.Rows(e.RowIndex).Cells(0).Value, 0)
+                Using db As New GSDataModel
+                    db.Bas_Regimi.Remove(db.Bas_Regimi.Find(id))
+                    db.SaveChanges()
+                End Using
+                dgrLista.Rows.RemoveAt(e.RowIndex)
+                lbl_numvoci.Text = (Utility.TryParse(lbl_numvoci.Text, 0) - 1).ToString
+                ' RemoveAt shifts the indexes of the rows below, so RowEdit is reset.
+                ClearForm()
+            End If
+            If e.ColumnIndex = 2 Then
+                fillDettaglio(e.RowIndex)
+            End If
+        Catch ex As Entity.Infrastructure.DbUpdateException
+            MessageBox.Show("Impossibile eliminare la voce!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Catch ex As Exception
+            Utility.mostraErrore(ex)
+        End Try
+    End Sub
+
+    Private Sub cmdSaveIndirizzi_Click(sender As Object, e As EventArgs) Handles cmdSaveIndirizzi.Click
+        Try
+            If Not DatiObbligatori() Then Exit Sub
+            Using db As New GSDataModel
+                ' Id 0 is a new regime; the default-flag query below then excludes no saved row.
+                Dim id As Byte = If(RowEdit = -1, CByte(0), Utility.TryParseByte(dgrLista.Rows(RowEdit).Cells(0).Value, 0))
+                Dim regime = If(id = 0, db.Bas_Regimi.Add(New Bas_Regimi), db.Bas_Regimi.Find(id))
+                regime.EtichettaRegime = Utility.TryParse(txtNome.Text, "")
+                regime.TestoStampa = Utility.TryParse(txtTestoStampa.Text, "")
+                regime.FlgDefault = chkPredefinito.Checked
+                If chkPredefinito.Checked Then db.Bas_Regimi.Where(Function(c) c.FlgDefault AndAlso c.IdRegime <> id).ToList.ForEach(Sub(c) c.FlgDefault = False)
+                db.SaveChanges()
+            End Using
+            ' LoadLista rebuilds the rows, so ClearForm must follow it to drop the stale RowEdit.
+            LoadLista()
+            ClearForm()
+        Catch ex As Exception
+            Utility.mostraErrore(ex)
+        End Try
+    End Sub
+
+    Private Sub ClearForm()
+        RowEdit = -1
+        txtNome.Text = ""
+        txtTestoStampa.Text = ""
+        chkPredefinito.Checked = False
+        cmdSaveIndirizzi.Text = "Aggiungi"
+    End Sub
+
+    Private Sub InitGriglia()
+        dgrLista.Rows.Clear()
+        dgrLista.Columns.Clear()
+
+        Dim colonna As New DataGridViewTextBoxColumn
+        colonna.HeaderText = "id"
+        colonna.Visible = False
+        dgrLista.Columns.Add(colonna)
+
+        Dim immagine As New DataGridViewImageColumn
+        immagine.Width = 20
+        immagine.Image = My.Resources.cancella
+        immagine.Description = "Elimina"
+        dgrLista.Columns.Add(immagine)
+
+        immagine = New DataGridViewImageColumn
+        immagine.Width = 20
+        immagine.Image = My.Resources.edit
+        immagine.Description = "Modifica"
+        dgrLista.Columns.Add(immagine)
+
+        colonna = New DataGridViewTextBoxColumn
+        colonna.HeaderText = "Etichetta"
+        colonna.Width = 150
+        dgrLista.Columns.Add(colonna)
+
+        colonna = New DataGridViewTextBoxColumn
+        colonna.HeaderText = "Testo Stampa"
+        colonna.Width = 360
+        dgrLista.Columns.Add(colonna)
+
+        colonna = New DataGridViewTextBoxColumn
+        colonna.HeaderText = "Predefinito"
+        colonna.Width = 70
+        dgrLista.Columns.Add(colonna)
+    End Sub
+
+    Private Sub fillDettaglio(rowindex As Integer)
+        Try
+            RowEdit = rowindex
+            txtNome.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(3).Value, "")
+            txtTestoStampa.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(4).Value, "")
+            chkPredefinito.Checked = Utility.TryParse(dgrLista.Rows(rowindex).Cells(5).Value, "") = "Si"
+            cmdSaveIndirizzi.Text = "Modifica"
+        Catch ex As Exception
+            Utility.mostraErrore(ex)
+        End Try
+    End Sub
+
+    Private Function DatiObbligatori() As Boolean
+        Dim err As String = ""
+        If Utility.TryParse(txtNome.Text, "") = "" Then
+            err &= vbNewLine & " - Inserire Etichetta"
+        End If
+        ' Checked against the grid, skipping the row being edited.
+        For i As Integer = 0 To dgrLista.Rows.Count - 1
+            If Utility.TryParse(dgrLista.Rows(i).Cells(3).Value, "") = Utility.TryParse(txtNome.Text, "") AndAlso RowEdit <> i Then
+                err &= vbNewLine & " - Etichetta già presente"
+                Exit For
+            End If
+        Next
+        If Not err.Equals("") Then
+            MessageBox.Show("Impossibile procedere:" & err, Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        Else
+            Return True
+        End If
+    End Function
+
+    Private Sub LoadLista()
+        Try
+            lbl_numvoci.Text = "0"
+            If dgrLista.Columns.Count = 0 Then Exit Sub
+            dgrLista.Rows.Clear()
+            Using db As New GSDataModel
+                For Each r In db.Bas_Regimi.OrderBy(Function(c) c.EtichettaRegime).ToList
+                    Dim row As New DataGridViewRow
+                    row.CreateCells(dgrLista)
+                    row.Cells(0).Value = r.IdRegime
+                    ' Cells 1 and 2 are the delete and edit icons.
+                    row.Cells(3).Value = Utility.TryParse(r.EtichettaRegime, "")
+                    row.Cells(4).Value = Utility.TryParse(r.TestoStampa, "")
+                    row.Cells(5).Value = Utility.ConvertBitToString(Utility.BoolToInt(r.FlgDefault, 0))
+                    dgrLista.Rows.Add(row)
+                Next
+            End Using
+            dgrLista.ClearSelection()
+            lbl_numvoci.Text = dgrLista.Rows.Count.ToString
+        Catch ex As Exception
+            Utility.mostraErrore(ex)
+        End Try
+    End Sub
+
+    Private Sub FrmRegimi_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Try
+            InitGriglia()
+            LoadLista()
+            ClearForm()
+        Catch ex As Exception
+            Utility.mostraErrore(ex)
+        End Try
+    End Sub
+
+    Private Sub btnAnnulla_Click(sender As Object, e As EventArgs) Handles btnAnnulla.Click
+        ClearForm()
+    End Sub
+
+    Private Sub btnEsci_Click(sender As Object, e As EventArgs)
+        Me.Close()
+    End Sub
+
+    Public Sub New()
+        InitializeComponent()
+        ' Never added to Controls: it is only the CancelButton, so Esc closes the form.
+        btnEsci = New Button
+        AddHandler btnEsci.Click, AddressOf btnEsci_Click
+        Me.CancelButton = btnEsci
+    End Sub
+
+End Class
