@@ -1,6 +1,7 @@
 #!/bin/bash
 # Installs what the program and its tests need when missing (Mono, Xvfb, MariaDB, fonts)
-# and starts the MariaDB server that replaces SQL Server, on 127.0.0.1:3306.
+# and starts the MariaDB server that replaces SQL Server, on 127.0.0.1:3306 (GS_DB_PORT and
+# GS_DB_DIR start another instance beside it, e.g. for a second working copy).
 set -e
 need=()
 command -v mono >/dev/null || need+=(mono-complete)
@@ -14,9 +15,10 @@ if [ ${#need[@]} -gt 0 ]; then
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
 fi
 
+PORT=${GS_DB_PORT:-3306}
 DB_DIR=${GS_DB_DIR:-/var/lib/gestionale-mariadb}
 CNF=$DB_DIR/my.cnf
-ping_db() { mariadb-admin --protocol=tcp -h127.0.0.1 -P3306 -ugs -pgs ping >/dev/null 2>&1; }
+ping_db() { mariadb-admin --protocol=tcp -h127.0.0.1 -P$PORT -ugs -pgs ping >/dev/null 2>&1; }
 if ! ping_db; then
   mkdir -p $DB_DIR/data /run/mysqld
   chown -R mysql:mysql $DB_DIR /run/mysqld
@@ -27,7 +29,7 @@ datadir=$DB_DIR/data
 socket=$DB_DIR/mysqld.sock
 pid-file=$DB_DIR/mysqld.pid
 bind-address=127.0.0.1
-port=3306
+port=$PORT
 lower_case_table_names=1
 old_mode=UTF8_IS_UTF8MB3,NO_NULL_COLLATION_IDS
 character-set-server=utf8mb4
@@ -50,5 +52,5 @@ CNF
 fi
 # MySql.Data 6.9 reads SHOW WARNINGS after a statement that leaves a note, and can't read its
 # utf8mb3 columns: notes are off for every session.
-mariadb-admin --protocol=tcp -h127.0.0.1 -P3306 -ugs -pgs ping >/dev/null
-mariadb --protocol=tcp -h127.0.0.1 -P3306 -ugs -pgs -e "SET GLOBAL sql_notes=0"
+mariadb-admin --protocol=tcp -h127.0.0.1 -P$PORT -ugs -pgs ping >/dev/null
+mariadb --protocol=tcp -h127.0.0.1 -P$PORT -ugs -pgs -e "SET GLOBAL sql_notes=0"
