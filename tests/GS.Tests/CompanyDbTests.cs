@@ -59,6 +59,26 @@ namespace GS.Tests
             }
         }
 
+        [Fact]
+        public void CustomerWithAddressIsSavedAndReadBack()
+        {
+            using (var db = new GSDataModel())
+            {
+                var c = new Cliente { ragioneSociale = "Rossi Srl", attivo = true, sconto = 2.5m };
+                c.IndirizzoCliente.Add(new IndirizzoCliente { indirizzo = "Via Roma 1", IdTipoIndirizzo = 1, Comune = new Comune { Nome = "Milano", CAP = "20100" }, attivo = true });
+                db.Cliente.Add(c);
+                db.SaveChanges();
+            }
+            using (var db = new GSDataModel())
+            {
+                Cliente c = db.Cliente.Single();
+                Assert.Equal(2.5m, c.sconto);
+                IndirizzoCliente a = c.IndirizzoCliente.Single();
+                Assert.Equal("Via Roma 1", a.indirizzo);
+                Assert.Equal("Milano", a.Comune.Nome);
+            }
+        }
+
         static Ordine Doc(GSDataModel db, byte tipologia, DateTime data, long numero)
         {
             var o = new Ordine { tipologia = tipologia, dataOrdine = data, numero = numero, IdValuta = db.Bas_Valute.First().IdValuta };

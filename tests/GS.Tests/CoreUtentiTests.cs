@@ -47,6 +47,17 @@ namespace GS.Tests
         }
 
         [Fact]
+        public void ShippedAdminLogsInAndAnInactiveUserDoesNot()
+        {
+            using (var bll = new BLLDatUtenti())
+            {
+                Assert.True(bll.ValidateUser(new DTOUtente { Utente = "ADMIN", Password = "ADMIN" }).IsValid);
+                bll.Add(new DTOUtente { Utente = "LUCA", Password = "p", FlgAttivo = 0 });
+                Assert.False(bll.ValidateUser(new DTOUtente { Utente = "LUCA", Password = "p" }).IsValid);
+            }
+        }
+
+        [Fact]
         public void UserNamesStayUnique()
         {
             using (var bll = new BLLDatUtenti())

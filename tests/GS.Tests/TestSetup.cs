@@ -24,19 +24,15 @@ namespace GS.Tests
         public const string Master = "server=127.0.0.1;port=3306;user id=gs;password=gs;CharSet=utf8mb4;CheckParameters=false;SslMode=None";
 
         /// <summary>
-        /// Creates an empty database with a unique name and returns its connection string.
+        /// Creates a database with a unique name from the script, by License.Script.ValidaDatabase as
+        /// the program does at start, and returns its connection string.
         /// </summary>
         public static string CreateDatabase(string prefix, string script)
         {
             string name = prefix + "_" + Guid.NewGuid().ToString("N").Substring(0, 8);
-            using (var cn = new MySqlConnection(Master))
-            {
-                cn.Open();
-                new MySqlCommand("CREATE DATABASE " + name + " CHARACTER SET utf8mb4", cn).ExecuteNonQuery();
-                cn.ChangeDatabase(name);
-                new MySqlScript(cn, System.IO.File.ReadAllText(script)).Execute();
-            }
-            return new MySqlConnectionStringBuilder(Master) { Database = name }.ConnectionString;
+            string connection = new MySqlConnectionStringBuilder(Master) { Database = name }.ConnectionString;
+            License.Script.ValidaDatabase(System.IO.Path.GetDirectoryName(script), name, 1, System.IO.Path.GetFileName(script), connection, Master);
+            return connection;
         }
 
         public static void DropDatabase(string connection)
