@@ -62,7 +62,8 @@ namespace License
         public static void BackupDatabase(string folder, string dbName, string dbConnection)
         {
             Directory.CreateDirectory(folder);
-            string file = Path.Combine(folder, dbName + "_" + DateTime.Now.ToString("yyyyMMdd_HHmmss") + ".bak");
+            // MONO_IOMAP maps '\' in the paths callers join, but the dump program gets them as written.
+            string file = Path.Combine(folder, dbName + "_" + DateTime.Now.ToString("yyyyMMdd_HHmmss") + ".bak").Replace('\\', Path.DirectorySeparatorChar);
             string dump = FindProgram("mariadb-dump") ?? FindProgram("mysqldump");
             if (dump == null)
             {

@@ -141,11 +141,12 @@ Public Class FormsTests
             Try
                 Using f As New FrmBackup
                     f.Show()
-                    Ctl(Of TextBox)(f, "txtCartella").Text = cartella
+                    ' Written as the program writes its own folders (StartupPath & "\Backup").
+                    Ctl(Of TextBox)(f, "txtCartella").Text = cartella & "\Backup"
                     Clic(f, "btnBackup")
                 End Using
                 Assert.Equal("Backup completato con successo!", ui.Messaggi.Single())
-                Assert.Contains("CREATE TABLE", IO.File.ReadAllText(IO.Directory.GetFiles(cartella).Single()))
+                Assert.Contains("CREATE TABLE", IO.File.ReadAllText(IO.Directory.GetFiles(IO.Path.Combine(cartella, "Backup")).Single()))
             Finally
                 If IO.Directory.Exists(cartella) Then IO.Directory.Delete(cartella, True)
             End Try
