@@ -91,8 +91,8 @@ namespace FEImplementation
                 {
                     fattura.FatturaElettronicaHeader.DatiTrasmissione.CodiceDestinatario = datiCessionarioCommittente?.FECodIdentificativoDestinatario;
                     // A 7-character recipient code selects FPR12, and any other length selects
-                    // FPA12. A null code throws here, because the ?. does not cover .Length.
-                    fattura.FatturaElettronicaHeader.DatiTrasmissione.FormatoTrasmissione = datiCessionarioCommittente?.FECodIdentificativoDestinatario.Length == 7 ? "FPR12" : "FPA12";
+                    // FPA12; a missing code is left to the validation to report.
+                    fattura.FatturaElettronicaHeader.DatiTrasmissione.FormatoTrasmissione = datiCessionarioCommittente?.FECodIdentificativoDestinatario?.Length == 7 ? "FPR12" : "FPA12";
                 }
 
                 // A VAT id, when present and non-empty, takes the place of the tax code; otherwise

@@ -679,8 +679,8 @@ Public Class FrmAzioni
     End Sub
 
     ''' <summary>
-    ''' Collects every problem into one message. SelectedIndex 0 is rejected as well as -1, so the
-    ''' first type in the list can never be saved.
+    ''' Collects every problem into one message. SelectedIndex 0, the blank entry of the list, is
+    ''' rejected as well as -1.
     ''' </summary>
     Private Function DatiObbligatori() As Boolean
         Try

@@ -21,9 +21,7 @@ Public Class FrmEleAzioni
         CboTipoAzione.DisplayMember = "Value"
         CboTipoAzione.ValueMember = "Key"
         Using repo As New RepoTipoAzioni
-            Dim tipi = repo.ListaTipoAzioni
-            tipi.Insert(0, New PrivateModels.KeyValuePair With {.Key = 0, .Value = ""})
-            CboTipoAzione.DataSource = tipi
+            CboTipoAzione.DataSource = repo.ListaTipoAzioni
         End Using
     End Sub
 

@@ -23,14 +23,17 @@ namespace GestionaleSempliceDataModels
         }
 
         /// <summary>
-        /// Action types in id order (see Enum.TipoAzione), with no blank entry.
+        /// A blank entry (Key 0) first, which FrmAzioni's check reads as no type chosen, then the
+        /// action types in id order (see Enum.TipoAzione).
         /// </summary>
         public List<KeyValuePair> ListaTipoAzioni
         {
             get
             {
-                return _db.Bas_TipoAzioni.OrderBy(p => p.IdTipoAzione)
+                var w = _db.Bas_TipoAzioni.OrderBy(p => p.IdTipoAzione)
                     .Select(p => new KeyValuePair { Key = p.IdTipoAzione, Value = p.DesTipoAzione }).ToList();
+                w.Insert(0, new KeyValuePair() { Key = 0, Value = "" });
+                return w;
             }
         }
     }

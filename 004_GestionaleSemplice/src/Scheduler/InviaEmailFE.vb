@@ -55,7 +55,7 @@ Public Class InviaEmailFE
                             messaggio.Body = "[body]"
                             messaggio.Priority = Web.Mail.MailPriority.High
                             messaggio.Attachments.Add(New System.Web.Mail.MailAttachment(filexml))
-                            System.Web.Mail.SmtpMail.SmtpServer = account.Server & ":465"
+                            System.Web.Mail.SmtpMail.SmtpServer = account.Server
                             System.Web.Mail.SmtpMail.Send(messaggio)
                             ' statusId 2 is set only after Send returns. On an exception it stays
                             ' 1 and stato holds the message.

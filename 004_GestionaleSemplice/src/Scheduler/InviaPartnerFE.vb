@@ -20,7 +20,7 @@ Public Class InviaPartnerFE
 
     Sub Execute(context As IJobExecutionContext) Implements IJob.Execute
 
-        Dim portalUrl = "http://portale.bluenext.it/b2bwebapi/"
+        Dim portalUrl = If(Configuration.ConfigurationManager.AppSettings("B2BWebApiUrl"), "http://portale.bluenext.it/b2bwebapi/")
         Dim UserFeSetting As New Setting("FEUserpartner")
         Dim WebApi As New B2BWebApiClient
 
