@@ -1,4 +1,4 @@
-INSERT INTO Impostazioni (chiave, valore) VALUES ('denominazione','Rossi Forniture Srl'),('pIva','01234567897'),('codFiscale','01234567897'),
+REPLACE INTO Impostazioni (chiave, valore) VALUES ('denominazione','Rossi Forniture Srl'),('pIva','01234567897'),('codFiscale','01234567897'),
  ('indirizzo','Via Roma 10'),('cap','20121'),('citta','Milano'),('provincia','MI'),('RIRegimeFiscale','RF01');
 INSERT INTO Provincia (IDProvincia, Nome, Sigla, IDNazione, Attivo) VALUES (1, 'Torino', 'TO', 1, 1);
 INSERT INTO Comune (IDComune, Nome, CAP, IDProvincia, Attivo, idNazione) VALUES (1, 'Torino', '10121', 1, 1, 1);
