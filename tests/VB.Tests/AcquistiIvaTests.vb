@@ -1,0 +1,221 @@
+Imports GestionaleSemplice
+Imports GestionaleSempliceDataModels
+Imports Xunit
+
+''' <summary>Purchases, warehouse, payments, VAT settlement and registers, driven through the forms.</summary>
+Public Class AcquistiIvaTests
+
+    Shared Sub New()
+        ' As the program's start (ApplicationEvents) does.
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New LiberationFontResolver()
+    End Sub
+
+    Private Shared Function C(Of T As Control)(f As Control, nome As String) As T
+        Return CType(f.Controls.Find(nome, True).First(), T)
+    End Function
+
+    ''' <summary>Picks the combo item whose value member is v, as a user's click does.</summary>
+    Private Shared Sub Scegli(f As Control, nome As String, v As Object)
+        Dim cb = C(Of ComboBox)(f, nome)
+        For i = 0 To cb.Items.Count - 1
+            Dim pr = cb.Items(i).GetType().GetProperty(cb.ValueMember, Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
+            If CStr(pr.GetValue(cb.Items(i))) = CStr(v) Then cb.SelectedIndex = i : Return
+        Next
+        Throw New ArgumentException(nome & " has no " & CStr(v))
+    End Sub
+
+    Private Shared Sub Chiama(f As Object, metodo As String, ParamArray args() As Object)
+        f.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(f, args)
+    End Sub
+
+    Private Shared Function TestoPdf(percorso As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & percorso & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim testo = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return System.Text.RegularExpressions.Regex.Replace(testo, "[ \t]+", " ")
+    End Function
+
+    Private Shared Function Q(sql As String, ParamArray valori() As Object) As Object
+        Return TestDb.Esegui(CurrentSession.DbConnection, sql, valori)
+    End Function
+
+    ''' <summary>The company as the first-start wizard saves it, a supplier, two stocked products bought at 22% and 10%, an expense account.</summary>
+    Private Shared Sub DatiBase()
+        ClsCurrent.Initialize(1)
+        For Each k In {"denominazione|Ferramenta Rossi srl", "sottotitolo|", "indirizzo|Via Roma 1", "cap|20100", "citta|Milano", "provincia|MI", "pIva|01234567890", "codFiscale|01234567890", "tel|021234567", "fax|", "email|info@rossi.it"}
+            Q("INSERT INTO Impostazioni (chiave, valore) VALUES (@c, @v)", k.Split("|"c)(0), k.Split("|"c)(1))
+        Next
+        Q("INSERT INTO Fornitore (idFornitore, ragioneSociale, attivo) VALUES (1, 'Bulloni spa', 1)")
+        Q("INSERT INTO Prodotto (idProdotto, nome, tipologia, idIva, IdIvaAcquisto, idMisura, prezzo, CostoAcquisto) VALUES (1, 'Vite', 1, 1, 1, 1, 2, 1.5), (2, 'Libro', 1, 4, 2, 1, 20, 12)")
+        Q("INSERT INTO Bas_ContoSpese (IdContoSpese, DesContoSpese) VALUES (1, 'Merci')")
+    End Sub
+
+    ''' <summary>Adds a product line through the line editor: product, quantity, expense account.</summary>
+    Private Shared Sub Riga(f As Form, idProdotto As Integer, qta As String)
+        Scegli(f, "CboProdotto", idProdotto)
+        C(Of TextBox)(f, "txtQta").Text = qta
+        Scegli(f, "CboContoSpese", 1)
+        C(Of Button)(f, "cmdSaveIndirizzi").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseInvoiceSavesLinesStockAndPaymentAndIsEdited()
+        Using db As New TestDb, ui As New TestUi
+            DatiBase()
+            Dim f As New GestionaleSemplice.FatturaAcquisto(0, 4)
+            f.Show()
+            C(Of TextBox)(f, "txtNumeroFattura").Text = "A/77"
+            Scegli(f, "cboNumerazione", 4)
+            Riga(f, 1, "10") ' 10 x 1,50 at 22%
+            Riga(f, 2, "2")  ' 2 x 12 at 10%
+            C(Of Button)(f, "cmdSave").PerformClick()
+            Assert.Contains("Selezionare Fornitore", ui.Messaggi.Last())
+            Assert.Equal(0L, CLng(Q("SELECT COUNT(*) FROM FatturaAcquisto")))
+
+            Scegli(f, "cboProvenienzaFornitore", 1)
+            C(Of Button)(f, "cmdSave").PerformClick()
+            Assert.Equal("Fattura registrata con successo!", String.Join("|", ui.Messaggi.Skip(1)))
+            Dim id = CLng(Q("SELECT idFatturaAcquisto FROM FatturaAcquisto WHERE numero = 'A/77' AND protocollo = '1/FA' AND imponibile = 39 AND imposte = 5.70 AND totale = 44.70"))
+            Assert.Equal(2L, CLng(Q("SELECT COUNT(*) FROM ProdottoFatturaAcquisto WHERE idFatturaAcquisto = @i AND IdContoSpese = 1", id)))
+            Assert.Equal(12D, CDec(Q("SELECT SUM(qta) FROM MovimentoMagazzino WHERE idFatturaAcquisto = @i AND segno = 1 AND idTipoMovimento = 1", id)))
+            Assert.Equal(44.7D, CDec(Q("SELECT SUM(importo) FROM Pagamento WHERE idFatturaAcquisto = @i AND saldato = 0", id)))
+
+            ' Editing: the screws become 20, the payment follows the new total (54 + 9 VAT).
+            Dim g As New GestionaleSemplice.FatturaAcquisto(CInt(id), 4)
+            g.Show()
+            Assert.Equal("1", C(Of TextBox)(g, "txt_protocollo").Text)
+            Chiama(g, "fillProdotto", 0)
+            C(Of TextBox)(g, "txtQta").Text = "20"
+            C(Of Button)(g, "cmdSaveIndirizzi").PerformClick()
+            C(Of TabControl)(g, "tabExtras").SelectedIndex = 1
+            Chiama(g, "fillPagamento", 0)
+            C(Of TextBox)(g, "txtImportoPagamento").Text = C(Of TextBox)(g, "txtTotaleFattura").Text
+            C(Of CheckBox)(g, "chkSaldato").Checked = True
+            C(Of Button)(g, "cmdSavePagamento").PerformClick()
+            C(Of Button)(g, "cmdSave").PerformClick()
+            Assert.Equal("Fattura modificata con successo!", ui.Messaggi.Last())
+            Assert.Equal(63D, CDec(Q("SELECT totale FROM FatturaAcquisto WHERE idFatturaAcquisto = @i", id)))
+            Assert.Equal(22D, CDec(Q("SELECT SUM(qta) FROM MovimentoMagazzino WHERE idFatturaAcquisto = @i", id)))
+            Assert.Equal(63D, CDec(Q("SELECT SUM(importo) FROM Pagamento WHERE idFatturaAcquisto = @i AND saldato = 1", id)))
+            Assert.Equal(2L, CLng(Q("SELECT COUNT(*) FROM ProdottoFatturaAcquisto WHERE idFatturaAcquisto = @i", id)))
+        End Using
+    End Sub
+
+    ''' <summary>Loads and unloads by hand, deletes one, prints the stock and opens a product's history.</summary>
+    <Fact>
+    Public Sub WarehouseRecordsManualMovesAndPrintsTheStock()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            DatiBase()
+            Dim f As New FrmMagazzino
+            f.Show()
+            For Each m In {({1, "30", "Inventario"}), ({1, "8", "Rottura"}), ({2, "5", "Omaggio"}), ({2, "", "Senza quantità"})}
+                Scegli(f, "CboProdotto", m(0))
+                C(Of RadioButton)(f, If(m(2) = "Rottura", "rdScarico", "rdCarico")).Checked = True
+                C(Of TextBox)(f, "txtQtaMagazzino").Text = m(1)
+                C(Of TextBox)(f, "txtCausaleMagazzino").Text = m(2)
+                C(Of Button)(f, "cmdSave").PerformClick()
+            Next
+            Assert.Contains("Inserire quantità", ui.Messaggi.Single())
+            Dim griglia = C(Of DataGridView)(f, "dgLista")
+            Assert.Equal(3, griglia.Rows.Count)
+            Assert.Equal("Rottura", CStr(Q("SELECT causale FROM MovimentoMagazzino WHERE segno = 0 AND qta = 8 AND idTipoMovimento = 2")))
+            Dim libro = griglia.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "Libro").Index
+            Chiama(f, "dgLista_CellClick", griglia, New DataGridViewCellEventArgs(2, libro))
+            C(Of Button)(f, "cmdDelete").PerformClick()
+            Assert.Equal(2, griglia.Rows.Count)
+
+            C(Of TabControl)(f, "TabControl").SelectedIndex = 1
+            C(Of Button)(f, "cmdGiacenze").PerformClick()
+            Dim testo = TestoPdf(ClsCurrent.CurrentPathFilePdf & "giacenza_" & Utility.DateOutput(Date.Today) & ".pdf")
+            Assert.Matches("Vite .*22", testo)
+            Assert.Matches("Libro .*0", testo)
+
+            Dim storico As New StoricoProdotto With {.idProduct = 1, .nome = "Vite"}
+            storico.Show()
+            Dim righe = C(Of DataGridView)(storico, "dgLista").Rows
+            Assert.Equal({"Scarico", "Carico"}, righe.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Answers the program's input boxes with the given texts in turn, and its save dialogs with
+    ''' Salva (a full path): each dialog is filled and confirmed as a user does.
+    ''' </summary>
+    Private Class Dialoghi
+        Implements IDisposable
+        Public ReadOnly Risposte As New Queue(Of String)
+        Public Salva As String
+        Private WithEvents timer As New Timer With {.Interval = 100}
+        Public Sub New(ParamArray risposte() As String)
+            Array.ForEach(risposte, AddressOf Me.Risposte.Enqueue)
+            timer.Start()
+        End Sub
+        Private Sub Tick(sender As Object, e As EventArgs) Handles timer.Tick
+            For Each fo As Form In Application.OpenForms.Cast(Of Form).ToList()
+                Dim ok = fo.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK" OrElse b.Text = "Save")
+                If fo.GetType().Namespace = "GestionaleSemplice" OrElse ok Is Nothing Then Continue For
+                If ok.Text = "OK" Then
+                    fo.Controls.OfType(Of TextBox).First().Text = Risposte.Dequeue()
+                Else
+                    fo.Controls.OfType(Of ComboBox).First(Function(c) c.Text.EndsWith(".pdf")).Text = Salva
+                End If
+                ok.PerformClick()
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            timer.Stop()
+        End Sub
+    End Class
+
+    ''' <summary>January 2026: a sale of 500 at 22%, a purchase of 100 at 22% + 50 at 10%, a return of
+    ''' 20 at 22%; February: a purchase of 200 at 22% on another account.</summary>
+    Private Shared Sub DocumentiPeriodo()
+        Q("INSERT INTO Bas_ContoSpese (IdContoSpese, DesContoSpese) VALUES (2, 'Servizi')")
+        Q("INSERT INTO Cliente (idCliente, ragioneSociale, tipologia, attivo) VALUES (1, 'Bianchi srl', 1, 1)")
+        Q("INSERT INTO Ordine (idOrdine, tipologia, dataOrdine, numero, Protocollo, idCliente, IdValuta, IdNumDoc, imponibile, imposta, totale) VALUES (1, 1, '2026-01-12', 1, '1/FT', 1, 1, 1, 500, 110, 610)")
+        Q("INSERT INTO ProdottoOrdine (idOrdine, idProdotto, nome, qta, prezzo, iva, Imponibile, IdIva, IdTipologiaRow) VALUES (1, 1, 'Vite', 1, 500, 22, 500, 1, 1)")
+        Q("INSERT INTO FatturaAcquisto (idFatturaAcquisto, numero, data, protocollo, Progressivo, Tipologia, idFornitore, imponibile, imposte, totale) VALUES " &
+          "(1, 'F1', '2026-01-10', '1/FA', 1, 4, 1, 150, 27, 177), (2, '1', '2026-01-20', '1/RF', 1, 5, 1, 20, 4.4, 24.4), (3, 'F9', '2026-02-15', '2/FA', 2, 4, 1, 200, 44, 244)")
+        Q("INSERT INTO ProdottoFatturaAcquisto (idFatturaAcquisto, idProdotto, nome, qta, prezzo, iva, IdContoSpese, IdTipologiaRow) VALUES " &
+          "(1, 1, 'Vite', 1, 100, 22, 1, 1), (1, 2, 'Libro', 1, 50, 10, 1, 1), (2, 1, 'Vite', 1, 20, 22, 1, 1), (3, NULL, 'Consulenza', 1, 200, 22, 2, 5)")
+    End Sub
+
+    ''' <summary>Settlement of January 2026 with pro-rata, advance and previous balance, saved, read back and printed.</summary>
+    <Fact>
+    Public Sub VatSettlementOfAPeriodIsSavedReadBackAndPrinted()
+        Using db As New TestDb, ui As New TestUi, d As New Dialoghi("10", "abc", "20", "5", "1")
+            DatiBase()
+            DocumentiPeriodo()
+            Dim f As New FrmProsLiqIVA
+            f.Show()
+            Scegli(f, "cboAnno", 2026)
+            Scegli(f, "cboPartizione", 1)
+            Assert.Equal(1, C(Of DataGridView)(f, "dgrVendite").Rows.Count)
+            Assert.Equal(2, C(Of DataGridView)(f, "dgrAcquisti").Rows.Count)
+            Assert.Equal("110,00", C(Of Label)(f, "lblTotIVAdebito").Text)
+            Assert.Equal("22,60", C(Of Label)(f, "lblTotIVAcredito").Text)
+            For Each l In {"lnkProrata", "lnkAcconto", "lnkAcconto", "lnkSaldoPrecedente"}
+                Chiama(f, l & "_LinkClicked", Nothing, Nothing)
+            Next
+            Assert.Equal("Valore non corretto", ui.Messaggi.Single())
+            ' 110 - 22,60 - 20 advance + 2,26 pro-rata (10% of 22,60) - 5 previous credit
+            Assert.Equal("64,66", C(Of Label)(f, "lblTotIVA").Text)
+            Assert.Equal("Iva a debito", C(Of Label)(f, "lblDesTotIVA").Text)
+            f.Dispose()
+
+            Dim g As New FrmProsLiqIVA
+            g.Show()
+            Scegli(g, "cboAnno", 2026)
+            Scegli(g, "cboPartizione", 1)
+            Assert.Equal("20,00", C(Of Label)(g, "lblAcconto").Text)
+            Assert.Equal("64,66", C(Of Label)(g, "lblTotIVA").Text)
+            d.Salva = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome & "_prospetto.pdf")
+            CType(g.GetType().GetField("_ProspettoLiquidazioneToolStripMenuItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(g), ToolStripMenuItem).PerformClick()
+            Dim testo = TestoPdf(d.Salva)
+            Assert.Contains("110,00", testo)
+            Assert.Contains("22,60", testo)
+            Assert.Contains("64,66", testo)
+            g.Dispose()
+        End Using
+    End Sub
+End Class
