@@ -157,7 +157,7 @@ Public Class AcquistiIvaTests
                 If ok.Text = "OK" Then
                     fo.Controls.OfType(Of TextBox).First().Text = Risposte.Dequeue()
                 Else
-                    fo.Controls.OfType(Of ComboBox).First(Function(c) c.Text.EndsWith(".pdf")).Text = Salva
+                    fo.Controls.OfType(Of ComboBox).First(Function(c) Not c.Text.Contains("(*.")).Text = Salva
                 End If
                 ok.PerformClick()
             Next
@@ -216,6 +216,57 @@ Public Class AcquistiIvaTests
             Assert.Contains("22,60", testo)
             Assert.Contains("64,66", testo)
             g.Dispose()
+        End Using
+    End Sub
+
+    Private Shared Sub Menu(f As Form, nome As String)
+        CType(f.GetType().GetField("_" & nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), ToolStripItem).PerformClick()
+    End Sub
+
+    ''' <summary>VAT registers of January 2026 (purchases, sales) and the expense register, plain and by account.</summary>
+    <Fact>
+    Public Sub RegistersPrintTheDocumentsOfThePeriod()
+        Using db As New TestDb, ui As New TestUi, d As New Dialoghi
+            DatiBase()
+            DocumentiPeriodo()
+            Dim f As New FrmProsLiqIVA
+            f.Show()
+            Scegli(f, "cboAnno", 2026)
+            Scegli(f, "cboPartizione", 1)
+            C(Of ComboBox)(f, "cboTipologia").SelectedIndex = 1
+            Menu(f, "RegistroIvaAnaliticoToolStripMenuItem")
+            Assert.Contains("filtro tipologia", ui.Messaggi.Single())
+            C(Of ComboBox)(f, "cboTipologia").SelectedIndex = 0
+            d.Salva = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome & "_acq.pdf")
+            Menu(f, "RegistroIvaAnaliticoToolStripMenuItem")
+            Dim acquisti = TestoPdf(d.Salva)
+            Assert.Contains("F1", acquisti)
+            Assert.DoesNotContain("F9", acquisti)
+            Assert.Contains("22,60", acquisti) ' 22 + 5 - 4,40 of the return
+            d.Salva = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome & "_ven.pdf")
+            Dim stampa = CType(f.GetType().GetField("_StampaToolStripMenuItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), ToolStripMenuItem)
+            stampa.DropDownItems.Cast(Of ToolStripItem).OfType(Of ToolStripMenuItem).First(Function(m) m.Text = "Registro Iva Vendite Totale").DropDownItems(0).PerformClick()
+            Dim vendite = TestoPdf(d.Salva)
+            Assert.Contains("Bianchi srl", vendite)
+            Assert.Contains("500,00", vendite)
+            Assert.Contains("110,00", vendite)
+            f.Dispose()
+
+            For Each perConto In {False, True}
+                Dim r As New FrmStampaRegistriSpese
+                r.Show()
+                C(Of DateTimePicker)(r, "dtDal").Value = New Date(2026, 1, 1)
+                C(Of DateTimePicker)(r, "dtAl").Value = New Date(2026, 2, 28)
+                C(Of CheckBox)(r, "cbx_PerConto").Checked = perConto
+                d.Salva = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome & "_spese" & perConto & ".pdf")
+                C(Of Button)(r, "btn_Stampa").PerformClick()
+                Dim spese = TestoPdf(d.Salva)
+                Assert.Matches("Fattura di acquisto F9 2/FA del 15-02-2026 .*200,00", spese)
+                Assert.Contains("Reso a fornitore", spese)
+                Assert.Equal(perConto, spese.Contains("Totale 130,00")) ' Merci: 150 - 20
+                Assert.Contains("Totale Imponibile 330,00", spese) ' 150 + 200 - 20 of the return
+                r.Dispose()
+            Next
         End Using
     End Sub
 End Class
