@@ -145,6 +145,11 @@ Public Class AcquistiIvaTests
         Implements IDisposable
         Public ReadOnly Risposte As New Queue(Of String)
         Public Salva As String
+        ''' <summary>Title and number of each document form the program opened modally (then closed).</summary>
+        Public ReadOnly Aperti As New List(Of String)
+        ''' <summary>Text of each preview FrmStampa showed (its Anteprima is clicked, then both close).</summary>
+        Public ReadOnly Stampe As New List(Of String)
+        Private ReadOnly gestiti As New HashSet(Of Form)
         Private WithEvents timer As New Timer With {.Interval = 100}
         Public Sub New(ParamArray risposte() As String)
             Array.ForEach(risposte, AddressOf Me.Risposte.Enqueue)
@@ -152,8 +157,22 @@ Public Class AcquistiIvaTests
         End Sub
         Private Sub Tick(sender As Object, e As EventArgs) Handles timer.Tick
             For Each fo As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If fo.Modal AndAlso TypeOf fo Is GestionaleSemplice.FatturaAcquisto Then
+                    Aperti.Add(fo.Text & "|" & fo.Controls.Find("txtNumeroFattura", True).First().Text)
+                    fo.Close()
+                ElseIf fo.Modal AndAlso TypeOf fo Is FrmStampa AndAlso gestiti.Add(fo) Then
+                    Dim anteprima = CType(fo.Controls.Find("btn_Anteprima", True).First(), Button)
+                    ' Clicked after this tick ends, so the preview's own modal loop can tick again.
+                    fo.BeginInvoke(Sub()
+                                       anteprima.PerformClick()
+                                       fo.Close()
+                                   End Sub)
+                ElseIf TypeOf fo Is FrmAnteprimaStampa AndAlso gestiti.Add(fo) Then
+                    Stampe.Add(TestoPdf(CType(fo, FrmAnteprimaStampa).nomeFile))
+                    fo.Close()
+                End If
                 Dim ok = fo.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK" OrElse b.Text = "Save")
-                If fo.GetType().Namespace = "GestionaleSemplice" OrElse ok Is Nothing Then Continue For
+                If fo.GetType().Namespace = "GestionaleSemplice" OrElse fo.GetType().Name = "MessageBoxForm" OrElse ok Is Nothing Then Continue For
                 If ok.Text = "OK" Then
                     fo.Controls.OfType(Of TextBox).First().Text = Risposte.Dequeue()
                 Else
@@ -267,6 +286,84 @@ Public Class AcquistiIvaTests
                 Assert.Contains("Totale Imponibile 330,00", spese) ' 150 + 200 - 20 of the return
                 r.Dispose()
             Next
+        End Using
+    End Sub
+
+    ''' <summary>The purchase documents and payments lists: filters, sums, opening a document, deleting one.</summary>
+    <Fact>
+    Public Sub PurchaseAndPaymentListsFilterSumOpenAndDelete()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes), d As New Dialoghi
+            DatiBase()
+            DocumentiPeriodo()
+            Q("UPDATE FatturaAcquisto SET ImportoSaldato = totale WHERE idFatturaAcquisto IN (1, 2)")
+            Q("INSERT INTO Pagamento (idOrdine, idFatturaAcquisto, idTipoPagamento, importo, data, saldato) VALUES " &
+              "(NULL, 1, 2, 177, '2026-01-10', 1), (NULL, 2, 1, 24.4, '2026-01-20', 1), (NULL, 3, 1, 244, '2026-02-15', 0), (1, NULL, 2, 610, '2026-01-12', 1)")
+            Dim f As New FrmEleDocPassivi
+            f.Show()
+            f.LoadGriglia()
+            Dim griglia = C(Of ZalmeLia.ZalmeLia)(f, "GsGrid").DGGridView
+            Assert.Equal(3, griglia.Rows.Count)
+            Assert.Equal("445,40", C(Of Label)(f, "lbl_Totale").Text)
+            C(Of CheckBox)(f, "chkFatture").Checked = False
+            C(Of Button)(f, "btn_cerca").PerformClick()
+            Assert.Equal(1, griglia.Rows.Count)
+            C(Of CheckBox)(f, "chkFatture").Checked = True
+            C(Of RadioButton)(f, "optDaSaldare").Checked = True
+            C(Of Button)(f, "btn_cerca").PerformClick()
+            Assert.Equal("F9", CStr(griglia.Rows.Cast(Of DataGridViewRow).Single().Cells(3).Value))
+            C(Of DateTimePicker)(f, "dtDal").Checked = True
+            C(Of DateTimePicker)(f, "DtAl").Checked = True
+            C(Of DateTimePicker)(f, "dtDal").Value = New Date(2026, 3, 1)
+            C(Of DateTimePicker)(f, "DtAl").Value = New Date(2026, 1, 1)
+            C(Of Button)(f, "btn_cerca").PerformClick()
+            Assert.Contains("data iniziale è successiva", ui.Messaggi.Single())
+            Chiama(C(Of ZalmeLia.ZalmeLia)(f, "GsGrid"), "DGGrid_CellDoubleClick", griglia, New DataGridViewCellEventArgs(2, 0))
+            Assert.Equal("Fattura d'Acquisto|F9", d.Aperti.Single())
+            Chiama(C(Of ZalmeLia.ZalmeLia)(f, "GsGrid"), "DGGrid_CellClick", griglia, New DataGridViewCellEventArgs(1, 0))
+            Assert.Equal(0, griglia.Rows.Count)
+            Assert.Equal(0L, CLng(Q("SELECT COUNT(*) FROM Pagamento WHERE idFatturaAcquisto = 3")))
+            f.Dispose()
+
+            Dim p As New FrmElePagamenti
+            p.Show()
+            griglia = C(Of ZalmeLia.ZalmeLia)(p, "GsGrid").DGGridView
+            Assert.Equal(3, griglia.Rows.Count)
+            Assert.Equal("634,40", C(Of Label)(p, "lbl_TotaleEntrate").Text) ' the sale and the return
+            Assert.Equal("177,00", C(Of Label)(p, "lbl_TotaleUscite").Text)
+            Assert.Equal("457,40", C(Of Label)(p, "lblSaldo").Text)
+            C(Of CheckBox)(p, "chkEntrata").Checked = False
+            C(Of Button)(p, "btn_cerca").PerformClick()
+            Assert.Equal("Bulloni spa", CStr(griglia.Rows.Cast(Of DataGridViewRow).Single().Cells(7).Value))
+            Chiama(C(Of ZalmeLia.ZalmeLia)(p, "GsGrid"), "DGGrid_CellDoubleClick", griglia, New DataGridViewCellEventArgs(4, 0))
+            Assert.Equal("Fattura d'Acquisto|F1", d.Aperti.Last())
+            p.Dispose()
+        End Using
+    End Sub
+
+    ''' <summary>A return to the supplier issued from a saved invoice and printed through FrmStampa.</summary>
+    <Fact>
+    Public Sub SupplierReturnIsIssuedFromAnInvoiceAndPrinted()
+        Using db As New TestDb, ui As New TestUi, d As New Dialoghi
+            DatiBase()
+            DocumentiPeriodo()
+            Q("INSERT INTO IndirizzoFornitore (idIndirizzoFornitore, idFornitore, indirizzo, predefinito, attivo) VALUES (1, 1, 'Via Po 3', 1, 1)")
+            Dim g As New GestionaleSemplice.FatturaAcquisto(1, 4)
+            g.Show()
+            C(Of Button)(g, "btnEmettiResoFornitore").PerformClick()
+            Scegli(g, "CboCausale", 4)
+            C(Of ComboBox)(g, "cboIndirizzoDestinazione").SelectedIndex = -1
+            C(Of Button)(g, "cmdPrint").PerformClick()
+            Assert.Contains("indirizzo di destinazione", ui.Messaggi.Single())
+            Scegli(g, "cboIndirizzoDestinazione", 1)
+            C(Of Button)(g, "cmdPrint").PerformClick()
+            Dim id = CLng(Q("SELECT idFatturaAcquisto FROM FatturaAcquisto WHERE Tipologia = 5 AND IdFattRelativa = 1 AND protocollo = '2' AND totale = 177"))
+            Assert.Equal(150D, CDec(Q("SELECT SUM(qta * prezzoAcquisto) FROM MovimentoMagazzino WHERE idFatturaAcquisto = @i AND segno = 0 AND idTipoMovimento = 4", id)))
+            Dim testo = d.Stampe.Single()
+            Assert.Contains("Bolla di Reso rif. fatt. F1", testo)
+            Assert.Contains("Via Po 3", testo)
+            Assert.Matches("Vite .*100,00", testo)
+            Assert.Contains("177,00", testo)
+            g.Dispose()
         End Using
     End Sub
 End Class

@@ -1340,12 +1340,13 @@ CREATE PROCEDURE Sel_ListaPagamentiPaging(IN intPage INT, IN intPageSize INT, IN
     IN `varchar` VARCHAR(1000), IN ChkEntrata INT, IN ChkUscita INT, IN Saldato INT,
     IN SelTipoPagamento VARCHAR(1000), IN DataDal DATETIME, IN DataAl DATETIME)
 BEGIN
-    CALL GS_Paging(CONCAT('t.idOrdine, t.idFatturaAcquisto, t.tipologia, t.idPagamento, t.data, t.Documento, t.Destinatario,',
+    CALL GS_Paging(CONCAT('t.idOrdine, t.idFatturaAcquisto, t.tipologia, t.idPagamento, t.data, t.Documento, t.NumDoc, t.Destinatario,',
             ' t.TipoPagamento, t.Entrata, t.Uscita, t.saldato, t.IdSTFattura, t.note,',
             ' SUM(t.Entrata) OVER () AS SommaEntrate, SUM(t.Uscita) OVER () AS SommaUscite'),
         CONCAT('FROM (SELECT pg.idPagamento, pg.idOrdine, pg.idFatturaAcquisto, IFNULL(o.tipologia, fa.Tipologia) AS tipologia,',
                ' o.IdSTFattura, pg.data, pg.saldato, pg.note, tp.nome AS TipoPagamento, pg.idTipoPagamento,',
                ' IFNULL(CONCAT(td.DesTipoDoc, '' '', o.Protocollo), CONCAT(tdf.DesTipoDoc, '' '', IFNULL(fa.numero, ''''))) AS Documento,',
+               ' IFNULL(o.Protocollo, fa.numero) AS NumDoc,',
                ' IF(pg.idOrdine IS NOT NULL,',
                '  GS_Nominativo(cl.ragioneSociale, cl.cognome, cl.nome),',
                '  GS_Nominativo(fo.ragioneSociale, fo.cognome, fo.nome)) AS Destinatario,',
@@ -1378,8 +1379,8 @@ CREATE PROCEDURE Sel_ListaDocumentiPassiviPaging(IN intPage INT, IN intPageSize 
     IN DataDal DATETIME, IN DataAl DATETIME, IN NumDoc VARCHAR(50), IN IdContoSpese INT)
 BEGIN
     CALL GS_Paging(CONCAT('CONCAT(o.idFatturaAcquisto, ''|'', o.Tipologia) AS IdValue, o.idFatturaAcquisto, o.Tipologia,',
-            ' td.DesTipoDoc AS Documento, o.protocollo AS Protocollo, o.numero AS Numero, o.data AS Data,',
-            ' GS_Nominativo(Fornitore.ragioneSociale, Fornitore.cognome, Fornitore.nome) AS Fornitore,',
+            ' td.DesTipoDoc, o.protocollo AS Protocollo, o.numero AS Numero, o.data AS Data,',
+            ' GS_Nominativo(Fornitore.ragioneSociale, Fornitore.cognome, Fornitore.nome) AS ragioneSociale, Fornitore.piva,',
             ' o.imponibile AS Imponibile, o.imposte AS Imposte, o.totale AS Totale,',
             ' o.ImportoDaSaldare, o.ImportoSaldato, SUM(IFNULL(o.totale, 0)) OVER () AS SommaTotale'),
         CONCAT('FROM FatturaAcquisto o LEFT JOIN Fornitore ON Fornitore.idFornitore = o.idFornitore',
