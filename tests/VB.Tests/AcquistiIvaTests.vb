@@ -366,4 +366,36 @@ Public Class AcquistiIvaTests
             g.Dispose()
         End Using
     End Sub
+
+    ''' <summary>Rules under the jobs: payments must match the document total before it is saved;
+    ''' the stock at a date counts loads minus unloads up to that day, services excluded.</summary>
+    <Fact>
+    Public Sub PaymentsMustMatchTheTotalAndStockCountsUpToTheDate()
+        Using db As New TestDb, ui As New TestUi
+            DatiBase()
+            Dim f As New GestionaleSemplice.FatturaAcquisto(0, 4)
+            f.Show()
+            Scegli(f, "cboProvenienzaFornitore", 1)
+            C(Of TextBox)(f, "txtNumeroFattura").Text = "B/1"
+            Riga(f, 2, "1") ' 12 + 10% = 13,20
+            C(Of TabControl)(f, "tabExtras").SelectedIndex = 1
+            C(Of TextBox)(f, "txtImportoPagamento").Text = "10,00"
+            C(Of Button)(f, "cmdSavePagamento").PerformClick()
+            C(Of Button)(f, "cmdSave").PerformClick()
+            Assert.Contains("diverso dal totale del documento", ui.Messaggi.Single())
+            Assert.Equal(0L, CLng(Q("SELECT COUNT(*) FROM FatturaAcquisto")))
+            f.Dispose()
+
+            Q("INSERT INTO Prodotto (idProdotto, nome, tipologia, idIva, idMisura, prezzo) VALUES (3, 'Montaggio', 2, 1, 7, 30)")
+            Q("INSERT INTO MovimentoMagazzino (idProdotto, idTipoMovimento, data, qta, segno) VALUES " &
+              "(1, 1, '2026-01-05', 50, 1), (1, 2, '2026-01-20', 15, 0), (1, 2, '2026-02-02', 5, 0), (2, 1, '2026-02-10', 4, 1)")
+            Using da As New MySql.Data.MySqlClient.MySqlDataAdapter("joinGiacenze", CurrentSession.DbConnection)
+                da.SelectCommand.CommandType = CommandType.StoredProcedure
+                da.SelectCommand.Parameters.AddWithValue("@fine", New Date(2026, 1, 31, 23, 59, 59))
+                Dim t As New DataTable
+                da.Fill(t)
+                Assert.Equal({"Libro|0", "Vite|35"}, t.Rows.Cast(Of DataRow).Select(Function(r) r("nome") & "|" & CDec(r("giacenza")).ToString("0")))
+            End Using
+        End Using
+    End Sub
 End Class
