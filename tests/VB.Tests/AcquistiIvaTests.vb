@@ -176,7 +176,7 @@ Public Class AcquistiIvaTests
                 If ok.Text = "OK" Then
                     fo.Controls.OfType(Of TextBox).First().Text = Risposte.Dequeue()
                 Else
-                    fo.Controls.OfType(Of ComboBox).First(Function(c) Not c.Text.Contains("(*.")).Text = Salva
+                    fo.Controls.OfType(Of ComboBox).Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = Salva
                 End If
                 ok.PerformClick()
             Next
@@ -336,6 +336,13 @@ Public Class AcquistiIvaTests
             Assert.Equal("Bulloni spa", CStr(griglia.Rows.Cast(Of DataGridViewRow).Single().Cells(7).Value))
             Chiama(C(Of ZalmeLia.ZalmeLia)(p, "GsGrid"), "DGGrid_CellDoubleClick", griglia, New DataGridViewCellEventArgs(4, 0))
             Assert.Equal("Fattura d'Acquisto|F1", d.Aperti.Last())
+            d.Salva = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome & "_pagamenti.xlsx")
+            C(Of Button)(p, "CmdEsporta").PerformClick()
+            Using x As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(d.Salva))
+                Dim foglio = x.Workbook.Worksheets(1)
+                Assert.Equal("Bulloni spa", foglio.Cells(2, 4).Text)
+                Assert.Equal(177D, CDec(foglio.Cells(2, 7).Value))
+            End Using
             p.Dispose()
         End Using
     End Sub
