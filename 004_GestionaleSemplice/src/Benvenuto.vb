@@ -225,7 +225,7 @@ Public Class Benvenuto
     End Sub
 
     Private Sub ButtonX5_Click(sender As Object, e As EventArgs) Handles ButtonX5.Click
-        FatturaAcquisto.ShowDialog()
+        Call New FatturaAcquisto(0, 4).ShowDialog()
     End Sub
 
     Private Sub ButtonX4_Click(sender As Object, e As EventArgs)

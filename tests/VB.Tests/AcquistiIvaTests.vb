@@ -60,8 +60,12 @@ Public Class AcquistiIvaTests
 
     <Fact>
     Public Sub PurchaseInvoiceSavesLinesStockAndPaymentAndIsEdited()
-        Using db As New TestDb, ui As New TestUi
+        Using db As New TestDb, ui As New TestUi, d As New Dialoghi
             DatiBase()
+            Using home As New Benvenuto ' its "Carica fattura d'acquisto" tile
+                Chiama(home, "ButtonX5_Click", Nothing, Nothing)
+            End Using
+            Assert.Equal("Fattura d'Acquisto|", d.Aperti.Single())
             Dim f As New GestionaleSemplice.FatturaAcquisto(0, 4)
             f.Show()
             C(Of TextBox)(f, "txtNumeroFattura").Text = "A/77"
