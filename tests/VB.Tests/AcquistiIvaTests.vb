@@ -43,7 +43,7 @@ Public Class AcquistiIvaTests
     Private Shared Sub DatiBase()
         ClsCurrent.Initialize(1)
         For Each k In {"denominazione|Ferramenta Rossi srl", "sottotitolo|", "indirizzo|Via Roma 1", "cap|20100", "citta|Milano", "provincia|MI", "pIva|01234567890", "codFiscale|01234567890", "tel|021234567", "fax|", "email|info@rossi.it"}
-            Q("INSERT INTO Impostazioni (chiave, valore) VALUES (@c, @v)", k.Split("|"c)(0), k.Split("|"c)(1))
+            Q("REPLACE INTO Impostazioni (chiave, valore) VALUES (@c, @v)", k.Split("|"c)(0), k.Split("|"c)(1))
         Next
         Q("INSERT INTO Fornitore (idFornitore, ragioneSociale, attivo) VALUES (1, 'Bulloni spa', 1)")
         Q("INSERT INTO Prodotto (idProdotto, nome, tipologia, idIva, IdIvaAcquisto, idMisura, prezzo, CostoAcquisto) VALUES (1, 'Vite', 1, 1, 1, 1, 2, 1.5), (2, 'Libro', 1, 4, 2, 1, 20, 12)")
