@@ -41,9 +41,9 @@ Public Class ClsEmail
                 RiceviCopia = IntToBool(rec.FlgRiceviCopia, False)
 
                 ' A test message goes to the account's own address, using the body and subject
-                ' stored with the account.
+                ' stored with the account (none for the actions account, whose body Salva clears).
                 If InviodiTest = True Then
-                    Me.Testo = rec.Testo
+                    Me.Testo = TryParse(rec.Testo, "")
                     Me.Oggetto = "Email di test da " & projectName & " => " & rec.Oggetto
                     Me.Destinatario = rec.Email
                 End If

@@ -234,9 +234,9 @@ Public Class FrmAccount
     End Function
 
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
-        ' The form is hidden, not closed, so the instance and any unsaved edits persist. Load does
-        ' not run again when the same instance is shown.
-        Me.Hide()
+        ' Closing a modal dialog only hides it (Hide would leave its owner disabled under Mono), so
+        ' the instance and any unsaved edits persist. Load does not run again when it is shown.
+        Me.Close()
     End Sub
 
     Private Function DatiObbligatoriSMS() As Boolean

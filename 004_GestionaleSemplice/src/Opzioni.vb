@@ -37,6 +37,8 @@ Public Class Opzioni
 
                     Case "FLGVALUTEMULTIPLE"
                         chk_valutemultiple.Checked = Convert.ToBoolean(sTmpValue)
+                    Case "FLGABIDDT"
+                        chk_abiddt.Checked = Convert.ToBoolean(sTmpValue)
                     Case "ABIREGCONMIN"
                         Utility.SetDropDownValuePair(CboRegimi, Utility.TryParse(sTmpValue, 0))
                     Case "PrintFilePath"
@@ -279,9 +281,9 @@ Public Class Opzioni
     End Sub
 
     Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
-        ' The form is hidden, not closed. Load runs once per instance, so showing it again does
-        ' not reload the settings.
-        Me.Hide()
+        ' Closing a modal dialog only hides it (Hide would leave Main disabled under Mono). Load
+        ' runs once per instance, so showing it again does not reload the settings.
+        Me.Close()
     End Sub
 
     Private Function DatiObbligatori() As Boolean

@@ -34,11 +34,11 @@ namespace WinHtmlEditor
             Controls.Add(_statusBar);
         }
 
-        /// <summary>The HTML inside &lt;body&gt;.</summary>
+        /// <summary>The HTML inside &lt;body&gt;; as in a browser's body, html/head/body tags given to it are dropped.</summary>
         public string BodyInnerHTML
         {
             get { return _source.Text; }
-            set { _source.Text = value ?? ""; }
+            set { _source.Text = Regex.Replace(value ?? "", @"</?(html|head|body)\b[^>]*>", "", RegexOptions.IgnoreCase); }
         }
 
         /// <summary>The body as plain text: tags dropped, &lt;br&gt; and &lt;p&gt; as new lines, entities decoded.</summary>

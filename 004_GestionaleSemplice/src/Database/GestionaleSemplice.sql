@@ -933,6 +933,12 @@ INSERT INTO Bas_AccountEmail (IdAccount, DesAccount, Server, Email, Utente, Pwd,
 
 -- FrmAccount reads this flag as text when it opens (a missing row fails there).
 INSERT INTO Impostazioni (chiave, valore) VALUES ('SMTPAbilitaPecFE', 'False');
+-- FrmAccount shows the stored body of account 1 only when the key of its editor is present.
+INSERT INTO Impostazioni (chiave, valore) VALUES ('SMTPMsg', '');
+-- Main opens the company wizard while the company name is 'False' (first start).
+INSERT INTO Impostazioni (chiave, valore) VALUES ('denominazione', 'False');
+-- The sales document reads these Opzioni flags as Boolean when it opens (a missing row fails there).
+INSERT INTO Impostazioni (chiave, valore) VALUES ('REGCONMIN', 'False'), ('VISTIPODDT', 'False');
 
 -- Transport data offered by the delivery note and the accompanying invoice.
 INSERT INTO Bas_CausaliTrasporto (IdCauTras, DesCauTras, Predefinito) VALUES
