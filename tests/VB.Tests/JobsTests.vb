@@ -6,7 +6,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The scheduled jobs as Quartz runs them: e-mail and SMS actions, PEC and partner sending of
-''' e-invoices, backup. Mail goes to scripts/smtp_sink.py, SMS to the Mobyt stand-in.
+''' e-invoices, backup. Mail goes to scripts/smtpsink.py, SMS to the Mobyt stand-in.
 ''' </summary>
 <Collection("Jobs")>
 Public Class JobsTests
@@ -18,8 +18,8 @@ Public Class JobsTests
         Private ReadOnly processo As Process
 
         Public Sub New(porta As Integer)
-            Dim script = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "scripts", "smtp_sink.py"))
-            processo = Process.Start(New ProcessStartInfo("python3", script & " " & porta & " " & Cartella) With {.UseShellExecute = False})
+            Dim script = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "scripts", "smtpsink.py"))
+            processo = Process.Start(New ProcessStartInfo("python3", script & " 127.0.0.1 " & porta & " " & Cartella) With {.UseShellExecute = False})
             For i = 1 To 50
                 Try
                     Using c As New Net.Sockets.TcpClient("127.0.0.1", porta)
