@@ -236,7 +236,7 @@ Public Class FrmCategorie
             Dim ds As New DataSet
             ' The stored procedure must return the columns idCategoria, nome, descrizione,
             ' Categoria and genitore.
-            Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_Categorie", My.MySettings.Default.GestionaleSempliceConnection)
+            Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_Categorie", CurrentSession.DbConnection)
             da.SelectCommand.CommandType = CommandType.StoredProcedure
             da.Fill(ds)
             If ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count <> 0 Then

@@ -849,6 +849,50 @@ INSERT INTO Bas_Nazioni (IdNazione, SiglaNazione, DesNazione) VALUES
 (31, 'GB', 'Regno Unito'),
 (32, 'US', 'Stati Uniti');
 
+-- The 20 Italian regions and their provinces (nation 1), for FrmComuni's province list.
+INSERT INTO Regione (IDRegione, Nome, IDNazione, Attivo) VALUES
+(1, 'Abruzzo', 1, 1),
+(2, 'Basilicata', 1, 1),
+(3, 'Calabria', 1, 1),
+(4, 'Campania', 1, 1),
+(5, 'Emilia-Romagna', 1, 1),
+(6, 'Friuli-Venezia Giulia', 1, 1),
+(7, 'Lazio', 1, 1),
+(8, 'Liguria', 1, 1),
+(9, 'Lombardia', 1, 1),
+(10, 'Marche', 1, 1),
+(11, 'Molise', 1, 1),
+(12, 'Piemonte', 1, 1),
+(13, 'Puglia', 1, 1),
+(14, 'Sardegna', 1, 1),
+(15, 'Sicilia', 1, 1),
+(16, 'Toscana', 1, 1),
+(17, 'Trentino-Alto Adige', 1, 1),
+(18, 'Umbria', 1, 1),
+(19, 'Valle d''Aosta', 1, 1),
+(20, 'Veneto', 1, 1);
+INSERT INTO Provincia (Nome, Sigla, IDRegione, IDNazione, Attivo) VALUES
+('Chieti', 'CH', 1, 1, 1), ('L''Aquila', 'AQ', 1, 1, 1), ('Pescara', 'PE', 1, 1, 1), ('Teramo', 'TE', 1, 1, 1),
+('Matera', 'MT', 2, 1, 1), ('Potenza', 'PZ', 2, 1, 1),
+('Catanzaro', 'CZ', 3, 1, 1), ('Cosenza', 'CS', 3, 1, 1), ('Crotone', 'KR', 3, 1, 1), ('Reggio Calabria', 'RC', 3, 1, 1), ('Vibo Valentia', 'VV', 3, 1, 1),
+('Avellino', 'AV', 4, 1, 1), ('Benevento', 'BN', 4, 1, 1), ('Caserta', 'CE', 4, 1, 1), ('Napoli', 'NA', 4, 1, 1), ('Salerno', 'SA', 4, 1, 1),
+('Bologna', 'BO', 5, 1, 1), ('Ferrara', 'FE', 5, 1, 1), ('Forlì-Cesena', 'FC', 5, 1, 1), ('Modena', 'MO', 5, 1, 1), ('Parma', 'PR', 5, 1, 1), ('Piacenza', 'PC', 5, 1, 1), ('Ravenna', 'RA', 5, 1, 1), ('Reggio Emilia', 'RE', 5, 1, 1), ('Rimini', 'RN', 5, 1, 1),
+('Gorizia', 'GO', 6, 1, 1), ('Pordenone', 'PN', 6, 1, 1), ('Trieste', 'TS', 6, 1, 1), ('Udine', 'UD', 6, 1, 1),
+('Frosinone', 'FR', 7, 1, 1), ('Latina', 'LT', 7, 1, 1), ('Rieti', 'RI', 7, 1, 1), ('Roma', 'RM', 7, 1, 1), ('Viterbo', 'VT', 7, 1, 1),
+('Genova', 'GE', 8, 1, 1), ('Imperia', 'IM', 8, 1, 1), ('La Spezia', 'SP', 8, 1, 1), ('Savona', 'SV', 8, 1, 1),
+('Bergamo', 'BG', 9, 1, 1), ('Brescia', 'BS', 9, 1, 1), ('Como', 'CO', 9, 1, 1), ('Cremona', 'CR', 9, 1, 1), ('Lecco', 'LC', 9, 1, 1), ('Lodi', 'LO', 9, 1, 1), ('Mantova', 'MN', 9, 1, 1), ('Milano', 'MI', 9, 1, 1), ('Monza e della Brianza', 'MB', 9, 1, 1), ('Pavia', 'PV', 9, 1, 1), ('Sondrio', 'SO', 9, 1, 1), ('Varese', 'VA', 9, 1, 1),
+('Ancona', 'AN', 10, 1, 1), ('Ascoli Piceno', 'AP', 10, 1, 1), ('Fermo', 'FM', 10, 1, 1), ('Macerata', 'MC', 10, 1, 1), ('Pesaro e Urbino', 'PU', 10, 1, 1),
+('Campobasso', 'CB', 11, 1, 1), ('Isernia', 'IS', 11, 1, 1),
+('Alessandria', 'AL', 12, 1, 1), ('Asti', 'AT', 12, 1, 1), ('Biella', 'BI', 12, 1, 1), ('Cuneo', 'CN', 12, 1, 1), ('Novara', 'NO', 12, 1, 1), ('Torino', 'TO', 12, 1, 1), ('Verbano-Cusio-Ossola', 'VB', 12, 1, 1), ('Vercelli', 'VC', 12, 1, 1),
+('Bari', 'BA', 13, 1, 1), ('Barletta-Andria-Trani', 'BT', 13, 1, 1), ('Brindisi', 'BR', 13, 1, 1), ('Foggia', 'FG', 13, 1, 1), ('Lecce', 'LE', 13, 1, 1), ('Taranto', 'TA', 13, 1, 1),
+('Cagliari', 'CA', 14, 1, 1), ('Nuoro', 'NU', 14, 1, 1), ('Oristano', 'OR', 14, 1, 1), ('Sassari', 'SS', 14, 1, 1), ('Sud Sardegna', 'SU', 14, 1, 1),
+('Agrigento', 'AG', 15, 1, 1), ('Caltanissetta', 'CL', 15, 1, 1), ('Catania', 'CT', 15, 1, 1), ('Enna', 'EN', 15, 1, 1), ('Messina', 'ME', 15, 1, 1), ('Palermo', 'PA', 15, 1, 1), ('Ragusa', 'RG', 15, 1, 1), ('Siracusa', 'SR', 15, 1, 1), ('Trapani', 'TP', 15, 1, 1),
+('Arezzo', 'AR', 16, 1, 1), ('Firenze', 'FI', 16, 1, 1), ('Grosseto', 'GR', 16, 1, 1), ('Livorno', 'LI', 16, 1, 1), ('Lucca', 'LU', 16, 1, 1), ('Massa-Carrara', 'MS', 16, 1, 1), ('Pisa', 'PI', 16, 1, 1), ('Pistoia', 'PT', 16, 1, 1), ('Prato', 'PO', 16, 1, 1), ('Siena', 'SI', 16, 1, 1),
+('Bolzano', 'BZ', 17, 1, 1), ('Trento', 'TN', 17, 1, 1),
+('Perugia', 'PG', 18, 1, 1), ('Terni', 'TR', 18, 1, 1),
+('Aosta', 'AO', 19, 1, 1),
+('Belluno', 'BL', 20, 1, 1), ('Padova', 'PD', 20, 1, 1), ('Rovigo', 'RO', 20, 1, 1), ('Treviso', 'TV', 20, 1, 1), ('Venezia', 'VE', 20, 1, 1), ('Verona', 'VR', 20, 1, 1), ('Vicenza', 'VI', 20, 1, 1);
+
 -- VAT rates; the zero rates carry the e-invoice Natura code.
 INSERT INTO Iva (idIva, nome, descrizione, tasso, detraibile, predefinito, Natura, RiferimentoNormativo) VALUES
 (1, '22%', 'Iva 22%', 22.00, 100.00, 1, NULL, NULL),
