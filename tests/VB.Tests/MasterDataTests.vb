@@ -351,8 +351,32 @@ Public Class MasterDataTests
                 Next
             End Using
             chiudi.Stop()
+            For Each d In visti
+                d.Dispose()
+            Next
             Dim c = "/" & idVerdi
             Assert.Equal({"1/3" & c, "1/1" & c, "1/4" & c, "1/2" & c, "6/0" & c, "10/0" & c, "7/0" & c, "FrmEleDocAttivi" & c, "FrmEleOrdini" & c}, aperti.ToArray)
+        End Using
+    End Sub
+    <Fact>
+    Public Sub BillingGroupIsSavedWithItsProducts()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            Valore("INSERT INTO Prodotto (nome, tipologia, idIva, idMisura, prezzo) VALUES ('Vite', 1, 1, 1, 0.5), ('Dado', 1, 1, 1, 0.2)")
+            Using f As New FrmGruppiFatturazione
+                f.Show()
+                Testo(f, "txtNomeGruppo", "Kit")
+                Clic(f, "cmdSave_Click")
+                Assert.Contains("Prodotti", ui.Messaggi.Single)
+                For Each nome In {"Vite", "Dado"}
+                    Scegli(Ctl(Of ComboBox)(f, "CboProdotto"), nome)
+                    Testo(f, "txtQta", "2")
+                    Scegli(Ctl(Of ComboBox)(f, "cboIva"), "22%")
+                    Clic(f, "cmdSaveIndirizzi_Click")
+                Next
+                Clic(f, "cmdSave_Click")
+            End Using
+            Assert.Equal("Gruppo creato con successo!", ui.Messaggi.Last)
+            Assert.Equal("Dado 2.00,Vite 2.00", Valore("SELECT GROUP_CONCAT(CONCAT(p.nome, ' ', d.qta) ORDER BY p.nome) FROM Bas_GruppiFatturazione g JOIN Bas_GruppiFatturazioneProdotti d ON d.IdGruppoFat = g.IdGruppoFat JOIN Prodotto p ON p.idProdotto = d.idProdotto WHERE g.DesGruppoFat = 'Kit'"))
         End Using
     End Sub
 End Class
