@@ -81,6 +81,16 @@ Public Class MasterDataTests
             Assert.Contains("successo", ui.Messaggi.Last)
             Dim idCliente = Valore("SELECT idCliente FROM Cliente WHERE nome = 'Mario' AND cognome = 'Rossi' AND tipologia = 0 AND email = 'mario@example.it'")
             Assert.Equal("1,2", Valore("SELECT GROUP_CONCAT(IdTipoIndirizzo ORDER BY IdTipoIndirizzo) FROM IndirizzoCliente WHERE idCliente = @c AND idComune = @m AND PIva = '00743110157'", idCliente, idComune))
+
+            Using f As New FrmClienti(CInt(idCliente))
+                f.Show()
+                Assert.Equal("Mario", Ctl(Of TextBox)(f, "txtNome").Text)
+                Assert.Equal(2, Ctl(Of DataGridView)(f, "dgrIndirizzi").Rows.Count)
+                Testo(f, "txtEmail", "mario.rossi@example.it")
+                Clic(f, "CmdSave_Click")
+            End Using
+            Assert.Equal("mario.rossi@example.it", Valore("SELECT email FROM Cliente WHERE idCliente = @c", idCliente))
+            Assert.Equal(2L, Valore("SELECT COUNT(*) FROM IndirizzoCliente WHERE idCliente = @c", idCliente))
         End Using
     End Sub
 
@@ -218,6 +228,11 @@ Public Class MasterDataTests
             Assert.Equal(2L, Valore("SELECT COUNT(*) FROM Prodotto p JOIN Categoria c ON c.idCategoria = p.idCategoria JOIN Produttore r ON r.idProduttore = p.idProduttore " &
                                     "WHERE c.nome = 'Viti' AND r.nome = 'Acme' AND p.idIva = 1 AND p.IdIvaAcquisto = 2 AND p.idMisura = 1"))
 
+            Using f As New FrmProdotti With {.IdProdotto = CInt(Valore("SELECT idProdotto FROM Prodotto WHERE nome = 'Kit viti'")), .Copia = True}
+                f.Show()
+                Clic(f, "cmdSave_Click")
+            End Using
+            Assert.Equal("Kit viti_1:Vite M6", Valore("SELECT CONCAT(p.nome, ':', c.nome) FROM Ass_ProdottoProdotti a JOIN Prodotto p ON p.idProdotto = a.Id_ProdottoPadre JOIN Prodotto c ON c.idProdotto = a.Id_Prodotto WHERE p.nome LIKE '%\_1'"))
             Valore("INSERT INTO Ordine (tipologia, dataOrdine, IdValuta) VALUES (3, NOW(), 1)")
             Valore("INSERT INTO ProdottoOrdine (idOrdine, idProdotto, nome, qta) SELECT MAX(o.idOrdine), (SELECT idProdotto FROM Prodotto WHERE nome = 'Kit viti'), 'Kit viti', 1 FROM Ordine o")
             Valore("INSERT INTO Prodotto (nome, tipologia, idIva, idMisura) VALUES ('Dado', 1, 1, 1)")
@@ -225,25 +240,25 @@ Public Class MasterDataTests
                 f.Show()
                 f.LoadGriglia()
                 Dim g = Griglia(f).DGGridView
-                Assert.Equal({"Dado", "Kit viti", "Vite M6"}, Colonna(g, 1))
-                Assert.Equal({"", "Viti", "Viti"}, Colonna(g, 5))
+                Assert.Equal({"Dado", "Kit viti", "Kit viti_1", "Vite M6"}, Colonna(g, 1))
+                Assert.Equal({"", "Viti", "Viti", "Viti"}, Colonna(g, 5))
                 Scegli(Ctl(Of ComboBox)(f, "cbo_CercaPer"), "Produttore")
                 Testo(f, "txtCerca", "acm")
                 Clic(f, "btn_cerca_Click")
-                Assert.Equal(2, g.Rows.Count)
+                Assert.Equal(3, g.Rows.Count)
                 Scegli(Ctl(Of ComboBox)(f, "cbo_CercaPer"), "Nome")
                 Testo(f, "txtCerca", "kit")
                 Clic(f, "btn_cerca_Click")
-                Assert.Equal({"Kit viti"}, Colonna(g, 1))
+                Assert.Equal({"Kit viti", "Kit viti_1"}, Colonna(g, 1))
                 Clic(f, "dgLista_CmdEliminaClick", New ZalmeLia.ZalmeLiaArgs With {.RowIndex = 0, .IdValue = CStr(g.Rows(0).Cells(0).Value)})
                 Assert.Equal("Impossibile eliminare il prodotto!", ui.Messaggi.Last)
                 Testo(f, "txtCerca", "")
                 Clic(f, "btn_cerca_Click")
-                Assert.Equal({"Dado", "Kit viti", "Vite M6"}, Colonna(g, 1))
+                Assert.Equal({"Dado", "Kit viti", "Kit viti_1", "Vite M6"}, Colonna(g, 1))
                 Clic(f, "dgLista_CmdEliminaClick", New ZalmeLia.ZalmeLiaArgs With {.RowIndex = 0, .IdValue = CStr(g.Rows(0).Cells(0).Value)})
-                Assert.Equal({"Kit viti", "Vite M6"}, Colonna(g, 1))
+                Assert.Equal({"Kit viti", "Kit viti_1", "Vite M6"}, Colonna(g, 1))
             End Using
-            Assert.Equal("Kit viti,Vite M6", Valore("SELECT GROUP_CONCAT(nome ORDER BY nome) FROM Prodotto"))
+            Assert.Equal("Kit viti,Kit viti_1,Vite M6", Valore("SELECT GROUP_CONCAT(nome ORDER BY nome) FROM Prodotto"))
         End Using
     End Sub
     ''' <summary>Fills the fields (name=value;...), adds the item, then deletes its row by its delete icon.</summary>
