@@ -108,6 +108,10 @@ Public Class MasterDataTests
                 Griglia(f).NumeroPagina = 2
                 f.LoadGriglia()
                 Assert.Equal({"Verdi"}, Colonna(g, 4))
+                Dim intestazione As New DataGridViewCellMouseEventArgs(5, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                Chiama(Griglia(f), "DGGrid_ColumnHeaderMouseClick", g, intestazione)
+                Chiama(Griglia(f), "DGGrid_ColumnHeaderMouseClick", g, intestazione)
+                Assert.Equal({"Carla", "Bruno"}, Colonna(g, 5))
 
                 Scegli(Ctl(Of ComboBox)(f, "cbo_CercaPer"), "Nome")
                 Testo(f, "txtCerca", "ar")
@@ -124,7 +128,7 @@ Public Class MasterDataTests
                 Clic(f, "btn_cerca_Click")
                 Dim tutti As DataSet = Chiama(f, "LoadDataset", 0)
                 Assert.Equal(3, tutti.Tables(0).Rows.Count)
-                Clic(f, "dgLista_CmdEliminaClick", New ZalmeLia.ZalmeLiaArgs With {.RowIndex = 0, .IdValue = CStr(g.Rows(0).Cells(1).Value)})
+                Clic(f, "dgLista_CmdEliminaClick", New ZalmeLia.ZalmeLiaArgs With {.RowIndex = 1, .IdValue = CStr(g.Rows(1).Cells(1).Value)})
             End Using
             Assert.Equal("Carla,Anna", Valore("SELECT GROUP_CONCAT(nome ORDER BY idCliente DESC) FROM Cliente"))
         End Using
