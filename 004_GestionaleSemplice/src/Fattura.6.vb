@@ -232,7 +232,7 @@ Partial Public Class Fattura
                             Dim DocTosave As Ordine = model11.Ordine.FirstOrDefault(Function(c) c.idOrdine = Me.idOrdine)
 
                             DocTosave.tipologia = tipologia
-                            DocTosave.IdSTFattura = IIf(IdSottoTipoFattura = 0, Nothing, IdSottoTipoFattura)
+                            DocTosave.IdSTFattura = IIf(IdSottoTipoFattura = 0, Nothing, CByte(IdSottoTipoFattura))
                             DocTosave.dataOrdine = ModelDataFattura
                             DocTosave.numero = NumDoc
                             ' Protocol is the number followed by the numbering's display text. For
@@ -602,7 +602,7 @@ Partial Public Class Fattura
                                         .ImportoSaldato = ImportoSaldato}
                             DocTosave.idListino = IIf(listino = 0, Nothing, listino)
                             DocTosave.IdValuta = IIf(Valuta = 0, Nothing, Valuta)
-                            DocTosave.IdSTFattura = IIf(IdSottoTipoFattura = 0, Nothing, IdSottoTipoFattura)
+                            DocTosave.IdSTFattura = IIf(IdSottoTipoFattura = 0, Nothing, CByte(IdSottoTipoFattura))
                             DocTosave.IdTipoDDT = IIf(IdTipoDocTrasporto = 0, Nothing, IdTipoDocTrasporto)
                             DocTosave.IdRegime = IIf(Chk_RegimeMinimi.Checked, IdRegimeMin, Nothing)
                             DocTosave.idOrdineRelativo = IIf(idOrdineRelativo = 0, Nothing, idOrdineRelativo)

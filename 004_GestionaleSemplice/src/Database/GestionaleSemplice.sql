@@ -743,7 +743,7 @@ ALTER TABLE ProdottoOrdine ADD CONSTRAINT FK_ProdottoOrdine_Ordine FOREIGN KEY (
 ALTER TABLE ProdottoOrdine ADD CONSTRAINT FK_ProdottoOrdine_DDT FOREIGN KEY (IdDDT) REFERENCES Ordine (idOrdine);
 ALTER TABLE ProdottoOrdine ADD CONSTRAINT FK_ProdottoOrdine_FatturaAcconto FOREIGN KEY (IdFatturaDacconto) REFERENCES Ordine (idOrdine);
 ALTER TABLE Dat_ProdottiImpegnati ADD CONSTRAINT FK_Dat_ProdottiImpegnati_ProdottoOrdine FOREIGN KEY (IdProdOrdine) REFERENCES ProdottoOrdine (IdProdOrdine) ON DELETE CASCADE;
-ALTER TABLE Ass_DDT_Fatture ADD CONSTRAINT FK_Ass_DDT_Fatture_DDT FOREIGN KEY (IdDDT) REFERENCES Ordine (idOrdine);
+-- No key on Ass_DDT_Fatture.IdDDT: a saved line with no source document writes IdDDT 0 (Fattura.6.vb).
 ALTER TABLE Ass_DDT_Fatture ADD CONSTRAINT FK_Ass_DDT_Fatture_Fattura FOREIGN KEY (IdFattura) REFERENCES Ordine (idOrdine) ON DELETE CASCADE;
 
 ALTER TABLE FatturaAcquisto ADD CONSTRAINT FK_FatturaAcquisto_Fornitore FOREIGN KEY (idFornitore) REFERENCES Fornitore (idFornitore);
@@ -931,8 +931,9 @@ INSERT INTO Bas_AccountEmail (IdAccount, DesAccount, Server, Email, Utente, Pwd,
 (2, 'Email azioni', NULL, NULL, NULL, NULL, NULL, NULL, 0, 0, 0),
 (7, 'PEC fatturazione elettronica', NULL, NULL, NULL, NULL, NULL, NULL, 0, 1, 0);
 
--- FrmAccount reads this flag as text when it opens (a missing row fails there).
-INSERT INTO Impostazioni (chiave, valore) VALUES ('SMTPAbilitaPecFE', 'False');
+-- FrmAccount reads this flag as text when it opens (a missing row fails there); so does
+-- Fattura's Load with the minimum-regime pair (Fattura.3.vb:142-147, kept by Opzioni).
+INSERT INTO Impostazioni (chiave, valore) VALUES ('SMTPAbilitaPecFE', 'False'), ('ABIREGCONMIN', '0'), ('REGCONMIN', 'False');
 
 -- Transport data offered by the delivery note and the accompanying invoice.
 INSERT INTO Bas_CausaliTrasporto (IdCauTras, DesCauTras, Predefinito) VALUES
@@ -1470,11 +1471,14 @@ BEGIN
     SELECT MM.* FROM MovimentoMagazzino MM WHERE MM.idMovimento = id;
 END $$
 
--- A sales document with the reference to the invoice it corrects (RifFattura).
+-- A sales document with the reference to the invoice it corrects (RifFattura) and, for an
+-- order, whether a document was made from its lines (ExistsDoc, Fattura.4.vb locks the status).
 DROP PROCEDURE IF EXISTS Sel_FatturaByID $$
 CREATE PROCEDURE Sel_FatturaByID(IN idOrdine BIGINT)
 BEGIN
-    SELECT O.*, GetRifFatturaNC(O.idOrdineRelativo) AS RifFattura
+    SELECT O.*, GetRifFatturaNC(O.idOrdineRelativo) AS RifFattura,
+           IF(EXISTS (SELECT 1 FROM ProdottoOrdine X JOIN ProdottoOrdine PO ON PO.IdProdOrdine = X.IdProdOrdineCollegato
+                      WHERE PO.idOrdine = O.idOrdine), 1, 0) AS ExistsDoc
     FROM Ordine O WHERE O.idOrdine = idOrdine;
 END $$
 

@@ -1,0 +1,105 @@
+Imports GestionaleSemplice
+Imports GestionaleSempliceDataModels
+Imports Xunit
+
+''' <summary>
+''' Sales documents driven through the Fattura form as a user fills it: customer, lines with
+''' two VAT rates and a discount, a payment, Salva; then what the database and a reopened form hold.
+''' </summary>
+Public Class SalesDocumentsTests
+
+    ''' <summary>A town, a customer with a billing address and three products (22%, 4%, 10%).</summary>
+    Private Shared Sub Anagrafiche()
+        TestDb.Esegui(CurrentSession.DbConnection,
+            "INSERT INTO Comune(Nome, CAP, Attivo, idNazione) VALUES ('Milano', '20100', 1, 1);" &
+            "INSERT INTO Cliente(tipologia, FECodIdentificativoDestinatario, nome, cognome, ragioneSociale, email, attivo, IdNazione, pIva, Cf) VALUES (1, '0000000', 'Mario', 'Bianchi', 'Bianchi Costruzioni spa', 'bianchi@cliente.example', 1, 1, '09876543210', '09876543210');" &
+            "INSERT INTO IndirizzoCliente(idCliente, indirizzo, idComune, IdNazione, IdTipoIndirizzo, Company, attivo) VALUES (1, 'Via Verdi 5', 1, 1, 1, 'Bianchi Costruzioni spa', 1);" &
+            "INSERT INTO Prodotto(nome, riferimento, tipologia, idIva, idMisura, prezzo, sconto, attivo) VALUES ('Martello', 'MART01', 1, 1, 1, 25, 0, 1), ('Libro tecnico', 'LIB01', 1, 4, 1, 40, 0, 1), ('Cemento', 'CEM01', 1, 2, 1, 8.5, 0, 1);")
+    End Sub
+
+    Friend Shared Function C(Of T As Control)(f As Form, nome As String) As T
+        Return CType(f.Controls.Find(nome, True)(0), T)
+    End Function
+
+    ''' <summary>Picks a VAT rate and a product, sets quantity and discount, presses the add-line button.</summary>
+    Friend Shared Sub Riga(f As Form, idProdotto As Integer, idIva As Integer, qta As String, sconto As String)
+        Utility.SetDropDownValuePair(C(Of ComboBox)(f, "CboIva"), idIva)
+        C(Of ComboBox)(f, "CboProdotto").SelectedValue = CLng(idProdotto)
+        C(Of TextBox)(f, "txtQta").Text = qta
+        C(Of TextBox)(f, "txtSconto").Text = sconto
+        C(Of Button)(f, "cmdSaveProdotti").PerformClick()
+    End Sub
+
+    ''' <summary>Opens a new document of the given type, fills it and saves it; returns its id.</summary>
+    Friend Shared Function NuovoDocumento(tipologia As Integer, sottotipo As Integer, ui As TestUi) As Long
+        Dim f As New Fattura With {.idOrdine = 0, .tipologia = tipologia, .IdSottoTipoFattura = sottotipo}
+        f.Show()
+        Application.DoEvents()
+        C(Of ComboBox)(f, "cboCliente").SelectedValue = 1
+        Riga(f, 1, 1, "2,00", "10,00")
+        Riga(f, 2, 4, "1,00", "0,00")
+        C(Of TabControl)(f, "tabExtras").SelectedTab = C(Of TabPage)(f, "tabPagamenti")
+        C(Of TextBox)(f, "txtImportoPagamento").Text = "96,50"
+        C(Of CheckBox)(f, "chkSaldato").Checked = True
+        C(Of Button)(f, "cmdSavePagamento").PerformClick()
+        Assert.Equal("96,50", C(Of TextBox)(f, "txtTotaleFattura").Text)
+        C(Of Button)(f, "cmdSave").PerformClick()
+        Application.DoEvents()
+        Assert.Empty(ui.Messaggi)
+        Return CLng(TestDb.Esegui(CurrentSession.DbConnection, "SELECT MAX(idOrdine) FROM Ordine WHERE tipologia = @t", tipologia))
+    End Function
+
+    <Fact>
+    Public Sub FatturaImmediata_SalvaRigheIvaPagamentoMagazzino_ERiapre()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim id = NuovoDocumento(1, 1, ui)
+            Dim cn = CurrentSession.DbConnection
+            Assert.Equal("2.00,25.0000,10.00,22.00,45.0000,54.9000 | 1.00,40.0000,0.00,4.00,40.0000,41.6000 / 85.0000,11.5000,96.50,96.50,1,1", TestDb.Esegui(cn, "SELECT GROUP_CONCAT(CONCAT_WS(',', qta, prezzo, sconto, iva, Imponibile, Lordo) SEPARATOR ' | ') FROM ProdottoOrdine WHERE idOrdine = @i", id).ToString() & " / " & TestDb.Esegui(cn, "SELECT CONCAT_WS(',', imponibile, imposta, totale, Dovuto, numero, Protocollo) FROM Ordine WHERE idOrdine = @i", id).ToString())
+            Assert.Equal("96.5000,1,1", TestDb.Esegui(cn, "SELECT GROUP_CONCAT(CONCAT_WS(',', importo, saldato, idTipoPagamento)) FROM Pagamento"))
+            Assert.Equal("1,2.00,0,1|2,1.00,0,1", TestDb.Esegui(cn, "SELECT GROUP_CONCAT(CONCAT_WS(',', idProdotto, qta, segno, idDocumentoVendita) SEPARATOR '|') FROM MovimentoMagazzino"))
+
+            Dim f As New Fattura With {.idOrdine = CInt(id), .tipologia = 1, .IdSottoTipoFattura = 1}
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal(2, C(Of DataGridView)(f, "dgrProdotti").Rows.Count)
+            Assert.Equal("96,50", C(Of TextBox)(f, "txtTotaleFattura").Text)
+            Assert.Equal("1", C(Of TextBox)(f, "txtNumeroFattura").Text)
+            f.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OrdineCliente_ImpegnaMerce_ERiapreConStato()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim id = NuovoDocumento(7, 0, ui)
+            Assert.Equal("1,2.00|2,1.00", TestDb.Esegui(CurrentSession.DbConnection, "SELECT GROUP_CONCAT(CONCAT_WS(',', idProdotto, qta) SEPARATOR '|') FROM Dat_ProdottiImpegnati WHERE IdOrdine = @i", id))
+
+            Dim f As New Fattura With {.idOrdine = CInt(id), .tipologia = 7}
+            f.Show()
+            Application.DoEvents()
+            Assert.Empty(ui.Messaggi)
+            Assert.True(C(Of ComboBox)(f, "CboStatoOrdine").Enabled)
+            f.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Riga_SenzaIva_ERifiutata()
+        Using db As New TestDb, ui As New TestUi()
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim f As New Fattura With {.idOrdine = 0, .tipologia = 1, .IdSottoTipoFattura = 1}
+            f.Show()
+            Application.DoEvents()
+            Riga(f, 1, -1, "1,00", "0,00")
+            Assert.Empty(C(Of DataGridView)(f, "dgrProdotti").Rows)
+            Assert.Contains("- Iva", ui.Messaggi.Single())
+            f.Dispose()
+        End Using
+    End Sub
+
+End Class
