@@ -8,9 +8,10 @@ Imports Xunit
 ''' </summary>
 Public Class SalesDocumentsTests
 
-    ''' <summary>A town, a customer with a billing address and three products (22%, 4%, 10%).</summary>
+    ''' <summary>The company data the wizard writes, a town, a customer with a billing address and three products (22%, 4%, 10%).</summary>
     Private Shared Sub Anagrafiche()
         TestDb.Esegui(CurrentSession.DbConnection,
+            "INSERT INTO Impostazioni(chiave, valore) VALUES ('denominazione', 'Ferramenta Rossi srl'), ('sottotitolo', ''), ('indirizzo', 'Via Roma 10'), ('citta', 'Milano'), ('cap', '20100'), ('pIva', '01234567890');" &
             "INSERT INTO Comune(Nome, CAP, Attivo, idNazione) VALUES ('Milano', '20100', 1, 1);" &
             "INSERT INTO Cliente(tipologia, FECodIdentificativoDestinatario, nome, cognome, ragioneSociale, email, attivo, IdNazione, pIva, Cf) VALUES (1, '0000000', 'Mario', 'Bianchi', 'Bianchi Costruzioni spa', 'bianchi@cliente.example', 1, 1, '09876543210', '09876543210');" &
             "INSERT INTO IndirizzoCliente(idCliente, indirizzo, idComune, IdNazione, IdTipoIndirizzo, Company, attivo) VALUES (1, 'Via Verdi 5', 1, 1, 1, 'Bianchi Costruzioni spa', 1);" &
@@ -88,6 +89,65 @@ Public Class SalesDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub Preventivo_EmettiFattura_DiventaFatturaNumerata()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim id = NuovoDocumento(3, 0, ui)
+            Dim f As New Fattura With {.idOrdine = CInt(id), .tipologia = 3}
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal("Fattura", f.MenuNuovo.MenuItems(0).Text)
+            f.MenuNuovo.MenuItems(0).PerformClick()
+            C(Of Button)(f, "cmdSave").PerformClick()
+            Assert.Empty(ui.Messaggi)
+            Assert.Equal("1,1,1,96.50", TestDb.Esegui(CurrentSession.DbConnection, "SELECT CONCAT_WS(',', tipologia, IdSTFattura, numero, totale) FROM Ordine WHERE idOrdine = @i", id))
+        End Using
+    End Sub
+
+    ''' <summary>Opens the saved document, picks the "Emetti" item; in the document it opens (a
+    ''' dialog, driven by a timer) chooses the source in the customer's documents and saves.</summary>
+    Friend Shared Function Emetti(id As Long, tipologia As Integer, voce As String) As Long
+        Dim f As New Fattura With {.idOrdine = CInt(id), .tipologia = tipologia}
+        f.Show()
+        Application.DoEvents()
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim nuovo = Application.OpenForms.OfType(Of Fattura).FirstOrDefault(Function(x) x IsNot f AndAlso x.Visible)
+                               If nuovo Is Nothing Then Return
+                               t.Stop()
+                               Dim docs = C(Of ComboBox)(nuovo, "CboDocCliente")
+                               docs.SelectedItem = docs.Items.Cast(Of PrivateModels.KeyValuePairString).Single(Function(k) k.Key = tipologia & "|" & id)
+                               C(Of Button)(nuovo, "cmdSave").PerformClick()
+                               If Not nuovo.IsDisposed Then nuovo.Dispose()
+                           End Sub
+        t.Start()
+        f.MenuNuovo.MenuItems.Cast(Of MenuItem).Single(Function(m) m.Text = voce).PerformClick()
+        t.Dispose()
+        Return CLng(TestDb.Esegui(CurrentSession.DbConnection, "SELECT MAX(idOrdine) FROM Ordine"))
+    End Function
+
+    <Fact>
+    Public Sub Ordine_EmettiFattura_CollegaRigheEBloccaStato()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim ordine = NuovoDocumento(7, 0, ui)
+            Dim fattura = Emetti(ordine, 7, "Fattura")
+            Assert.Empty(ui.Messaggi)
+            Dim cn = CurrentSession.DbConnection
+            Assert.Equal("1,1,96.50", TestDb.Esegui(cn, "SELECT CONCAT_WS(',', tipologia, IdSTFattura, totale) FROM Ordine WHERE idOrdine = @f", fattura))
+            Assert.Equal(2L, CLng(TestDb.Esegui(cn, "SELECT COUNT(*) FROM ProdottoOrdine F JOIN ProdottoOrdine O ON O.IdProdOrdine = F.IdProdOrdineCollegato WHERE F.idOrdine = @f AND O.idOrdine = @o", fattura, ordine)))
+
+            Dim f As New Fattura With {.idOrdine = CInt(ordine), .tipologia = 7}
+            f.Show()
+            Application.DoEvents()
+            Assert.False(C(Of ComboBox)(f, "CboStatoOrdine").Enabled)
+            f.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Riga_SenzaIva_ERifiutata()
         Using db As New TestDb, ui As New TestUi()
             ClsCurrent.Initialize(1)
@@ -101,5 +161,36 @@ Public Class SalesDocumentsTests
             f.Dispose()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Stampa_LayoutPredefinito_PdfConClienteRigheTotali()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim id = NuovoDocumento(1, 1, ui)
+            ' As the program's start does (My/ApplicationEvents.vb).
+            If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New LiberationFontResolver()
+            Dim frm As New FrmStampa With {.valuta = "€", .idOrdine = CInt(id), .tipologia = 1, .IdSottoTipoFattura = 1, .nomeFile = "Fattura 1.pdf"}
+            frm.Show()
+            Dim layout = CType(C(Of ComboBox)(frm, "cbo_LayoutStampa").SelectedItem, PrivateModels.KeyValuePair)
+            Dim pdf = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome & ".pdf")
+            Dim stampa As New StampaDocumentiDaLayout With {.valuta = frm.valuta}
+            stampa.StampaDocumento(frm.idOrdine, frm.tipologia, pdf, Nothing, Nothing, Nothing, CInt(layout.Key), False)
+            frm.Dispose()
+            Assert.Empty(ui.Messaggi)
+            Dim testo = TestoPdf(pdf)
+            For Each atteso In {"Bianchi Costruzioni spa", "Martello", "Libro tecnico", "€ 45,00", "€ 9,90", "€ 1,60", "€ 85,00", "€ 11,50", "€ 96,50"}
+                Assert.Contains(atteso, testo)
+            Next
+        End Using
+    End Sub
+
+    Friend Shared Function TestoPdf(file As String) As String
+        Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim testo = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        IO.File.Delete(file)
+        Return testo
+    End Function
 
 End Class
