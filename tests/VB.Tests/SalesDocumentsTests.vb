@@ -31,7 +31,7 @@ Public Class SalesDocumentsTests
         C(Of Button)(f, "cmdSaveProdotti").PerformClick()
     End Sub
 
-    ''' <summary>Opens a new document of the given type, fills it and saves it; returns its id.</summary>
+    ''' <summary>Opens a new document of the given type, fills it (a DDT has transport data, no payments) and saves it; returns its id.</summary>
     Friend Shared Function NuovoDocumento(tipologia As Integer, sottotipo As Integer, ui As TestUi) As Long
         Dim f As New Fattura With {.idOrdine = 0, .tipologia = tipologia, .IdSottoTipoFattura = sottotipo}
         f.Show()
@@ -39,10 +39,14 @@ Public Class SalesDocumentsTests
         C(Of ComboBox)(f, "cboCliente").SelectedValue = 1
         Riga(f, 1, 1, "2,00", "10,00")
         Riga(f, 2, 4, "1,00", "0,00")
-        C(Of TabControl)(f, "tabExtras").SelectedTab = C(Of TabPage)(f, "tabPagamenti")
-        C(Of TextBox)(f, "txtImportoPagamento").Text = "96,50"
-        C(Of CheckBox)(f, "chkSaldato").Checked = True
-        C(Of Button)(f, "cmdSavePagamento").PerformClick()
+        If tipologia = 6 Then
+            Utility.SetDropDownValuePair(C(Of ComboBox)(f, "CboAspetto"), 2)
+        Else
+            C(Of TabControl)(f, "tabExtras").SelectedTab = C(Of TabPage)(f, "tabPagamenti")
+            C(Of TextBox)(f, "txtImportoPagamento").Text = "96,50"
+            C(Of CheckBox)(f, "chkSaldato").Checked = True
+            C(Of Button)(f, "cmdSavePagamento").PerformClick()
+        End If
         Assert.Equal("96,50", C(Of TextBox)(f, "txtTotaleFattura").Text)
         C(Of Button)(f, "cmdSave").PerformClick()
         Application.DoEvents()
@@ -144,6 +148,54 @@ Public Class SalesDocumentsTests
             Application.DoEvents()
             Assert.False(C(Of ComboBox)(f, "CboStatoOrdine").Enabled)
             f.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NotaDiCredito_DaFatturaSalvata_RiferisceLaFattura()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim fattura = NuovoDocumento(1, 1, ui)
+            Dim f As New Fattura With {.idOrdine = CInt(fattura), .tipologia = 1, .IdSottoTipoFattura = 1}
+            f.Show()
+            Application.DoEvents()
+            C(Of Button)(f, "btnNotaCredito").PerformClick()
+            C(Of Button)(f, "cmdSave").PerformClick()
+            Assert.Empty(ui.Messaggi)
+            Dim cn = CurrentSession.DbConnection
+            Dim nota = CLng(TestDb.Esegui(cn, "SELECT MAX(idOrdine) FROM Ordine"))
+            Assert.NotEqual(fattura, nota)
+            Assert.Equal("2,96.50,2", TestDb.Esegui(cn, "SELECT CONCAT_WS(',', tipologia, totale, (SELECT COUNT(*) FROM ProdottoOrdine P WHERE P.idOrdine = O.idOrdine)) FROM Ordine O WHERE idOrdine = @n AND idOrdineRelativo = @f", nota, fattura))
+            Assert.StartsWith("rif. fatt. 1 del ", TestDb.Esegui(cn, "SELECT GetRifFatturaNC(@f)", fattura).ToString())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DDT_EmettiFatturaDifferita_ElencoDelCliente()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            TestDb.Esegui(CurrentSession.DbConnection, "INSERT INTO Impostazioni(chiave, valore) VALUES ('FLGABIDDT', 'True'); INSERT INTO Vettore(nome, predefinito) VALUES ('Corriere Nord', 1);" &
+                "INSERT INTO IndirizzoCliente(idCliente, indirizzo, idComune, IdNazione, IdTipoIndirizzo, Company, attivo) VALUES (1, 'Via Cantiere 1', 1, 1, 2, 'Cantiere Bianchi', 1)")
+            Dim ddt = NuovoDocumento(6, 0, ui)
+            Assert.Equal(1, ClsOrdini.getListaDocCliente(1, 3, 1).Rows.Count)
+            Dim fattura = Emetti(ddt, 6, "Fattura Differita")
+            Assert.Empty(ui.Messaggi)
+            Dim cn = CurrentSession.DbConnection
+            Assert.Equal("1,3,96.50", TestDb.Esegui(cn, "SELECT CONCAT_WS(',', tipologia, IdSTFattura, totale) FROM Ordine WHERE idOrdine = @f", fattura))
+            Assert.Equal(0, ClsOrdini.getListaDocCliente(1, 3, 1).Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EliminaDocumento_TogliePagamentiMovimentiERighe()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim id = NuovoDocumento(1, 1, ui)
+            ClsOrdini.DeleteDocAttivo(CInt(id), 1, 1)
+            Assert.Equal("0,0,0,0", TestDb.Esegui(CurrentSession.DbConnection, "SELECT CONCAT_WS(',', (SELECT COUNT(*) FROM Ordine), (SELECT COUNT(*) FROM ProdottoOrdine), (SELECT COUNT(*) FROM Pagamento), (SELECT COUNT(*) FROM MovimentoMagazzino))"))
         End Using
     End Sub
 

@@ -932,8 +932,9 @@ INSERT INTO Bas_AccountEmail (IdAccount, DesAccount, Server, Email, Utente, Pwd,
 (7, 'PEC fatturazione elettronica', NULL, NULL, NULL, NULL, NULL, NULL, 0, 1, 0);
 
 -- FrmAccount reads this flag as text when it opens (a missing row fails there); so does
--- Fattura's Load with the minimum-regime pair (Fattura.3.vb:142-147, kept by Opzioni).
-INSERT INTO Impostazioni (chiave, valore) VALUES ('SMTPAbilitaPecFE', 'False'), ('ABIREGCONMIN', '0'), ('REGCONMIN', 'False');
+-- Fattura's Load with the minimum-regime pair and the DDT type flag (Fattura.3.vb:142-147, 371;
+-- kept by Opzioni).
+INSERT INTO Impostazioni (chiave, valore) VALUES ('SMTPAbilitaPecFE', 'False'), ('ABIREGCONMIN', '0'), ('REGCONMIN', 'False'), ('VISTIPODDT', 'False');
 
 -- Transport data offered by the delivery note and the accompanying invoice.
 INSERT INTO Bas_CausaliTrasporto (IdCauTras, DesCauTras, Predefinito) VALUES
