@@ -300,8 +300,9 @@ Public Class FrmMailLayout
         Catch ex As Exception
             Throw ex
         Finally
-            ' The form is disposed even when an exception is rethrown.
-            Me.Dispose()
+            ' Closed, not disposed: under Mono a Dispose here, followed by the message box below, left
+            ' the caller's ShowDialog waiting. Closed even when an exception is rethrown.
+            Me.Close()
         End Try
     End Sub
 

@@ -31,8 +31,8 @@ Public Class SalesDocumentsTests
         C(Of Button)(f, "cmdSaveProdotti").PerformClick()
     End Sub
 
-    ''' <summary>Opens a new document of the given type, fills it (a DDT has transport data, no payments) and saves it; returns its id.</summary>
-    Friend Shared Function NuovoDocumento(tipologia As Integer, sottotipo As Integer, ui As TestUi) As Long
+    ''' <summary>Opens a new document of the given type, fills it (a DDT has transport data, no payments) and saves it; the messages shown are the given ones; returns its id.</summary>
+    Friend Shared Function NuovoDocumento(tipologia As Integer, sottotipo As Integer, ui As TestUi, ParamArray messaggi() As String) As Long
         Dim f As New Fattura With {.idOrdine = 0, .tipologia = tipologia, .IdSottoTipoFattura = sottotipo}
         f.Show()
         Application.DoEvents()
@@ -50,7 +50,7 @@ Public Class SalesDocumentsTests
         Assert.Equal("96,50", C(Of TextBox)(f, "txtTotaleFattura").Text)
         C(Of Button)(f, "cmdSave").PerformClick()
         Application.DoEvents()
-        Assert.Empty(ui.Messaggi)
+        Assert.Equal(messaggi, ui.Messaggi)
         Return CLng(TestDb.Esegui(CurrentSession.DbConnection, "SELECT MAX(idOrdine) FROM Ordine WHERE tipologia = @t", tipologia))
     End Function
 
@@ -196,6 +196,35 @@ Public Class SalesDocumentsTests
             Dim id = NuovoDocumento(1, 1, ui)
             ClsOrdini.DeleteDocAttivo(CInt(id), 1, 1)
             Assert.Equal("0,0,0,0", TestDb.Esegui(CurrentSession.DbConnection, "SELECT CONCAT_WS(',', (SELECT COUNT(*) FROM Ordine), (SELECT COUNT(*) FROM ProdottoOrdine), (SELECT COUNT(*) FROM Pagamento), (SELECT COUNT(*) FROM MovimentoMagazzino))"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Email_DopoSalva_PdfAzioneEAllegato()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New LiberationFontResolver()
+            Dim allegati = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome) & "/"
+            TestDb.Esegui(CurrentSession.DbConnection, "UPDATE Bas_AccountEmail SET Server = '127.0.0.1', Email = @e, Oggetto = 'Invio [tipologiadocumento] [numerodocumento]', Testo = 'Gentile [cognome], in allegato [documento].', FlgAbilitaInvio = 1 WHERE IdAccount = 1;" &
+                "INSERT INTO Impostazioni(chiave, valore) VALUES ('AllegatiFilePath', @p)", "fatture@rossi.example", allegati)
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim mail = Application.OpenForms.OfType(Of FrmMailLayout).FirstOrDefault()
+                                   If mail Is Nothing Then Return
+                                   t.Stop()
+                                   C(Of Button)(mail, "btnInviaMail").PerformClick()
+                                   If Not mail.IsDisposed Then mail.Close()
+                               End Sub
+            t.Start()
+            Dim id = NuovoDocumento(1, 1, ui, "E-mail inviata correttamente.")
+            t.Dispose()
+            Dim cn = CurrentSession.DbConnection
+            Assert.Equal("bianchi@cliente.example", TestDb.Esegui(cn, "SELECT EmailCliente FROM Ordine WHERE idOrdine = @i AND DatSendMail IS NOT NULL", id))
+            Dim azione = TestDb.Esegui(cn, "SELECT CONCAT_WS('|', A.IdAzione, A.IdTipoAzione, A.Email, A.OggettoAzione, A.TestoAzione, L.Percorso) FROM Dat_Azioni A JOIN Dat_AllegatiAzione L ON L.IdAzione = A.IdAzione").ToString().Split("|"c)
+            Assert.Equal({"2", "bianchi@cliente.example", "Invio Fattura 1 del " & Date.Today.ToString("dd-MM-yyyy"), "Gentile Bianchi Costruzioni spa, in allegato la fattura."}, azione.Skip(1).Take(4))
+            Assert.Contains("Martello", TestoPdf(allegati & azione(5).Replace("\", "/")))
+            IO.Directory.Delete(allegati, True)
         End Using
     End Sub
 
