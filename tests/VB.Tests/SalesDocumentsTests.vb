@@ -117,7 +117,7 @@ Public Class SalesDocumentsTests
         Application.DoEvents()
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               Dim nuovo = Application.OpenForms.OfType(Of Fattura).FirstOrDefault(Function(x) x IsNot f AndAlso x.Visible)
+                               Dim nuovo = Application.OpenForms.OfType(Of Fattura).FirstOrDefault(Function(x) x.Visible AndAlso x.idSelOrdine = tipologia & "|" & id)
                                If nuovo Is Nothing Then Return
                                t.Stop()
                                Dim docs = C(Of ComboBox)(nuovo, "CboDocCliente")
