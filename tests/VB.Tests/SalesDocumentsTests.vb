@@ -229,6 +229,26 @@ Public Class SalesDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub GruppoFatturazione_CaricatoNelDocumento()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            TestDb.Esegui(CurrentSession.DbConnection, "INSERT INTO Bas_GruppiFatturazione(DesGruppoFat) VALUES ('Kit cantiere');" &
+                "INSERT INTO Bas_GruppiFatturazioneProdotti(IdGruppoFat, idProdotto, qta, prezzo, iva, sconto) VALUES (1, 1, 2, 25, 22, 10), (1, 3, 4, 8.5, 10, NULL)")
+            Dim f As New Fattura With {.idOrdine = 0, .tipologia = 1, .IdSottoTipoFattura = 1}
+            f.Show()
+            Application.DoEvents()
+            C(Of ComboBox)(f, "cboCliente").SelectedValue = 1
+            Utility.SetDropDownValuePair(C(Of ComboBox)(f, "CboGruppi"), 1)
+            Assert.Equal(2, C(Of DataGridView)(f, "dgrProdotti").Rows.Count)
+            Assert.Equal("79,00", C(Of TextBox)(f, "txtTotaleImponibile").Text)
+            Assert.Equal("13,30", C(Of TextBox)(f, "txtTotaleIva").Text)
+            Assert.Equal({"Sicuro di voler aggiungere il gruppo selezionato?"}, ui.Messaggi)
+            f.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Riga_SenzaIva_ERifiutata()
         Using db As New TestDb, ui As New TestUi()
             ClsCurrent.Initialize(1)
