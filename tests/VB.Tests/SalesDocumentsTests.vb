@@ -235,6 +235,7 @@ Public Class SalesDocumentsTests
             Anagrafiche()
             TestDb.Esegui(CurrentSession.DbConnection, "INSERT INTO Bas_GruppiFatturazione(DesGruppoFat) VALUES ('Kit cantiere');" &
                 "INSERT INTO Bas_GruppiFatturazioneProdotti(IdGruppoFat, idProdotto, qta, prezzo, iva, sconto) VALUES (1, 1, 2, 25, 22, 10), (1, 3, 4, 8.5, 10, NULL)")
+            RepoGruppiFatturazione.ResetGruppiFatturazione() ' as FrmGruppiFatturazione does after saving a group
             Dim f As New Fattura With {.idOrdine = 0, .tipologia = 1, .IdSottoTipoFattura = 1}
             f.Show()
             Application.DoEvents()
