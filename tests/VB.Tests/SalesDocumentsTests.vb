@@ -264,26 +264,57 @@ Public Class SalesDocumentsTests
         End Using
     End Sub
 
+    ''' <summary>Prints the invoice as FrmStampa does with the layout it proposes; returns the PDF's text.</summary>
+    Friend Shared Function Stampa(db As TestDb, id As Long) As String
+        ' As the program's start does (My/ApplicationEvents.vb).
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New LiberationFontResolver()
+        Dim frm As New FrmStampa With {.valuta = "€", .idOrdine = CInt(id), .tipologia = 1, .IdSottoTipoFattura = 1, .nomeFile = "Fattura 1.pdf"}
+        frm.Show()
+        Dim layout = CType(C(Of ComboBox)(frm, "cbo_LayoutStampa").SelectedItem, PrivateModels.KeyValuePair)
+        Dim pdf = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome & ".pdf")
+        Dim stampaDoc As New StampaDocumentiDaLayout With {.valuta = frm.valuta}
+        stampaDoc.StampaDocumento(frm.idOrdine, frm.tipologia, pdf, Nothing, Nothing, Nothing, CInt(layout.Key), False)
+        frm.Dispose()
+        Return TestoPdf(pdf)
+    End Function
+
     <Fact>
     Public Sub Stampa_LayoutPredefinito_PdfConClienteRigheTotali()
         Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
             ClsCurrent.Initialize(1)
             Anagrafiche()
-            Dim id = NuovoDocumento(1, 1, ui)
-            ' As the program's start does (My/ApplicationEvents.vb).
-            If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New LiberationFontResolver()
-            Dim frm As New FrmStampa With {.valuta = "€", .idOrdine = CInt(id), .tipologia = 1, .IdSottoTipoFattura = 1, .nomeFile = "Fattura 1.pdf"}
-            frm.Show()
-            Dim layout = CType(C(Of ComboBox)(frm, "cbo_LayoutStampa").SelectedItem, PrivateModels.KeyValuePair)
-            Dim pdf = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome & ".pdf")
-            Dim stampa As New StampaDocumentiDaLayout With {.valuta = frm.valuta}
-            stampa.StampaDocumento(frm.idOrdine, frm.tipologia, pdf, Nothing, Nothing, Nothing, CInt(layout.Key), False)
-            frm.Dispose()
+            Dim testo = Stampa(db, NuovoDocumento(1, 1, ui))
             Assert.Empty(ui.Messaggi)
-            Dim testo = TestoPdf(pdf)
             For Each atteso In {"Bianchi Costruzioni spa", "Martello", "Libro tecnico", "€ 45,00", "€ 9,90", "€ 1,60", "€ 85,00", "€ 11,50", "€ 96,50"}
                 Assert.Contains(atteso, testo)
             Next
+        End Using
+    End Sub
+
+    ''' <summary>A choice in a combo as the user makes it (SelectionChangeCommitted).</summary>
+    Friend Shared Sub Scegli(cbo As ComboBox, valore As Integer)
+        Utility.SetDropDownValuePair(cbo, valore)
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cbo, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub GestioneLayout_EtichettaCambiata_NelPdf()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim id = NuovoDocumento(1, 1, ui)
+            Dim f As New FrmGestioneLayout
+            f.Show()
+            Application.DoEvents()
+            Scegli(C(Of ComboBox)(f, "cboTipoDocumento"), 1) ' Fattura
+            Scegli(C(Of ComboBox)(f, "cboLayout"), 1) ' Fattura standard, the one FrmStampa proposes for an immediate invoice
+            Dim griglia = C(Of DataGridView)(f, "dgrElementi")
+            Dim riga = griglia.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "Documento")
+            riga.Cells(1).Value = "Tipo di documento"
+            C(Of Button)(f, "btnSalva").PerformClick()
+            f.Dispose()
+            Assert.Empty(ui.Messaggi)
+            Assert.Contains("Tipo di documento", Stampa(db, id))
         End Using
     End Sub
 
