@@ -152,6 +152,17 @@ Public Class SalesDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub Ordine_EmettiRicevutaFiscale()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim ricevuta = Emetti(NuovoDocumento(7, 0, ui), 7, "Ricevuta Fiscale")
+            Assert.Empty(ui.Messaggi)
+            Assert.Equal("10,1,96.50", TestDb.Esegui(CurrentSession.DbConnection, "SELECT CONCAT_WS(',', tipologia, numero, totale) FROM Ordine WHERE idOrdine = @r", ricevuta))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NotaDiCredito_DaFatturaSalvata_RiferisceLaFattura()
         Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
             ClsCurrent.Initialize(1)
