@@ -38,6 +38,7 @@ namespace GS.Tests
         public static void DropDatabase(string connection)
         {
             string name = new MySqlConnectionStringBuilder(connection).Database;
+            MySqlConnection.ClearAllPools();
             using (var cn = new MySqlConnection(Master))
             {
                 cn.Open();

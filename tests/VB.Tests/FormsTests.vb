@@ -98,15 +98,13 @@ Public Class FormsTests
     <Fact>
     Public Sub ComuniAddsATownWithItsProvinceAndRegion()
         Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
-            Sql("INSERT INTO Regione (Nome) VALUES ('Lombardia')")
-            Sql("INSERT INTO Provincia (Nome, Sigla, IDRegione) VALUES ('Milano', 'MI', (SELECT MAX(IDRegione) FROM Regione))")
             Using f As New FrmComuni
                 f.Show()
                 Ctl(Of TextBox)(f, "txtNome").Text = "Abbiategrasso"
                 Ctl(Of TextBox)(f, "txtCap").Text = "20081"
                 Ctl(Of TextBox)(f, "txtCodCatastale").Text = "a010"
-                ' The first item is the blank one.
-                Ctl(Of ComboBox)(f, "cboProvincia").SelectedIndex = 1
+                Dim cbo = Ctl(Of ComboBox)(f, "cboProvincia")
+                cbo.SelectedIndex = Enumerable.Range(0, cbo.Items.Count).First(Function(i) cbo.GetItemText(cbo.Items(i)).Contains("(MI)"))
                 Clic(f, "cmdSaveIndirizzi")
                 Assert.Equal(1L, Sql("SELECT COUNT(*) FROM Comune C JOIN Provincia P ON P.IDProvincia = C.IDProvincia WHERE C.Nome = 'Abbiategrasso' AND C.CAP = '20081' AND C.CodCatastale = 'A010' AND P.Sigla = 'MI' AND C.idNazione = @n", Utility.IdNazioneItalia))
                 Dim g = Ctl(Of DataGridView)(f, "dgrLista")
@@ -181,9 +179,7 @@ Public Class FormsTests
                                 ({"RIRegimeFiscale", "RF01"}), ({"indirizzo", "Via Roma 1"}), ({"cap", "20100"}), ({"citta", "Milano"}), ({"provincia", "MI"})}
                     Sql("REPLACE INTO Impostazioni (chiave, valore) VALUES (@c, @v)", kv(0), kv(1))
                 Next
-                Sql("INSERT INTO Regione (Nome) VALUES ('Lombardia')")
-                Sql("INSERT INTO Provincia (Nome, Sigla, IDRegione) SELECT 'Milano', 'MI', MAX(IDRegione) FROM Regione")
-                Sql("INSERT INTO Comune (Nome, CAP, IDProvincia) SELECT 'Milano', '20121', MAX(IDProvincia) FROM Provincia")
+                Sql("INSERT INTO Comune (Nome, CAP, IDProvincia) SELECT 'Milano', '20121', IDProvincia FROM Provincia WHERE Sigla = 'MI'")
                 Sql("INSERT INTO Cliente (ragioneSociale, FECodIdentificativoDestinatario, IdNazione, attivo) VALUES ('Rossi Srl', 'ABC1234', 1, 1)")
                 Sql("INSERT INTO IndirizzoCliente (idCliente, indirizzo, idComune, IdTipoIndirizzo, PIva, attivo) SELECT MAX(idCliente), 'Via Po 2', (SELECT MAX(IDComune) FROM Comune), 1, '01234567890', 1 FROM Cliente")
                 Sql("INSERT INTO Ordine (tipologia, IdSTFattura, dataOrdine, numero, Protocollo, idCliente, idIndirizzoFatturazione, IdValuta, imponibile, imposta, totale) " &

@@ -11,7 +11,7 @@ Public Class SalesDocumentsTests
     ''' <summary>The company data the wizard writes, a town, a customer with a billing address and three products (22%, 4%, 10%).</summary>
     Private Shared Sub Anagrafiche()
         TestDb.Esegui(CurrentSession.DbConnection,
-            "INSERT INTO Impostazioni(chiave, valore) VALUES ('denominazione', 'Ferramenta Rossi srl'), ('sottotitolo', ''), ('indirizzo', 'Via Roma 10'), ('citta', 'Milano'), ('cap', '20100'), ('pIva', '01234567890');" &
+            "REPLACE INTO Impostazioni(chiave, valore) VALUES ('denominazione', 'Ferramenta Rossi srl'), ('sottotitolo', ''), ('indirizzo', 'Via Roma 10'), ('citta', 'Milano'), ('cap', '20100'), ('pIva', '01234567890');" &
             "INSERT INTO Comune(Nome, CAP, Attivo, idNazione) VALUES ('Milano', '20100', 1, 1);" &
             "INSERT INTO Cliente(tipologia, FECodIdentificativoDestinatario, nome, cognome, ragioneSociale, email, attivo, IdNazione, pIva, Cf) VALUES (1, '0000000', 'Mario', 'Bianchi', 'Bianchi Costruzioni spa', 'bianchi@cliente.example', 1, 1, '09876543210', '09876543210');" &
             "INSERT INTO IndirizzoCliente(idCliente, indirizzo, idComune, IdNazione, IdTipoIndirizzo, Company, attivo) VALUES (1, 'Via Verdi 5', 1, 1, 1, 'Bianchi Costruzioni spa', 1);" &

@@ -23,6 +23,10 @@ Public Class TestDb
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
         Dim cartella As String = AppDomain.CurrentDomain.BaseDirectory
         CurrentSession.DbMasterConnection = Master
+        ' The repositories keep their lists in static fields: a new database starts them afresh.
+        For Each m In GetType(RepoFornitori).Assembly.GetTypes().SelectMany(Function(t) t.GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static))
+            If m.Name.StartsWith("Reset") AndAlso m.GetParameters().Length = 0 Then m.Invoke(Nothing, Nothing)
+        Next
         CurrentSession.DbCoreConnection = Master & ";database=" & Core
         License.Script.ValidaDatabase(cartella, Core, Utility.VersioneDBCore, Utility.scriptCoreUtenti, CurrentSession.DbCoreConnection, Master)
         Esegui(CurrentSession.DbCoreConnection, "UPDATE Bas_DataBase SET NomeDataBase = @n, DbConnection = @c", Nome, Master & ";database=" & Nome)
@@ -46,6 +50,7 @@ Public Class TestDb
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        MySqlConnection.ClearAllPools()
         Esegui(Master, "DROP DATABASE IF EXISTS " & Nome & "; DROP DATABASE IF EXISTS " & Core)
     End Sub
 End Class

@@ -16,16 +16,6 @@ Namespace My
             End Get
         End Property
 
-        ''' <summary>The company database, from the connection string of the same name in App.config.</summary>
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
-         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
-         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
-         Global.System.Configuration.DefaultSettingValueAttribute("server=127.0.0.1;port=3306;user id=gs;password=gs;database=GestionaleSemplice;CharSet=utf8mb4;CheckParameters=false;SslMode=None")>
-        Public ReadOnly Property GestionaleSempliceConnection() As String
-            Get
-                Return CType(Me("GestionaleSempliceConnection"), String)
-            End Get
-        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),

@@ -1,7 +1,6 @@
 REPLACE INTO Impostazioni (chiave, valore) VALUES ('denominazione','Rossi Forniture Srl'),('pIva','01234567897'),('codFiscale','01234567897'),
  ('indirizzo','Via Roma 10'),('cap','20121'),('citta','Milano'),('provincia','MI'),('RIRegimeFiscale','RF01');
-INSERT INTO Provincia (IDProvincia, Nome, Sigla, IDNazione, Attivo) VALUES (1, 'Torino', 'TO', 1, 1);
-INSERT INTO Comune (IDComune, Nome, CAP, IDProvincia, Attivo, idNazione) VALUES (1, 'Torino', '10121', 1, 1, 1);
+INSERT INTO Comune (IDComune, Nome, CAP, IDProvincia, Attivo, idNazione) SELECT 1, 'Torino', '10121', IDProvincia, 1, 1 FROM Provincia WHERE Sigla = 'TO';
 INSERT INTO Cliente (idCliente, tipologia, ragioneSociale, FECodIdentificativoDestinatario, FEFlgViaPec, pIva, attivo) VALUES
  (1, 2, 'Bianchi Spa', 'ABC1234', 0, '09876543217', 1), (2, 2, 'Comune di Torino', 'UF1234', 0, '00514490010', 1), (3, 2, 'Verdi Srl', NULL, 0, '11122233344', 1);
 INSERT INTO IndirizzoCliente (idIndirizzoCliente, idCliente, indirizzo, idComune, IdNazione, IdTipoIndirizzo, attivo) VALUES
