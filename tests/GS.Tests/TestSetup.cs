@@ -21,7 +21,7 @@ namespace GS.Tests
             }
         }
 
-        public const string Master = "server=127.0.0.1;port=3306;user id=gs;password=gs;CharSet=utf8mb4;CheckParameters=false;SslMode=None";
+        public const string Master = "server=127.0.0.1;port=3306;user id=gs;password=gs;CharSet=utf8mb4;CheckParameters=false;SslMode=None;Pooling=false";
 
         /// <summary>
         /// Creates a database with a unique name from the script, by License.Script.ValidaDatabase as
@@ -38,7 +38,6 @@ namespace GS.Tests
         public static void DropDatabase(string connection)
         {
             string name = new MySqlConnectionStringBuilder(connection).Database;
-            MySqlConnection.ClearAllPools();
             using (var cn = new MySqlConnection(Master))
             {
                 cn.Open();

@@ -10,7 +10,7 @@ Imports MySql.Data.MySqlClient
 Public Class TestDb
     Implements IDisposable
 
-    Public Const Master As String = "server=127.0.0.1;port=3306;user id=gs;password=gs;CharSet=utf8mb4;CheckParameters=false;SslMode=None"
+    Public Const Master As String = "server=127.0.0.1;port=3306;user id=gs;password=gs;CharSet=utf8mb4;CheckParameters=false;SslMode=None;Pooling=false"
     Public ReadOnly Nome As String = "t_gs_" & Guid.NewGuid().ToString("N").Substring(0, 8)
     Public ReadOnly Core As String = "t_core_" & Nome.Substring(5)
 
@@ -50,7 +50,6 @@ Public Class TestDb
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        MySqlConnection.ClearAllPools()
         Esegui(Master, "DROP DATABASE IF EXISTS " & Nome & "; DROP DATABASE IF EXISTS " & Core)
     End Sub
 End Class
