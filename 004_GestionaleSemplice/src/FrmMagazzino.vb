@@ -453,8 +453,8 @@ Public Class FrmMagazzino
                     myMovimento.causale = txtCausaleMagazzino.Text
                     myMovimento.segno = segno
                     ' A zero id is stored as Nothing rather than 0.
-                    myMovimento.idCliente = IIf(idCli = 0, Nothing, idCli)
-                    myMovimento.idFornitore = IIf(idForn = 0, Nothing, idForn)
+                    myMovimento.idCliente = IIf(idCli = 0, Nothing, CInt(idCli))
+                    myMovimento.idFornitore = IIf(idForn = 0, Nothing, CInt(idForn))
                     ' idFatturaAcquisto and idDocVendita are never assigned here, so movements
                     ' saved from this screen are not tied to an invoice or sales document and stay
                     ' editable.
@@ -477,8 +477,8 @@ Public Class FrmMagazzino
 
                     mydbMovimento.prezzoVendita = prezzoV
                     mydbMovimento.prezzoAcquisto = prezzoA
-                    mydbMovimento.idCliente = IIf(idCli = 0, Nothing, idCli)
-                    mydbMovimento.idFornitore = IIf(idForn = 0, Nothing, idForn)
+                    mydbMovimento.idCliente = IIf(idCli = 0, Nothing, CInt(idCli))
+                    mydbMovimento.idFornitore = IIf(idForn = 0, Nothing, CInt(idForn))
                     mydbMovimento.idTipoMovimento = idTipoMov
                     mydbMovimento.causale = Utility.TryParse(txtCausaleMagazzino.Text, "")
                     mydb.SaveChanges()

@@ -115,6 +115,8 @@ Public Class AcquistiIvaTests
             For Each m In {({1, "30", "Inventario"}), ({1, "8", "Rottura"}), ({2, "5", "Omaggio"}), ({2, "", "Senza quantità"})}
                 Scegli(f, "CboProdotto", m(0))
                 C(Of RadioButton)(f, If(m(2) = "Rottura", "rdScarico", "rdCarico")).Checked = True
+                C(Of RadioButton)(f, "rdFornitore").Checked = m(2) = "Inventario"
+                If m(2) = "Inventario" Then Scegli(f, "cboProvenienzaFornitore", 1)
                 C(Of TextBox)(f, "txtQtaMagazzino").Text = m(1)
                 C(Of TextBox)(f, "txtCausaleMagazzino").Text = m(2)
                 C(Of Button)(f, "cmdSave").PerformClick()
@@ -123,6 +125,7 @@ Public Class AcquistiIvaTests
             Dim griglia = C(Of DataGridView)(f, "dgLista")
             Assert.Equal(3, griglia.Rows.Count)
             Assert.Equal("Rottura", CStr(Q("SELECT causale FROM MovimentoMagazzino WHERE segno = 0 AND qta = 8 AND idTipoMovimento = 2")))
+            Assert.Equal(1, CInt(Q("SELECT idFornitore FROM MovimentoMagazzino WHERE causale = 'Inventario'")))
             Dim libro = griglia.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "Libro").Index
             Chiama(f, "dgLista_CellClick", griglia, New DataGridViewCellEventArgs(2, libro))
             C(Of Button)(f, "cmdDelete").PerformClick()
