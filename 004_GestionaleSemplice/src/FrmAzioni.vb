@@ -853,7 +853,7 @@ Public Class FrmAzioni
             ofdCaricaAllegato.FileName = ""
             If ofdCaricaAllegato.ShowDialog = Windows.Forms.DialogResult.OK Then
                 strPathAllegato = TryParse(ofdCaricaAllegato.FileName, "").Trim
-                strNomeAllegato = strPathAllegato.Substring(strPathAllegato.LastIndexOf("\") + 1, strPathAllegato.Length - strPathAllegato.LastIndexOf("\") - 1)
+                strNomeAllegato = IO.Path.GetFileName(strPathAllegato)
 
                 Dim filedest As String = destinazione & strNomeAllegato
                 Dim perdbDest As String = "Azioni\" & idazione.ToString & "\" & strNomeAllegato

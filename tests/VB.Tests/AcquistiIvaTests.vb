@@ -175,7 +175,7 @@ Public Class AcquistiIvaTests
                     Stampe.Add(TestoPdf(CType(fo, FrmAnteprimaStampa).nomeFile))
                     fo.Close()
                 End If
-                Dim ok = fo.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK" OrElse b.Text = "Save")
+                Dim ok = fo.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK" OrElse b.Text = "Save" OrElse b.Text = "Open")
                 If fo.GetType().Namespace = "GestionaleSemplice" OrElse fo.GetType().Name = "MessageBoxForm" OrElse ok Is Nothing Then Continue For
                 If ok.Text = "OK" Then
                     fo.Controls.OfType(Of TextBox).First().Text = Risposte.Dequeue()
@@ -239,6 +239,23 @@ Public Class AcquistiIvaTests
             Assert.Contains("22,60", testo)
             Assert.Contains("64,66", testo)
             g.Dispose()
+        End Using
+    End Sub
+
+    ''' <summary>An attachment picked in FrmAzioni's file dialog is staged and listed under its file name.</summary>
+    <Fact>
+    Public Sub ActionAttachmentIsListedUnderItsFileName()
+        Using db As New TestDb, ui As New TestUi, d As New Dialoghi
+            ClsCurrent.Initialize(1)
+            d.Salva = IO.Path.Combine(IO.Path.GetTempPath(), db.Nome & "_nota.txt")
+            IO.File.WriteAllText(d.Salva, "nota")
+            Using f As New FrmAzioni
+                f.Show()
+                C(Of ComboBox)(f, "cboTipologia").SelectedIndex = 2 ' Email: shows the attachments tab
+                Chiama(f, "cmdInsAllegato_Click", Nothing, Nothing) ' the button sits on the tab not shown
+                Assert.Empty(ui.Messaggi)
+                Assert.Equal(db.Nome & "_nota.txt", CStr(C(Of DataGridView)(f, "dgrAllegati").Rows(0).Cells(3).Value))
+            End Using
         End Using
     End Sub
 
