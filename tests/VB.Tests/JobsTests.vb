@@ -11,18 +11,18 @@ Imports Xunit
 <Collection("Jobs")>
 Public Class JobsTests
 
-    ''' <summary>The SMTP sink on 127.0.0.1:port, writing the messages it gets into Cartella.</summary>
-    Private Class Sink
+    ''' <summary>The SMTP sink on host:port, writing the messages it gets into Cartella.</summary>
+    Friend Class Sink
         Implements IDisposable
         Public ReadOnly Cartella As String = Path.Combine(Path.GetTempPath(), "gsmail_" & Guid.NewGuid().ToString("N"))
         Private ReadOnly processo As Process
 
-        Public Sub New(porta As Integer)
+        Public Sub New(porta As Integer, Optional host As String = "127.0.0.1")
             Dim script = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "scripts", "smtpsink.py"))
-            processo = Process.Start(New ProcessStartInfo("python3", script & " 127.0.0.1 " & porta & " " & Cartella) With {.UseShellExecute = False})
+            processo = Process.Start(New ProcessStartInfo("python3", String.Join(" ", script, host, porta, Cartella)) With {.UseShellExecute = False})
             For i = 1 To 50
                 Try
-                    Using c As New Net.Sockets.TcpClient("127.0.0.1", porta)
+                    Using c As New Net.Sockets.TcpClient(host, porta)
                         Exit For
                     End Using
                 Catch ex As Net.Sockets.SocketException
@@ -32,7 +32,7 @@ Public Class JobsTests
         End Sub
 
         Public Function Messaggi() As String()
-            Return Directory.GetFiles(Cartella).Select(Function(f) File.ReadAllText(f)).ToArray()
+            Return Directory.GetFiles(Cartella).OrderBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToArray()
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose

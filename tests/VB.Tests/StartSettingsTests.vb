@@ -143,11 +143,7 @@ Public Class StartSettingsTests
     <Fact>
     Public Sub AccountsAreSavedAndTestMailsGoThroughTheSink()
         Dim host = "127.0.8." & New Random().Next(2, 250)
-        Dim posta = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-        Dim script = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "scripts", "smtpsink.py"))
-        Using sink = Process.Start(New ProcessStartInfo("python3", String.Join(" ", script, host, "25", posta)) With {.UseShellExecute = False})
-            Threading.Thread.Sleep(1000)
-            Try
+        Using sink As New JobsTests.Sink(25, host)
                 Using db As New TestDb, ui As New TestUi
                     ClsCurrent.Initialize(1)
                     IO.Directory.CreateDirectory(Mobyt.SMSCHTTPConnection.Folder)
@@ -180,8 +176,8 @@ Public Class StartSettingsTests
                     Assert.Equal({"Impossibile procedere:- valorizzare tutti i campi obbligatori (in giallo) nel Tab 'E-mail a Clienti'", "Email inviata con successo!", "Email inviata con successo!"}, ui.Messaggi)
                     Assert.Equal("ckbAbilitaMailAZ@rossi.it", TestDb.Esegui(CurrentSession.DbConnection, "SELECT Email FROM Bas_AccountEmail WHERE IdAccount = 2 AND FlgAbilitaInvio = 1"))
                     Assert.Equal("rossism", Valore("USERSMS"))
-                    Dim mail = IO.Directory.GetFiles(posta).OrderBy(Function(p) p).Select(Function(p) IO.File.ReadAllText(p)).ToList()
-                    Assert.Equal(2, mail.Count)
+                    Dim mail = sink.Messaggi()
+                    Assert.Equal(2, mail.Length)
                     Assert.Contains("Gentile <b>cliente</b>", mail(0))
                     Assert.Contains("To: ckbAbilitaMailAZ@rossi.it", mail(1))
                     Using f As New FrmAccount
@@ -190,9 +186,6 @@ Public Class StartSettingsTests
                     End Using
                     Assert.Equal(3, ui.Messaggi.Count)
                 End Using
-            Finally
-                sink.Kill()
-            End Try
         End Using
     End Sub
 
