@@ -51,6 +51,6 @@ CNF
   ping_db
 fi
 # MySql.Data 6.9 reads SHOW WARNINGS after a statement that leaves a note, and can't read its
-# utf8mb3 columns: notes are off for every session. Each test database has a pool of its own.
+# utf8mb3 columns: notes are off for every session.
 mariadb-admin --protocol=tcp -h127.0.0.1 -P$PORT -ugs -pgs ping >/dev/null
-mariadb --protocol=tcp -h127.0.0.1 -P$PORT -ugs -pgs -e "SET GLOBAL sql_notes=0; SET GLOBAL max_connections=1000"
+mariadb --protocol=tcp -h127.0.0.1 -P$PORT -ugs -pgs -e "SET GLOBAL sql_notes=0"
