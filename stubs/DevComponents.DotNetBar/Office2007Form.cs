@@ -1,5 +1,6 @@
 // Stand-in for DevComponents.DotNetBar.Office2007Form: a plain Form that shows TitleText as its caption
-// and fires the keyboard Shortcuts of the ButtonX controls it holds.
+// and fires the keyboard Shortcuts of the ButtonX controls it holds. Under Mono it also ends its dialog when
+// it is disposed while shown modal, and validates only enabled controls when it closes.
 using System.Windows.Forms;
 
 namespace DevComponents.DotNetBar
@@ -17,6 +18,21 @@ namespace DevComponents.DotNetBar
                 _titleText = value ?? "";
                 if (_titleText != "") Text = _titleText;
             }
+        }
+
+        /// <summary>The program's forms dispose themselves from their own buttons; under Mono a dialog
+        /// disposed so leaves the window that opened it disabled, unless the dialog is ended first.</summary>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && Modal && DialogResult == DialogResult.None) DialogResult = DialogResult.Cancel;
+            base.Dispose(disposing);
+        }
+
+        /// <summary>Closing validates the controls a user can reach; Mono's Close validates every child, so
+        /// the customer combo locked on a saved document would ask to add a new customer.</summary>
+        public override bool ValidateChildren()
+        {
+            return ValidateChildren(ValidationConstraints.Enabled);
         }
 
         protected override bool ProcessCmdKey(ref Message msg, Keys keyData)

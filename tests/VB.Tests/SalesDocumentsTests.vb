@@ -93,6 +93,30 @@ Public Class SalesDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub Salva_DocumentoApertoDalMenu_RiabilitaLaFinestraPrincipale()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            Dim principale As New Form
+            principale.Show()
+            Dim f As New Fattura With {.idOrdine = 0, .tipologia = 3}
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   t.Stop()
+                                   C(Of ComboBox)(f, "cboCliente").SelectedValue = 1
+                                   Riga(f, 1, 1, "1,00", "0,00")
+                                   C(Of Button)(f, "cmdSave").PerformClick()
+                               End Sub
+            t.Start()
+            f.ShowDialog()
+            t.Dispose()
+            Assert.True(f.IsDisposed)
+            Assert.True(principale.Enabled)
+            principale.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Preventivo_EmettiFattura_DiventaFatturaNumerata()
         Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
             ClsCurrent.Initialize(1)
