@@ -1,6 +1,7 @@
 // Stand-in for DevComponents.DotNetBar.Office2007Form: a plain Form that shows TitleText as its caption
 // and fires the keyboard Shortcuts of the ButtonX controls it holds. Under Mono it also ends its dialog when
-// it is disposed while shown modal, and validates only enabled controls when it closes.
+// it is disposed while shown modal, validates only enabled controls when it closes, and does not size
+// itself to its content while it is a maximized MDI child.
 using System.Windows.Forms;
 
 namespace DevComponents.DotNetBar
@@ -33,6 +34,15 @@ namespace DevComponents.DotNetBar
         public override bool ValidateChildren()
         {
             return ValidateChildren(ValidationConstraints.Enabled);
+        }
+
+        /// <summary>A maximized MDI child takes the size of the MDI client. Under Mono a child that also sizes
+        /// itself to content wider than the client (AutoSize) and the client resize each other without end,
+        /// so an Application.DoEvents never returns (Main's list menus never load their lists).</summary>
+        protected override void OnLayout(LayoutEventArgs levent)
+        {
+            if (IsMdiChild && WindowState == FormWindowState.Maximized) AutoSize = false;
+            base.OnLayout(levent);
         }
 
         protected override bool ProcessCmdKey(ref Message msg, Keys keyData)

@@ -371,6 +371,33 @@ Public Class AcquistiIvaTests
         End Using
     End Sub
 
+    ''' <summary>The purchase documents list opened as Main's menu opens it: a maximized MDI child wider
+    ''' than the MDI client, Show, Application.DoEvents, then LoadGriglia.</summary>
+    <Fact>
+    Public Sub PurchaseListOpenedFromTheMenuListsTheDocuments()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes), main As New Form With {.IsMdiContainer = True, .ClientSize = New Drawing.Size(800, 600)}
+            DatiBase()
+            DocumentiPeriodo()
+            main.Show()
+            Dim f As New FrmEleDocPassivi With {.MdiParent = main, .WindowState = FormWindowState.Maximized}
+            Dim bloccato = False
+            Using t As New Timer With {.Interval = 3000}
+                ' Ends the form if DoEvents has not returned by then.
+                AddHandler t.Tick, Sub()
+                                       bloccato = True
+                                       t.Stop()
+                                       f.Dispose()
+                                   End Sub
+                t.Start()
+                f.Show()
+                Application.DoEvents()
+            End Using
+            Assert.False(bloccato)
+            f.LoadGriglia()
+            Assert.Equal(3, C(Of ZalmeLia.ZalmeLia)(f, "GsGrid").DGGridView.Rows.Count)
+        End Using
+    End Sub
+
     ''' <summary>A return to the supplier issued from a saved invoice and printed through FrmStampa.</summary>
     <Fact>
     Public Sub SupplierReturnIsIssuedFromAnInvoiceAndPrinted()
