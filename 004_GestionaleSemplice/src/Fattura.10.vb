@@ -86,8 +86,8 @@ Partial Public Class Fattura
             'Elimina
             If e.ColumnIndex = 4 Then
 
-                'se non è cancellabile
-                If DirectCast(dgrProdotti.Rows(e.RowIndex).Cells(4).Value, Bitmap).Flags = 2 Then
+                'se non è cancellabile (a cell with no bitmap is deletable)
+                If dgrProdotti.Rows(e.RowIndex).Cells(4).Value IsNot Nothing AndAlso DirectCast(dgrProdotti.Rows(e.RowIndex).Cells(4).Value, Bitmap).Flags = 2 Then
                     Exit Sub
                 Else
 
@@ -153,8 +153,9 @@ Partial Public Class Fattura
             If e.ColumnIndex = IndexColCheckRitenuta Then
 
                 ' The withholding on/off state lives in the Tag of the bitmap in the cell
-                ' ("1"/"0"). The Tag has to be set again on the new image after each swap.
-                If DirectCast(dgrProdotti.Rows(e.RowIndex).Cells(IndexColCheckRitenuta).Value, Bitmap).Tag = "1" Then
+                ' ("1"/"0"; no bitmap yet counts as "0"). The Tag has to be set again on the new
+                ' image after each swap.
+                If dgrProdotti.Rows(e.RowIndex).Cells(IndexColCheckRitenuta).Value IsNot Nothing AndAlso DirectCast(dgrProdotti.Rows(e.RowIndex).Cells(IndexColCheckRitenuta).Value, Bitmap).Tag = "1" Then
                     dgrProdotti.Rows(e.RowIndex).Cells(IndexColCheckRitenuta).Value = My.Resources.uncheck
                     DirectCast(dgrProdotti.Rows(e.RowIndex).Cells(IndexColCheckRitenuta).Value, Bitmap).Tag = "0"
                 Else

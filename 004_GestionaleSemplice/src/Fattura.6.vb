@@ -85,7 +85,7 @@ Partial Public Class Fattura
                 ModelContributiDes = Utility.TryParse(txtContributiDes.Text, "")
                 ModelContributiImporto = Utility.tryparseDecimal(txtContributiImporto.Text, 0)
                 ModelContributiTotale = Utility.tryparseDecimal(Txt_ContributiTotale.Text, 0)
-                ModelIdIvaContributi = Utility.TryParse(CboIvaContributi.SelectedValue, 0)
+                ModelIdIvaContributi = Utility.TryParse(CboIvaContributi.SelectedValue, -1)
             Else
                 ModelContributiVal = 0
                 ' With contributions off the description is NULL and every amount is 0, so
@@ -93,8 +93,8 @@ Partial Public Class Fattura
                 ModelContributiDes = Nothing
                 ModelContributiImporto = 0
                 ModelContributiTotale = 0
-                ' -1 makes IdIvaContributi NULL when contributions are off. With them on, an
-                ' unreadable selection is stored as 0.
+                ' -1 makes IdIvaContributi NULL when contributions are off, as it does when
+                ' they are on with no VAT rate selected.
                 ModelIdIvaContributi = -1
             End If
             ' These four never change in this method, so the discount and shipping columns are
@@ -352,10 +352,10 @@ Partial Public Class Fattura
                                 'determino il flgRitenuta
                                 Dim FlgRichiestaRitenuta As Byte = 0
                                 If chkRitenuta.Checked Then
-                                    ' With withholding enabled, the cell must hold a Bitmap whose
-                                    ' Tag marks the row. Tag "1" means the row is subject to
-                                    ' withholding.
-                                    If CType(riga.Cells(IndexColCheckRitenuta).Value, Bitmap).Tag = "1" Then
+                                    ' With withholding enabled, Tag "1" on the Bitmap in the cell
+                                    ' means the row is subject to withholding; a row added in this
+                                    ' session has no Bitmap yet and is not.
+                                    If riga.Cells(IndexColCheckRitenuta).Value IsNot Nothing AndAlso CType(riga.Cells(IndexColCheckRitenuta).Value, Bitmap).Tag = "1" Then
                                         FlgRichiestaRitenuta = 1
                                     End If
                                 End If
@@ -676,9 +676,9 @@ Partial Public Class Fattura
                                 'determino il flgRitenuta
                                 Dim FlgRichiestaRitenuta As Byte = 0
                                 If chkRitenuta.Checked Then
-                                    ' Same rule as in the existing-document branch: the cell must
-                                    ' hold a Bitmap, and Tag "1" marks the row.
-                                    If CType(riga.Cells(IndexColCheckRitenuta).Value, Bitmap).Tag = "1" Then
+                                    ' Same rule as in the existing-document branch: Tag "1" marks
+                                    ' the row.
+                                    If riga.Cells(IndexColCheckRitenuta).Value IsNot Nothing AndAlso CType(riga.Cells(IndexColCheckRitenuta).Value, Bitmap).Tag = "1" Then
                                         FlgRichiestaRitenuta = 1
                                     End If
                                 End If

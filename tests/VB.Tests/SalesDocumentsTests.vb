@@ -299,6 +299,55 @@ Public Class SalesDocumentsTests
         End Using
     End Sub
 
+    ''' <summary>Lines added in the form have no bitmap in their delete and withholding cells: one is
+    ''' deleted, the other marked for withholding; the document with contributions but no VAT on them
+    ''' saves, and saves again once reopened.</summary>
+    <Fact>
+    Public Sub RigheNuove_EliminaERitenuta_ContributiSenzaIvaRisalvati()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            TestDb.Esegui(CurrentSession.DbConnection, "INSERT INTO Impostazioni(chiave, valore) VALUES ('FLGRITACCONTO', 'True'), ('ContributiAbilita', 'True'), ('ContributiDes', 'Cassa'), ('ContributiVal', '4,00')")
+            Dim f As New Fattura With {.idOrdine = 0, .tipologia = 1, .IdSottoTipoFattura = 1}
+            f.Show()
+            Application.DoEvents()
+            C(Of ComboBox)(f, "cboCliente").SelectedValue = 1
+            Riga(f, 1, 1, "2,00", "10,00")
+            Riga(f, 2, 4, "1,00", "0,00")
+            Dim clic = Sub(colonna As Integer, riga As Integer) GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(Of DataGridView)(f, "dgrProdotti"), {New DataGridViewCellEventArgs(colonna, riga)})
+            clic(4, 1)
+            C(Of CheckBox)(f, "chkRitenuta").Checked = True
+            Utility.SetDropDownValuePair(C(Of ComboBox)(f, "Cbo_Ritenuta"), 1)
+            clic(13, 0)
+            C(Of Button)(f, "cmdSave").PerformClick()
+            Dim riaperta As New Fattura With {.idOrdine = CInt(TestDb.Esegui(CurrentSession.DbConnection, "SELECT MAX(idOrdine) FROM Ordine")), .tipologia = 1, .IdSottoTipoFattura = 1}
+            riaperta.Show()
+            Application.DoEvents()
+            C(Of Button)(riaperta, "cmdSave").PerformClick()
+            Assert.Equal({"Sicuro di voler procedere con la cancellazione?"}, ui.Messaggi)
+            Assert.Equal("1,45.0000,9.00,1.80 / 1", TestDb.Esegui(CurrentSession.DbConnection, "SELECT CONCAT_WS(',', FlgRitAcconto, ImponibileRitenuta, TotaleRitenuta, ContributiImporto) FROM Ordine").ToString() & " / " & TestDb.Esegui(CurrentSession.DbConnection, "SELECT GROUP_CONCAT(FlgRitAcconto) FROM ProdottoOrdine").ToString())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ElencoOrdini_NumeroNonNumerico_NessunErrore()
+        Using db As New TestDb, ui As New TestUi()
+            ClsCurrent.Initialize(1)
+            Anagrafiche()
+            TestDb.Esegui(CurrentSession.DbConnection, "INSERT INTO Ordine(tipologia, numero, Protocollo, dataOrdine, idCliente, IdStatoOrdine, IdValuta, totale) VALUES (7, 1, '1', NOW(), 1, 2, 1, 10)")
+            Dim f As New FrmEleOrdini
+            f.Show()
+            Application.DoEvents()
+            For Each numero In {"x", "1"}
+                C(Of TextBox)(f, "txt_numeroDoc").Text = numero
+                C(Of Button)(f, "btn_cerca").PerformClick()
+            Next
+            Assert.Empty(ui.Messaggi)
+            Assert.Equal(1, C(Of ZalmeLia.ZalmeLia)(f, "GsGrid").DGGridView.Rows.Count)
+            f.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>Prints the invoice as FrmStampa does with the layout it proposes; returns the PDF's text.</summary>
     Friend Shared Function Stampa(db As TestDb, id As Long) As String
         ' As the program's start does (My/ApplicationEvents.vb).

@@ -1354,7 +1354,7 @@ BEGIN
                IF(DataDal IS NULL, '', CONCAT(' AND DATE(o.dataOrdine) >= ''', DATE(DataDal), '''')),
                IF(DataAl IS NULL, '', CONCAT(' AND DATE(o.dataOrdine) <= ''', DATE(DataAl), '''')),
                IF(TRIM(IFNULL(NumDoc, '')) = '', '',
-                  CONCAT(' AND (o.numero = ''', REPLACE(TRIM(NumDoc), '''', ''''''), ''' OR o.Protocollo = ''', REPLACE(TRIM(NumDoc), '''', ''''''), ''')')),
+                  CONCAT(' AND (CAST(o.numero AS CHAR) = ''', REPLACE(TRIM(NumDoc), '''', ''''''), ''' OR o.Protocollo = ''', REPLACE(TRIM(NumDoc), '''', ''''''), ''')')),
                IF(TRIM(IFNULL(SelStatoOrdine, '')) = '', '',
                   CONCAT(' AND FIND_IN_SET(o.IdStatoOrdine, ''', REPLACE(REPLACE(SelStatoOrdine, ' ', ''), '''', ''), ''')')),
                IF(TRIM(IFNULL(SelProdotto, '')) = '', '',
