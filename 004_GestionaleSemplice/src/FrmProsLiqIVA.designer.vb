@@ -169,7 +169,7 @@ Partial Class FrmProsLiqIVA
         Me.lblimpdaversare.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblimpdaversare.Location = New System.Drawing.Point(128, 42)
         Me.lblimpdaversare.Name = "lblimpdaversare"
-        Me.lblimpdaversare.Size = New System.Drawing.Size(70, 12)
+        Me.lblimpdaversare.Size = New System.Drawing.Size(70, 14)
         Me.lblimpdaversare.TabIndex = 144
         Me.lblimpdaversare.Text = "-"
         Me.lblimpdaversare.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -179,7 +179,7 @@ Partial Class FrmProsLiqIVA
         Me.lblMaggio.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblMaggio.Location = New System.Drawing.Point(128, 28)
         Me.lblMaggio.Name = "lblMaggio"
-        Me.lblMaggio.Size = New System.Drawing.Size(70, 12)
+        Me.lblMaggio.Size = New System.Drawing.Size(70, 14)
         Me.lblMaggio.TabIndex = 143
         Me.lblMaggio.Text = "-"
         Me.lblMaggio.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -189,7 +189,7 @@ Partial Class FrmProsLiqIVA
         Me.lblTotIVA.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblTotIVA.Location = New System.Drawing.Point(128, 14)
         Me.lblTotIVA.Name = "lblTotIVA"
-        Me.lblTotIVA.Size = New System.Drawing.Size(70, 12)
+        Me.lblTotIVA.Size = New System.Drawing.Size(70, 14)
         Me.lblTotIVA.TabIndex = 142
         Me.lblTotIVA.Text = "-"
         Me.lblTotIVA.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -251,7 +251,7 @@ Partial Class FrmProsLiqIVA
         Me.lblSaldoPrec.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSaldoPrec.Location = New System.Drawing.Point(226, 95)
         Me.lblSaldoPrec.Name = "lblSaldoPrec"
-        Me.lblSaldoPrec.Size = New System.Drawing.Size(70, 12)
+        Me.lblSaldoPrec.Size = New System.Drawing.Size(70, 14)
         Me.lblSaldoPrec.TabIndex = 144
         Me.lblSaldoPrec.Text = "-"
         Me.lblSaldoPrec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -261,7 +261,7 @@ Partial Class FrmProsLiqIVA
         Me.lblAcconto.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblAcconto.Location = New System.Drawing.Point(226, 81)
         Me.lblAcconto.Name = "lblAcconto"
-        Me.lblAcconto.Size = New System.Drawing.Size(70, 12)
+        Me.lblAcconto.Size = New System.Drawing.Size(70, 14)
         Me.lblAcconto.TabIndex = 143
         Me.lblAcconto.Text = "-"
         Me.lblAcconto.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -271,7 +271,7 @@ Partial Class FrmProsLiqIVA
         Me.lblproRata.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblproRata.Location = New System.Drawing.Point(226, 65)
         Me.lblproRata.Name = "lblproRata"
-        Me.lblproRata.Size = New System.Drawing.Size(70, 12)
+        Me.lblproRata.Size = New System.Drawing.Size(70, 14)
         Me.lblproRata.TabIndex = 142
         Me.lblproRata.Text = "-"
         Me.lblproRata.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -354,7 +354,7 @@ Partial Class FrmProsLiqIVA
         Me.lblTotIVAcredito.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblTotIVAcredito.Location = New System.Drawing.Point(226, 49)
         Me.lblTotIVAcredito.Name = "lblTotIVAcredito"
-        Me.lblTotIVAcredito.Size = New System.Drawing.Size(70, 12)
+        Me.lblTotIVAcredito.Size = New System.Drawing.Size(70, 14)
         Me.lblTotIVAcredito.TabIndex = 138
         Me.lblTotIVAcredito.Text = "-"
         Me.lblTotIVAcredito.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -374,7 +374,7 @@ Partial Class FrmProsLiqIVA
         Me.lblTotIVAdebito.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblTotIVAdebito.Location = New System.Drawing.Point(128, 32)
         Me.lblTotIVAdebito.Name = "lblTotIVAdebito"
-        Me.lblTotIVAdebito.Size = New System.Drawing.Size(70, 12)
+        Me.lblTotIVAdebito.Size = New System.Drawing.Size(70, 14)
         Me.lblTotIVAdebito.TabIndex = 136
         Me.lblTotIVAdebito.Text = "-"
         Me.lblTotIVAdebito.TextAlign = System.Drawing.ContentAlignment.MiddleRight
