@@ -17,7 +17,7 @@ Public Class FormsTests
         GetType(Button).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ctl(Of Button)(f, nome), {EventArgs.Empty})
     End Sub
 
-    Private Shared Sub Cella(g As DataGridView, riga As Integer, colonna As Integer)
+    Friend Shared Sub Cella(g As DataGridView, riga As Integer, colonna As Integer)
         GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(colonna, riga)})
     End Sub
 

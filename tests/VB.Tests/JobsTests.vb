@@ -238,7 +238,7 @@ Public Class JobsTests
                 Dim id = griglia.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "Protocollo").Index
                 For Each idOrdine In {"1", "3"}
                     Dim riga = griglia.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(id).Value) = idOrdine).Index
-                    GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(griglia, {New DataGridViewCellEventArgs(colonna, riga)})
+                    FormsTests.Cella(griglia, riga, colonna)
                 Next
             End Using
             Assert.Equal("File creato: " & cartella & "FileFE/IT01234567897_00001.xml", ui.Messaggi(0).Replace("\", "/"))

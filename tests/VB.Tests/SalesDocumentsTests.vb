@@ -314,11 +314,10 @@ Public Class SalesDocumentsTests
             C(Of ComboBox)(f, "cboCliente").SelectedValue = 1
             Riga(f, 1, 1, "2,00", "10,00")
             Riga(f, 2, 4, "1,00", "0,00")
-            Dim clic = Sub(colonna As Integer, riga As Integer) GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(Of DataGridView)(f, "dgrProdotti"), {New DataGridViewCellEventArgs(colonna, riga)})
-            clic(4, 1)
+            FormsTests.Cella(C(Of DataGridView)(f, "dgrProdotti"), 1, 4)
             C(Of CheckBox)(f, "chkRitenuta").Checked = True
             Utility.SetDropDownValuePair(C(Of ComboBox)(f, "Cbo_Ritenuta"), 1)
-            clic(13, 0)
+            FormsTests.Cella(C(Of DataGridView)(f, "dgrProdotti"), 0, 13)
             C(Of Button)(f, "cmdSave").PerformClick()
             Dim riaperta As New Fattura With {.idOrdine = CInt(TestDb.Esegui(CurrentSession.DbConnection, "SELECT MAX(idOrdine) FROM Ordine")), .tipologia = 1, .IdSottoTipoFattura = 1}
             riaperta.Show()
