@@ -74,12 +74,37 @@ Public Class StartSettingsTests
         End Using
     End Sub
 
+    ''' <summary>A program folder of the test's own, holding the Settings\db.set that the build ships.</summary>
+    Private Shared Function CartellaProgramma() As String
+        Dim prova = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "Settings")).Parent.FullName
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Settings", "db.set"), IO.Path.Combine(prova, "Settings", "db.set"))
+        Return prova
+    End Function
+
+    ''' <summary>A workstation's start (slave) asks for the connection: the form shows the shipped one and keeps it once tested.</summary>
+    <Fact>
+    Public Sub ConnectionFormTestsAndKeepsTheShippedConnection()
+        Dim cartella = IO.Directory.GetCurrentDirectory()
+        IO.Directory.SetCurrentDirectory(CartellaProgramma())
+        Try
+            CurrentSession.DbMasterConnection = Nothing
+            Assert.Equal(0, New Service.DBCoreUtenti.SrvDataBaseMaster().LeggiDatiConnessioneMaster().IdDataBase)
+            Using ui As New TestUi, f As New FrmTestConnessioneDB
+                f.Show()
+                Assert.Contains("server=127.0.0.1", C(Of TextBox)(f, "txt_StringaConnessione").Text)
+                Clic(f, "btnAccendi")
+                Assert.Equal({"Connessione Effettua!"}, ui.Messaggi)
+            End Using
+            Assert.Equal(1, New Service.DBCoreUtenti.SrvDataBaseMaster().LeggiDatiConnessioneMaster().IdDataBase)
+        Finally
+            IO.Directory.SetCurrentDirectory(cartella)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub OptionsAreSavedUnderTheirTagsAndReadBack()
         Dim cartella = IO.Directory.GetCurrentDirectory()
-        Dim prova = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
-        IO.Directory.CreateDirectory(IO.Path.Combine(prova, "Settings"))
-        IO.File.WriteAllText(IO.Path.Combine(prova, "Settings", "db.set"), "{""IdDataBase"":1,""DbConnection"":""" & TestDb.Master & """}")
+        Dim prova = CartellaProgramma()
         IO.Directory.SetCurrentDirectory(prova)
         Try
             Using db As New TestDb, ui As New TestUi
