@@ -1,10 +1,12 @@
 #!/usr/bin/env python3
 """Local SMTP sink the mail accounts point at (FrmAccount, the e-mail jobs): it accepts every
-message and writes it to <folder>/<n>.eml; nothing leaves the machine.
+message and writes it to <folder>/<n>.eml, n counting the messages already there (one at a time,
+so messages delivered together each get a name of their own); nothing leaves the machine.
 Usage: python3 scripts/smtpsink.py [host] [port] [folder]   (default 127.0.0.1 25 ./mail)"""
-import os, socketserver, sys
+import os, socketserver, sys, threading
 
 HOST, PORT, FOLDER = (sys.argv[1:] + ["127.0.0.1", "25", "mail"][len(sys.argv) - 1:])[:3]
+WRITING = threading.Lock()
 
 
 class Sink(socketserver.StreamRequestHandler):
@@ -24,9 +26,10 @@ class Sink(socketserver.StreamRequestHandler):
                     if part == b".\r\n":
                         break
                     data += part
-                os.makedirs(FOLDER, exist_ok=True)
-                with open(os.path.join(FOLDER, "%d.eml" % len(os.listdir(FOLDER))), "wb") as f:
-                    f.write(data)
+                with WRITING:
+                    os.makedirs(FOLDER, exist_ok=True)
+                    with open(os.path.join(FOLDER, "%d.eml" % len(os.listdir(FOLDER))), "wb") as f:
+                        f.write(data)
                 self.say("250 queued")
             elif cmd == "QUIT":
                 return self.say("221 bye")

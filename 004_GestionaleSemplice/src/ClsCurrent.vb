@@ -58,12 +58,17 @@ Public Module ClsCurrent
         End Get
     End Property
 
-    ''' <summary>The folder of setting "AllegatiFilePath", or Allegati in the company folder.</summary>
+    ''' <summary>
+    ''' The folder of setting "AllegatiFilePath". With none, Allegati in the company folder is
+    ''' stored as the setting, which the e-mail job and the attachment lists read.
+    ''' </summary>
     Public ReadOnly Property CurrentAllegatiFilePath As String
         Get
             Dim impostata As String = Utility.TryParse(New Setting("AllegatiFilePath").getValore(), "")
             If impostata <> "" Then Return impostata
-            Return Cartella(CartellaAzienda, "Allegati")
+            impostata = Cartella(CartellaAzienda, "Allegati")
+            Call New Setting("AllegatiFilePath", impostata).save()
+            Return impostata
         End Get
     End Property
 

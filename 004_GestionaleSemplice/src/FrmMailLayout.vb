@@ -151,7 +151,7 @@ Public Class FrmMailLayout
             'Aggiungi email
 
             CurrentEmail = TryParse(rowimpo("Email"), "")
-            filepath = setting.getValore()
+            filepath = ClsCurrent.CurrentAllegatiFilePath
 
             SetImpostazioniEmail(rowimpo, mail)
 

@@ -148,7 +148,7 @@ Public Class AcquistiIvaTests
     ''' Answers the program's input boxes with the given texts in turn, and its save dialogs with
     ''' Salva (a full path): each dialog is filled and confirmed as a user does.
     ''' </summary>
-    Private Class Dialoghi
+    Friend Class Dialoghi
         Implements IDisposable
         Public ReadOnly Risposte As New Queue(Of String)
         Public Salva As String

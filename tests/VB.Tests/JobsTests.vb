@@ -197,11 +197,17 @@ Public Class JobsTests
         End Using
     End Sub
 
-    ''' <summary>FrmAzioni refuses an e-mail action without a name, then saves one per recipient; FrmEleAzioni lists them.</summary>
+    ''' <summary>FrmAzioni refuses an e-mail action without a name, then saves one per recipient with the
+    ''' attachment picked in its file dialog (no folder set in Opzioni); FrmEleAzioni lists them; the
+    ''' e-mail job sends both, each with the attachment.</summary>
     <Fact>
-    Public Sub ActionFormSavesAnEmailPerRecipientThatTheListShows()
-        Using db As New TestDb, ui As New TestUi
-            Valore(db, "INSERT INTO Cliente (idCliente, tipologia, ragioneSociale, attivo) VALUES (1, 2, 'Bianchi Spa', 1), (2, 2, 'Verdi Srl', 1)")
+    Public Sub ActionFormSavesAnEmailPerRecipientThatTheListShowsAndTheJobSends()
+        Using db As New TestDb, ui As New TestUi, d As New AcquistiIvaTests.Dialoghi, sink As New Sink(25)
+            ClsCurrent.Initialize(1)
+            d.Salva = Path.Combine(Path.GetTempPath(), db.Nome & "_listino.txt")
+            File.WriteAllText(d.Salva, "listino")
+            Valore(db, "UPDATE Bas_AccountEmail SET Server = '127.0.0.1', Email = 'azioni@rossi.it' WHERE IdAccount = 2;" &
+                   "INSERT INTO Cliente (idCliente, tipologia, ragioneSociale, attivo) VALUES (1, 2, 'Bianchi Spa', 1), (2, 2, 'Verdi Srl', 1)")
             Using frm As New FrmAzioni
                 frm.Show()
                 CType(frm.Controls.Find("cboTipologia", True)(0), ComboBox).SelectedIndex = 2
@@ -209,6 +215,7 @@ Public Class JobsTests
                 frm.ValorizzaDestinatari(New List(Of ClsDestinatariAzione) From {
                     New ClsDestinatariAzione With {.IdDest = 1, .IsCliente = True, .RagSoc = "Bianchi Spa", .Email = "info@bianchi.it"},
                     New ClsDestinatariAzione With {.IdDest = 2, .IsCliente = True, .RagSoc = "Verdi Srl", .Email = "info@verdi.it"}})
+                GetType(FrmAzioni).GetMethod("cmdInsAllegato_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Nothing, Nothing}) ' on the tab not shown
                 Dim inserisci = CType(frm.Controls.Find("cmdSaveIndirizzi", True)(0), Button)
                 inserisci.PerformClick()
                 frm.Controls.Find("txtNome", True)(0).Text = "Listino 2027"
@@ -221,6 +228,18 @@ Public Class JobsTests
                 lista.Show()
                 Assert.Equal(2, CType(lista.Controls.Find("GsGrid", True)(0), ZalmeLia.ZalmeLia).DGGridView.Rows.Count)
             End Using
+            Dim sched = New Impl.StdSchedulerFactory().GetScheduler()
+            sched.Start()
+            Try
+                Call New Scheduler.ScheduleEmail().Execute(Nothing)
+                Attendi("SELECT COUNT(*) = 2 FROM Dat_Azioni WHERE DesEsitoAzione IS NOT NULL")
+            Finally
+                sched.Shutdown(True)
+            End Try
+            Assert.Equal("OK,OK", Valore(db, "SELECT GROUP_CONCAT(DesEsitoAzione) FROM Dat_Azioni"))
+            Dim mail = sink.Messaggi()
+            Assert.Equal(2, mail.Length)
+            Assert.All(mail, Sub(m) Assert.Contains(db.Nome & "_listino.txt", m))
         End Using
     End Sub
 
