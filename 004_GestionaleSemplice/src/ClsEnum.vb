@@ -38,13 +38,13 @@ Public Module ClsEnum
 
     ''' <summary>
     ''' Kinds of document row (ProdottoOrdine.IdTipologiaRow): 4 is an advance-payment row; a row
-    ''' that stands for a linked document carries that document's type, 6 a transport document,
-    ''' 7 an order.
+    ''' that stands for a linked document carries that document's type, 6 a transport document
+    ''' (a linked one too), 7 an order.
     ''' </summary>
     Public Enum TipoRige
         ACCONTO = 4
         DDT = 6
-        DDT_Collegato = 7
+        DDT_Collegato = 6
     End Enum
 
     ''' <summary>Bas_TipoAzioni codes (Dat_Azioni.IdTipoAzione).</summary>

@@ -38,6 +38,8 @@ Partial Public Class Fattura
             Next
             ' Enabled only when at least one document exists besides the empty entry.
             CboDocCliente.Enabled = Not (CboDocCliente.Items.Count = 1)
+            ' A document issued from another ("Emetti") starts from that one.
+            If idSelOrdine <> "" Then SetDropDownValuePairString(CboDocCliente, idSelOrdine)
         Catch ex As Exception
         End Try
     End Sub

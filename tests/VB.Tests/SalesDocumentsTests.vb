@@ -133,19 +133,17 @@ Public Class SalesDocumentsTests
         End Using
     End Sub
 
-    ''' <summary>Opens the saved document, picks the "Emetti" item; in the document it opens (a
-    ''' dialog, driven by a timer) chooses the source in the customer's documents and saves.</summary>
+    ''' <summary>Opens the saved document, picks the "Emetti" item and saves the document it opens
+    ''' (a dialog, driven by a timer) as it opens.</summary>
     Friend Shared Function Emetti(id As Long, tipologia As Integer, voce As String) As Long
         Dim f As New Fattura With {.idOrdine = CInt(id), .tipologia = tipologia}
         f.Show()
         Application.DoEvents()
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               Dim nuovo = Application.OpenForms.OfType(Of Fattura).FirstOrDefault(Function(x) x.Visible AndAlso x.idSelOrdine = tipologia & "|" & id)
+                               Dim nuovo = Application.OpenForms.OfType(Of Fattura).FirstOrDefault(Function(x) x IsNot f AndAlso x.Visible)
                                If nuovo Is Nothing Then Return
                                t.Stop()
-                               Dim docs = C(Of ComboBox)(nuovo, "CboDocCliente")
-                               docs.SelectedItem = docs.Items.Cast(Of PrivateModels.KeyValuePairString).Single(Function(k) k.Key = tipologia & "|" & id)
                                C(Of Button)(nuovo, "cmdSave").PerformClick()
                                If Not nuovo.IsDisposed Then nuovo.Dispose()
                            End Sub
@@ -166,6 +164,7 @@ Public Class SalesDocumentsTests
             Dim cn = CurrentSession.DbConnection
             Assert.Equal("1,1,96.50", TestDb.Esegui(cn, "SELECT CONCAT_WS(',', tipologia, IdSTFattura, totale) FROM Ordine WHERE idOrdine = @f", fattura))
             Assert.Equal(2L, CLng(TestDb.Esegui(cn, "SELECT COUNT(*) FROM ProdottoOrdine F JOIN ProdottoOrdine O ON O.IdProdOrdine = F.IdProdOrdineCollegato WHERE F.idOrdine = @f AND O.idOrdine = @o", fattura, ordine)))
+            Assert.Equal(4, CInt(TestDb.Esegui(cn, "SELECT IdStatoOrdine FROM Ordine WHERE idOrdine = @o", ordine))) ' Concluso
 
             Dim f As New Fattura With {.idOrdine = CInt(ordine), .tipologia = 7}
             f.Show()
@@ -213,13 +212,15 @@ Public Class SalesDocumentsTests
             Anagrafiche()
             TestDb.Esegui(CurrentSession.DbConnection, "INSERT INTO Impostazioni(chiave, valore) VALUES ('FLGABIDDT', 'True'); INSERT INTO Vettore(nome, predefinito) VALUES ('Corriere Nord', 1);" &
                 "INSERT INTO IndirizzoCliente(idCliente, indirizzo, idComune, IdNazione, IdTipoIndirizzo, Company, attivo) VALUES (1, 'Via Cantiere 1', 1, 1, 2, 'Cantiere Bianchi', 1)")
+            Dim primo = NuovoDocumento(6, 0, ui)
             Dim ddt = NuovoDocumento(6, 0, ui)
-            Assert.Equal(1, ClsOrdini.getListaDocCliente(1, 3, 1).Rows.Count)
+            Assert.Equal(2, ClsOrdini.getListaDocCliente(1, 3, 1).Rows.Count)
             Dim fattura = Emetti(ddt, 6, "Fattura Differita")
             Assert.Empty(ui.Messaggi)
             Dim cn = CurrentSession.DbConnection
             Assert.Equal("1,3,96.50", TestDb.Esegui(cn, "SELECT CONCAT_WS(',', tipologia, IdSTFattura, totale) FROM Ordine WHERE idOrdine = @f", fattura))
-            Assert.Equal(0, ClsOrdini.getListaDocCliente(1, 3, 1).Rows.Count)
+            Assert.Equal(ddt & "," & ddt, TestDb.Esegui(cn, "SELECT CONCAT_WS(',', MIN(IdDDT), MAX(IdDDT)) FROM ProdottoOrdine WHERE idOrdine = @f", fattura))
+            Assert.Equal("6|" & primo, ClsOrdini.getListaDocCliente(1, 3, 1).Rows.Cast(Of DataRow).Single()("Key"))
         End Using
     End Sub
 
