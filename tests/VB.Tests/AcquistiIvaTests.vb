@@ -200,8 +200,8 @@ Public Class AcquistiIvaTests
         Q("INSERT INTO Cliente (idCliente, ragioneSociale, tipologia, attivo) VALUES (1, 'Bianchi srl', 1, 1)")
         Q("INSERT INTO Ordine (idOrdine, tipologia, dataOrdine, numero, Protocollo, idCliente, IdValuta, IdNumDoc, imponibile, imposta, totale) VALUES (1, 1, '2026-01-12', 1, '1/FT', 1, 1, 1, 500, 110, 610)")
         Q("INSERT INTO ProdottoOrdine (idOrdine, idProdotto, nome, qta, prezzo, iva, Imponibile, IdIva, IdTipologiaRow) VALUES (1, 1, 'Vite', 1, 500, 22, 500, 1, 1)")
-        Q("INSERT INTO FatturaAcquisto (idFatturaAcquisto, numero, data, protocollo, Progressivo, Tipologia, idFornitore, imponibile, imposte, totale) VALUES " &
-          "(1, 'F1', '2026-01-10', '1/FA', 1, 4, 1, 150, 27, 177), (2, '1', '2026-01-20', '1/RF', 1, 5, 1, 20, 4.4, 24.4), (3, 'F9', '2026-02-15', '2/FA', 2, 4, 1, 200, 44, 244)")
+        Q("INSERT INTO FatturaAcquisto (idFatturaAcquisto, numero, data, protocollo, Progressivo, Tipologia, idFornitore, imponibile, imposte, totale, ImportoDaSaldare) VALUES " &
+          "(1, 'F1', '2026-01-10', '1/FA', 1, 4, 1, 150, 27, 177, 177), (2, '1', '2026-01-20', '1/RF', 1, 5, 1, 20, 4.4, 24.4, 24.4), (3, 'F9', '2026-02-15', '2/FA', 2, 4, 1, 200, 44, 244, 244)")
         Q("INSERT INTO ProdottoFatturaAcquisto (idFatturaAcquisto, idProdotto, nome, qta, prezzo, iva, IdContoSpese, IdTipologiaRow) VALUES " &
           "(1, 1, 'Vite', 1, 100, 22, 1, 1), (1, 2, 'Libro', 1, 50, 10, 1, 1), (2, 1, 'Vite', 1, 20, 22, 1, 1), (3, NULL, 'Consulenza', 1, 200, 22, 2, 5)")
     End Sub
@@ -319,7 +319,7 @@ Public Class AcquistiIvaTests
         Using db As New TestDb, ui As New TestUi(DialogResult.Yes), d As New Dialoghi
             DatiBase()
             DocumentiPeriodo()
-            Q("UPDATE FatturaAcquisto SET ImportoSaldato = totale WHERE idFatturaAcquisto IN (1, 2)")
+            Q("UPDATE FatturaAcquisto SET ImportoSaldato = totale, ImportoDaSaldare = 0 WHERE idFatturaAcquisto IN (1, 2)")
             Q("INSERT INTO Pagamento (idOrdine, idFatturaAcquisto, idTipoPagamento, importo, data, saldato) VALUES " &
               "(NULL, 1, 2, 177, '2026-01-10', 1), (NULL, 2, 1, 24.4, '2026-01-20', 1), (NULL, 3, 1, 244, '2026-02-15', 0), (1, NULL, 2, 610, '2026-01-12', 1)")
             Dim f As New FrmEleDocPassivi
@@ -327,7 +327,7 @@ Public Class AcquistiIvaTests
             f.LoadGriglia()
             Dim griglia = C(Of ZalmeLia.ZalmeLia)(f, "GsGrid").DGGridView
             Assert.Equal(3, griglia.Rows.Count)
-            Assert.Equal("445,40", C(Of Label)(f, "lbl_Totale").Text)
+            Assert.Equal("244,00", C(Of Label)(f, "lbl_Totale").Text) ' still to pay: F9 only
             C(Of CheckBox)(f, "chkFatture").Checked = False
             C(Of Button)(f, "btn_cerca").PerformClick()
             Assert.Equal(1, griglia.Rows.Count)

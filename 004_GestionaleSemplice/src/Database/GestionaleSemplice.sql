@@ -1432,7 +1432,7 @@ BEGIN
             ' td.DesTipoDoc, o.protocollo AS Protocollo, o.numero AS Numero, o.data AS Data,',
             ' GS_Nominativo(Fornitore.ragioneSociale, Fornitore.cognome, Fornitore.nome) AS ragioneSociale, Fornitore.piva,',
             ' o.imponibile AS Imponibile, o.imposte AS Imposte, o.totale AS Totale,',
-            ' o.ImportoDaSaldare, o.ImportoSaldato, SUM(IFNULL(o.totale, 0)) OVER () AS SommaTotale'),
+            ' o.ImportoDaSaldare, o.ImportoSaldato, SUM(IFNULL(o.ImportoDaSaldare, 0)) OVER () AS SommaTotale'),
         CONCAT('FROM FatturaAcquisto o LEFT JOIN Fornitore ON Fornitore.idFornitore = o.idFornitore',
                ' LEFT JOIN Bas_TipologiaDocumento td ON td.IdTipoDoc = o.Tipologia',
                ' WHERE o.Tipologia IN (', IFNULL(ChkFattura, 0), ', ', IFNULL(ChkReso, 0), ', ', IFNULL(ChkNota, 0), ')',
