@@ -60,6 +60,18 @@ Public Class JobsTests
         Assert.Fail("timeout: " & sql)
     End Sub
 
+    ''' <summary>Runs a scheduling job as Quartz does, under a started scheduler, and waits until the query returns 1.</summary>
+    Private Shared Sub Programma(job As IJob, sql As String)
+        Dim sched = New Impl.StdSchedulerFactory().GetScheduler()
+        sched.Start()
+        Try
+            job.Execute(Nothing)
+            Attendi(sql)
+        Finally
+            sched.Shutdown(True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DueEmailActionsAreSentAsHtmlWithAttachmentOrRecordedInError()
         Using db As New TestDb, sink As New Sink(25)
@@ -73,14 +85,7 @@ Public Class JobsTests
                    "(2, 'Senza server', 2, 'x', 'x', NOW() - INTERVAL 1 MINUTE, NOW(), 'verdi@cliente.it', 1)," &
                    "(3, 'Domani', 2, 'x', 'x', NOW() + INTERVAL 1 DAY, NOW(), 'neri@cliente.it', 2);" &
                    "INSERT INTO Dat_AllegatiAzione (IdAzione, Percorso, DataCaricamento) VALUES (1, 'Azioni\\1\\offerta.txt', NOW())")
-            Dim sched = New Impl.StdSchedulerFactory().GetScheduler()
-            sched.Start()
-            Try
-                Call New Scheduler.ScheduleEmail().Execute(Nothing)
-                Attendi("SELECT COUNT(*) = 2 FROM Dat_Azioni WHERE DesEsitoAzione IS NOT NULL")
-            Finally
-                sched.Shutdown(True)
-            End Try
+            Programma(New Scheduler.ScheduleEmail, "SELECT COUNT(*) = 2 FROM Dat_Azioni WHERE DesEsitoAzione IS NOT NULL")
             Assert.Equal("OK1", Valore(db, "SELECT CONCAT(DesEsitoAzione, DataEvasione IS NOT NULL) FROM Dat_Azioni WHERE IdAzione = 1"))
             Assert.Equal("smtp non configurato0", Valore(db, "SELECT CONCAT(DesEsitoAzione, DataEvasione IS NOT NULL) FROM Dat_Azioni WHERE IdAzione = 2"))
             Dim mail = Assert.Single(sink.Messaggi())
@@ -102,14 +107,7 @@ Public Class JobsTests
             Next
             Valore(db, "INSERT INTO Dat_Azioni (IdAzione, NomeAzione, IdTipoAzione, TestoAzione, DataAzione, DataIns, Cellulare) VALUES " &
                    "(1, 'Promemoria', 3, 'Appuntamento domani', NOW(), NOW(), '3331234567'), (2, 'Saldi', 3, 'Saldi', NOW(), NOW(), '3337654321')")
-            Dim sched = New Impl.StdSchedulerFactory().GetScheduler()
-            sched.Start()
-            Try
-                Call New Scheduler.ScheduleSms().Execute(Nothing)
-                Attendi("SELECT COUNT(*) = 2 FROM Dat_Azioni WHERE DesEsitoAzione IS NOT NULL")
-            Finally
-                sched.Shutdown(True)
-            End Try
+            Programma(New Scheduler.ScheduleSms, "SELECT COUNT(*) = 2 FROM Dat_Azioni WHERE DesEsitoAzione IS NOT NULL")
             Assert.Equal(1, Convert.ToInt32(Valore(db, "SELECT COUNT(*) FROM Dat_Azioni WHERE DesEsitoAzione = 'OK' AND DataEvasione IS NOT NULL")))
             Assert.Contains("credits", CStr(Valore(db, "SELECT DesEsitoAzione FROM Dat_Azioni WHERE DataEvasione IS NULL")))
             Dim inviato = File.ReadAllLines(Path.Combine(Mobyt.SMSCHTTPConnection.Folder, "outbox.txt")).Single(Function(l) l.Contains(vbTab & utente & vbTab))
@@ -228,14 +226,7 @@ Public Class JobsTests
                 lista.Show()
                 Assert.Equal(2, CType(lista.Controls.Find("GsGrid", True)(0), ZalmeLia.ZalmeLia).DGGridView.Rows.Count)
             End Using
-            Dim sched = New Impl.StdSchedulerFactory().GetScheduler()
-            sched.Start()
-            Try
-                Call New Scheduler.ScheduleEmail().Execute(Nothing)
-                Attendi("SELECT COUNT(*) = 2 FROM Dat_Azioni WHERE DesEsitoAzione IS NOT NULL")
-            Finally
-                sched.Shutdown(True)
-            End Try
+            Programma(New Scheduler.ScheduleEmail, "SELECT COUNT(*) = 2 FROM Dat_Azioni WHERE DesEsitoAzione IS NOT NULL")
             Assert.Equal("OK,OK", Valore(db, "SELECT GROUP_CONCAT(DesEsitoAzione) FROM Dat_Azioni"))
             Dim mail = sink.Messaggi()
             Assert.Equal(2, mail.Length)
