@@ -146,8 +146,6 @@ Public Class FrmMailLayout
             'carica impostazioni account email
             Dim rowimpo As DataRow = GetImpostazioniAccountEmail(1)
 
-            Dim setting As Setting = New Setting("AllegatiFilePath")
-
             'Aggiungi email
 
             CurrentEmail = TryParse(rowimpo("Email"), "")

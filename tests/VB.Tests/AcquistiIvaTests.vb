@@ -24,7 +24,7 @@ Public Class AcquistiIvaTests
         Throw New ArgumentException(nome & " has no " & CStr(v))
     End Sub
 
-    Private Shared Sub Chiama(f As Object, metodo As String, ParamArray args() As Object)
+    Friend Shared Sub Chiama(f As Object, metodo As String, ParamArray args() As Object)
         f.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(f, args)
     End Sub
 

@@ -213,7 +213,7 @@ Public Class JobsTests
                 frm.ValorizzaDestinatari(New List(Of ClsDestinatariAzione) From {
                     New ClsDestinatariAzione With {.IdDest = 1, .IsCliente = True, .RagSoc = "Bianchi Spa", .Email = "info@bianchi.it"},
                     New ClsDestinatariAzione With {.IdDest = 2, .IsCliente = True, .RagSoc = "Verdi Srl", .Email = "info@verdi.it"}})
-                GetType(FrmAzioni).GetMethod("cmdInsAllegato_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Nothing, Nothing}) ' on the tab not shown
+                AcquistiIvaTests.Chiama(frm, "cmdInsAllegato_Click", Nothing, Nothing) ' on the tab not shown
                 Dim inserisci = CType(frm.Controls.Find("cmdSaveIndirizzi", True)(0), Button)
                 inserisci.PerformClick()
                 frm.Controls.Find("txtNome", True)(0).Text = "Listino 2027"
