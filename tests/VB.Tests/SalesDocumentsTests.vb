@@ -159,8 +159,10 @@ Public Class SalesDocumentsTests
             ClsCurrent.Initialize(1)
             Anagrafiche()
             Dim ordine = NuovoDocumento(7, 0, ui)
+            Assert.Equal(2D, New ClsProdotto(1).Impegnati)
             Dim fattura = Emetti(ordine, 7, "Fattura")
             Assert.Empty(ui.Messaggi)
+            Assert.Equal(0D, New ClsProdotto(1).Impegnati) ' the concluded order commits nothing
             Dim cn = CurrentSession.DbConnection
             Assert.Equal("1,1,96.50", TestDb.Esegui(cn, "SELECT CONCAT_WS(',', tipologia, IdSTFattura, totale) FROM Ordine WHERE idOrdine = @f", fattura))
             Assert.Equal(2L, CLng(TestDb.Esegui(cn, "SELECT COUNT(*) FROM ProdottoOrdine F JOIN ProdottoOrdine O ON O.IdProdOrdine = F.IdProdOrdineCollegato WHERE F.idOrdine = @f AND O.idOrdine = @o", fattura, ordine)))

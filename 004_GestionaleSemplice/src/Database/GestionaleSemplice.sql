@@ -1507,7 +1507,8 @@ BEGIN
            IFNULL((SELECT SUM(IF(MM.segno, 1, -1) * IFNULL(MM.qta, 0)) FROM MovimentoMagazzino MM
                    WHERE MM.idProdotto = P.idProdotto), 0) AS Giacenza,
            IFNULL((SELECT SUM(IFNULL(PI.Qta, 0)) FROM Dat_ProdottiImpegnati PI
-                   WHERE PI.IdProdotto = P.idProdotto), 0) AS Impegnati
+                   INNER JOIN Ordine O ON O.idOrdine = PI.IdOrdine
+                   WHERE PI.IdProdotto = P.idProdotto AND IFNULL(O.IdStatoOrdine, 0) NOT IN (4, 5)), 0) AS Impegnati
     FROM Prodotto P
     LEFT JOIN Iva I ON I.idIva = P.idIva
     LEFT JOIN Misura M ON M.IdMisura = P.idMisura
