@@ -66,11 +66,11 @@ namespace WebAPIB2BTest
             try
             {
                 StringBuilder sb = new StringBuilder();
-                // The credentials are appended as they are, not URL-encoded, so characters such as
-                // '&' or '=' in them change the form fields that are sent.
+                // The credentials are URL-encoded, so characters such as '&' or '=' in them stay
+                // part of their values.
                 sb.Append("grant_type=password")
-                .Append("&username=").Append(userName)
-                .Append("&password=").Append(password)
+                .Append("&username=").Append(WebUtility.UrlEncode(userName))
+                .Append("&password=").Append(WebUtility.UrlEncode(password))
                 .Append("&service=B2BTransition")
                 ;
 
@@ -158,7 +158,7 @@ namespace WebAPIB2BTest
 
                     objRequest.Accept = "application/json";
                     objRequest.ContentType = "application/json";
-                    buffer = Encoding.Default.GetBytes(JsonConvert.SerializeObject(aParam));
+                    buffer = Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(aParam));
 
                 }
                 // The length must be set from the encoded bytes, not the string, before the
