@@ -134,6 +134,7 @@ namespace GSBLL.Azioni
             }
             catch (Exception)
             {
+                throw;
             }
         }
         public void RegistraErroreAzioni(int idazione,string esito)
