@@ -147,10 +147,12 @@ Public Class JobsTests
             ClsCurrent.Initialize(1)
             api.Prefixes.Add(Configuration.ConfigurationManager.AppSettings("B2BWebApiUrl"))
             api.Start()
-            Dim chiamate As New List(Of String)
+            Call New Setting("FEPwdpartner", "p&ss=1").save()
+            Dim chiamate As New List(Of String), richiesta As String = Nothing
             Dim risponde = Threading.Tasks.Task.Run(Sub()
                                                          Dim c = api.GetContext()
                                                          chiamate.Add(c.Request.Url.AbsolutePath)
+                                                         richiesta = New StreamReader(c.Request.InputStream).ReadToEnd()
                                                          Dim corpo = Text.Encoding.UTF8.GetBytes("{""access_token"":""t1"",""token_type"":""bearer""}")
                                                          c.Response.ContentType = "application/json; charset=utf-8"
                                                          c.Response.OutputStream.Write(corpo, 0, corpo.Length)
@@ -164,6 +166,7 @@ Public Class JobsTests
             job.Execute(Contesto(job))
             risponde.Wait(5000)
             Assert.Equal({"/b2bwebapi/login"}, chiamate)
+            Assert.Contains("password=" & Net.WebUtility.UrlEncode("p&ss=1"), richiesta.Split("&"c))
             Assert.Equal("File XML creato1", Valore(db, "SELECT CONCAT(FEStatus, IdStatus) FROM FE_StatoFatture WHERE IdFattura = 1"))
         End Using
     End Sub
