@@ -743,7 +743,7 @@ ALTER TABLE ProdottoOrdine ADD CONSTRAINT FK_ProdottoOrdine_Ordine FOREIGN KEY (
 ALTER TABLE ProdottoOrdine ADD CONSTRAINT FK_ProdottoOrdine_DDT FOREIGN KEY (IdDDT) REFERENCES Ordine (idOrdine);
 ALTER TABLE ProdottoOrdine ADD CONSTRAINT FK_ProdottoOrdine_FatturaAcconto FOREIGN KEY (IdFatturaDacconto) REFERENCES Ordine (idOrdine);
 ALTER TABLE Dat_ProdottiImpegnati ADD CONSTRAINT FK_Dat_ProdottiImpegnati_ProdottoOrdine FOREIGN KEY (IdProdOrdine) REFERENCES ProdottoOrdine (IdProdOrdine) ON DELETE CASCADE;
--- No key on Ass_DDT_Fatture.IdDDT: a saved line with no source document writes IdDDT 0 (Fattura.6.vb).
+-- No key on Ass_DDT_Fatture.IdDDT: a saved line with no source document writes IdDDT 0 (Fattura.SalvaModifiche.vb).
 ALTER TABLE Ass_DDT_Fatture ADD CONSTRAINT FK_Ass_DDT_Fatture_Fattura FOREIGN KEY (IdFattura) REFERENCES Ordine (idOrdine) ON DELETE CASCADE;
 
 ALTER TABLE FatturaAcquisto ADD CONSTRAINT FK_FatturaAcquisto_Fornitore FOREIGN KEY (idFornitore) REFERENCES Fornitore (idFornitore);
@@ -1523,7 +1523,7 @@ BEGIN
 END $$
 
 -- A sales document with the reference to the invoice it corrects (RifFattura) and, for an
--- order, whether a document was made from its lines (ExistsDoc, Fattura.4.vb locks the status).
+-- order, whether a document was made from its lines (ExistsDoc, Fattura.DatiFattura.vb locks the status).
 DROP PROCEDURE IF EXISTS Sel_FatturaByID $$
 CREATE PROCEDURE Sel_FatturaByID(IN idOrdine BIGINT)
 BEGIN
