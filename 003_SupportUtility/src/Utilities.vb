@@ -5,16 +5,13 @@ Public Class Utilities
     Public Shared Function DateTimeToUnixTimestamp(ByVal dateTime As DateTime) As Double
         ' The result is in seconds and may be fractional. The epoch is converted with ToLocalTime,
         ' so the result depends on the machine's time zone.
-        Dim unixTimeStampInTicks As Double = (dateTime - New DateTime(1970, 1, 1).ToLocalTime()).TotalSeconds
-        Return (unixTimeStampInTicks)
+        Return (dateTime - New DateTime(1970, 1, 1).ToLocalTime()).TotalSeconds
     End Function
 
     Public Shared Function ToDateTimeFromEpoch(ByVal intDate As Long) As DateTime
         ' There are 10,000,000 ticks per second, so 86400 gives 1970-01-02 00:00 UTC. Very large
         ' values overflow the Long product and throw.
-        Dim time = intDate * 10000000
-        Dim unixTime As DateTime = New DateTime(1970, 1, 1, 0, 0, 0, 0, DateTimeKind.Utc).AddTicks(time)
-        Return unixTime
+        Return New DateTime(1970, 1, 1, 0, 0, 0, 0, DateTimeKind.Utc).AddTicks(intDate * 10000000)
     End Function
 
 

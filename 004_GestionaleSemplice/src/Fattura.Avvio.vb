@@ -139,8 +139,8 @@ Partial Public Class Fattura
             If tipologia = EnumTipologieDocumenti.FATTURA Then
                 ' ABIREGCONMIN holds a regime id. When it is greater than zero the checkbox is
                 ' shown and labelled with that regime's EtichettaRegime.
-                Dim rif_InizioAttNC = New Setting("ABIREGCONMIN")
-                Dim ABIREGCONMIN = rif_InizioAttNC.getValore()
+                Dim AbiRegConMinSetting = New Setting("ABIREGCONMIN")
+                Dim ABIREGCONMIN = AbiRegConMinSetting.getValore()
                 Chk_RegimeMinimi.Visible = IIf(ABIREGCONMIN > 0, True, False)
 
                 Dim REGCONMIN = New Setting("REGCONMIN")

@@ -233,13 +233,13 @@ Partial Public Class FatturaAcquisto
             If MessageBox.Show("Fornitore non presente, lo si vuole inserire?", projectName, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.No Then
                 Exit Sub
             End If
-            Dim SnTdsForm = New FrmFornitori(True) With {
+            Dim frmFornitore = New FrmFornitori(True) With {
                 .StartPosition = FormStartPosition.CenterScreen,
                 .FormBorderStyle = FormBorderStyle.FixedToolWindow,
                 .ShowIcon = False,
                 .ControlBox = True
             }
-            SnTdsForm.ShowDialog()
+            frmFornitore.ShowDialog()
             ' Reloads the suppliers so one added in the dialog can be selected.
             LoadFornitori()
         End If

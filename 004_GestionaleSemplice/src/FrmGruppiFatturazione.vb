@@ -699,13 +699,13 @@ Public Class FrmGruppiFatturazione
                 Using dbContextTransaction = m.Database.BeginTransaction
 
                     Try
-                        Dim frmp As New Bas_GruppiFatturazione With {.DesGruppoFat = nome}
-                        m.Bas_GruppiFatturazione.Add(frmp)
+                        Dim gruppo As New Bas_GruppiFatturazione With {.DesGruppoFat = nome}
+                        m.Bas_GruppiFatturazione.Add(gruppo)
                         ' This first save is needed to get the generated IdGruppoFat, which the
                         ' detail rows must reference. Both saves share the transaction, so a
                         ' failure in the details also rolls back the new header.
                         m.SaveChanges()
-                        IdGruppoSel = frmp.IdGruppoFat
+                        IdGruppoSel = gruppo.IdGruppoFat
 
                         Dim listadet As New List(Of Bas_GruppiFatturazioneProdotti)
                         For Each riga As DataGridViewRow In dgrListaProdotti.Rows
@@ -749,8 +749,8 @@ Public Class FrmGruppiFatturazione
                 Using dbContextTransaction = m.Database.BeginTransaction
 
                     Try
-                        Dim frmp As Bas_GruppiFatturazione = m.Bas_GruppiFatturazione.Where(Function(c) c.IdGruppoFat = IdGruppoSel).FirstOrDefault
-                        frmp.DesGruppoFat = nome
+                        Dim gruppo As Bas_GruppiFatturazione = m.Bas_GruppiFatturazione.Where(Function(c) c.IdGruppoFat = IdGruppoSel).FirstOrDefault
+                        gruppo.DesGruppoFat = nome
 
                         Dim listadet As New List(Of Bas_GruppiFatturazioneProdotti)
                         For Each riga As DataGridViewRow In dgrListaProdotti.Rows
@@ -764,7 +764,7 @@ Public Class FrmGruppiFatturazione
                             ' rows added in the form since the group was loaded, so those rows
                             ' find no match and are inserted as new rows. Rows that came from the
                             ' database are updated in place.
-                            Dim kk As Bas_GruppiFatturazioneProdotti = frmp.Bas_GruppiFatturazioneProdotti.Where(Function(c) c.IdGruppoFatDet = idprodotto).FirstOrDefault
+                            Dim kk As Bas_GruppiFatturazioneProdotti = gruppo.Bas_GruppiFatturazioneProdotti.Where(Function(c) c.IdGruppoFatDet = idprodotto).FirstOrDefault
                             If kk Is Nothing Then
                                 listadet.Add(New Bas_GruppiFatturazioneProdotti With {
                                              .IdGruppoFat = IdGruppoSel,

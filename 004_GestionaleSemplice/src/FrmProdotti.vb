@@ -566,9 +566,9 @@ Public Class FrmProdotti
             ' The discount is rounded to a whole number, and any value outside 0..99 is stored as
             ' 0. Example: 120 becomes 0 and 12.6 becomes 13. Decimal Math.Round rounds halves to
             ' even, so 12.5 becomes 12.
-            Dim TmpMK As Decimal = Math.Round(Utility.tryparseDecimal(txtSconto.Text, 0)) 'la percentuale di sconto massima può essere 99
-            If TmpMK > 99 Or TmpMK < 0 Then TmpMK = Math.Round(0D, 2)
-            _ClsProdotto.sconto = TmpMK ' DecimalDb
+            Dim scontoPerc As Decimal = Math.Round(Utility.tryparseDecimal(txtSconto.Text, 0)) 'la percentuale di sconto massima può essere 99
+            If scontoPerc > 99 Or scontoPerc < 0 Then scontoPerc = 0D
+            _ClsProdotto.sconto = scontoPerc ' DecimalDb
             _ClsProdotto.idmisura = Utility.TryParse(cboUm.SelectedValue, 0)
             _ClsProdotto.idProduttore = Utility.TryParse(cboProduttore.SelectedValue, 0)
             _ClsProdotto.idFornitore = Utility.TryParse(cboFornitore.SelectedValue, 0)

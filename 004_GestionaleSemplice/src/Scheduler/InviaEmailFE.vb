@@ -21,8 +21,8 @@ Public Class InviaEmailFE
                 .ConnectionString = CurrentSession.DbConnection,
                 .PathSave = pathSave
                 }
-        Dim FecIDSetting As New Setting("PecSdi")
-        Dim mittente = FecIDSetting.getValore
+        Dim PecSdiSetting As New Setting("PecSdi")
+        Dim mittente = PecSdiSetting.getValore
 
         Using dal As New FEImplementation.Services.DAL(GSF.ConnectionString)
             Dim ListFileInvio = dal.GetFattureDaInviare

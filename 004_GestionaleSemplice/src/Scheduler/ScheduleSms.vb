@@ -20,8 +20,8 @@ Public Class ScheduleSms
 
     Sub Execute(context As IJobExecutionContext) Implements IJob.Execute
         Try
-            Dim Midellware = New Setting("MITTENTESMS")
-            Dim mittente As String = Utility.TryParse(Midellware.getValore, "")
+            Dim MittenteSetting = New Setting("MITTENTESMS")
+            Dim mittente As String = Utility.TryParse(MittenteSetting.getValore, "")
 
             Dim UserSetting = New Setting("USERSMS")
             Dim user As String = Utility.TryParse(UserSetting.getValore, "")
