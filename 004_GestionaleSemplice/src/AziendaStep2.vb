@@ -13,7 +13,7 @@ Public Class AziendaStep2
     ''' </summary>
     Dim verifica As New Setting("zavesetting")
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnEsci.Click
+    Private Sub btnEsci_Click(sender As Object, e As EventArgs) Handles btnEsci.Click
         ' Main is the MDI parent, so closing it also closes this step.
         Dim result As Integer = MessageBox.Show("Sicuro di voler abbandonare il setup?", Utility.projectName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If result = DialogResult.Yes Then
@@ -392,10 +392,10 @@ Public Class AziendaStep2
     ''' <summary>
     ''' Fax and phone use the same digits-only rule as the CAP, with no length check.
     ''' </summary>
-    Private Sub txtCap_Fax(sender As Object, e As KeyPressEventArgs) Handles TxtFax.KeyPress
+    Private Sub TxtFax_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtFax.KeyPress
         controllaCaratteri(TxtFax, e)
     End Sub
-    Private Sub txtCap_tel(sender As Object, e As KeyPressEventArgs) Handles txtTelefono.KeyPress
+    Private Sub txtTelefono_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtTelefono.KeyPress
         controllaCaratteri(txtTelefono, e)
     End Sub
     Private Sub txtOnlyLetter_KeyPress(sender As Object, e As KeyPressEventArgs)

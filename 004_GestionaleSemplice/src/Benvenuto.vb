@@ -189,7 +189,7 @@ Public Class Benvenuto
         Cursor = Cursors.Default
     End Sub
 
-    Private Sub ButtonX3_Click(sender As Object, e As EventArgs) Handles btnListClients.Click
+    Private Sub btnListClients_Click(sender As Object, e As EventArgs) Handles btnListClients.Click
         ' The form is only hidden. Showing it again does not raise Load, so the company data and
         ' reminders are not refreshed.
         Me.Hide()

@@ -11,7 +11,7 @@ Partial Public Class Fattura
     Implements ICalledFormSelProdotto
 
 
-#Region "StockDettagocredo"
+#Region "Dettaglio prodotti"
 
     Private Sub CalcolaImponibileDettaglio()
 
@@ -45,7 +45,7 @@ Partial Public Class Fattura
 
     End Sub
 
-    Private Sub dgrIndirizzi_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrProdotti.CellDoubleClick
+    Private Sub dgrProdotti_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrProdotti.CellDoubleClick
 
         Try
             If e.RowIndex = -1 Then Exit Sub
@@ -310,7 +310,7 @@ Partial Public Class Fattura
         GeneraNumeroFattura()
     End Sub
 
-    Private Sub picAddProduttore_Click(sender As Object, e As EventArgs) Handles picgestnumerazione.Click
+    Private Sub picgestnumerazione_Click(sender As Object, e As EventArgs) Handles picgestnumerazione.Click
 
         Dim IdSelezionato As Integer = Utility.TryParse(cboNumerazione.SelectedValue, 0)
 

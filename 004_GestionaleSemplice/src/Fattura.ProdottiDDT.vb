@@ -201,7 +201,7 @@ NextElements:
         DisabilitaInsertProdotti(True)
     End Sub
 
-    Private Sub CboDDT_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboDocCliente.SelectedIndexChanged
+    Private Sub CboDocCliente_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboDocCliente.SelectedIndexChanged
         Try
             Dim IdDocumento As Long = 0
 

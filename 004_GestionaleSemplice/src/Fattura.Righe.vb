@@ -28,13 +28,13 @@ Partial Public Class Fattura
                     CalcolaImponibileDettaglio()
 
                     ' Column 4 and the move-row column stay hidden while a row is being
-                    ' edited. cmdSaveIndirizzi_Click shows them again after saving.
+                    ' edited. cmdSaveProdotti_Click shows them again after saving.
                     dgrProdotti.Columns(4).Visible = False
                     dgrProdotti.Columns(IndexSpostaRiga).Visible = False
                 Case 1 ' Prodotto
                     ' A product-type row with an empty quantity and a non-empty amount is a
                     ' return linked to a customer document. Those rows are written by the
-                    ' document branch of cmdSaveIndirizzi_Click, which leaves quantity blank.
+                    ' document branch of cmdSaveProdotti_Click, which leaves quantity blank.
                     If (dgrProdotti.Rows(rowindex).Cells(7).Value.ToString = "" AndAlso dgrProdotti.Rows(rowindex).Cells(12).Value <> "") Then
                         ' modifica reso
                         lblDesGruppi.Visible = False
@@ -54,7 +54,7 @@ Partial Public Class Fattura
                         txt_Imponibile.Text = dgrProdotti.Rows(rowindex).Cells(11).Value
                         txtLordo.Text = dgrProdotti.Rows(rowindex).Cells(12).Value
                         ' The combo key is "type|DDT", the same format that
-                        ' cmdSaveIndirizzi_Click splits back into the type and DDT cells.
+                        ' cmdSaveProdotti_Click splits back into the type and DDT cells.
                         SetDropDownValuePairString(CboDocCliente, TryParse(dgrProdotti.Rows(rowindex).Cells(IndexColTipoRow).Value, "") + "|" + TryParse(dgrProdotti.Rows(rowindex).Cells(IndexColDDT).Value, ""))
                         ' When no item has that key, an entry is added using the row
                         ' description and then selected again, so the linked document still
@@ -249,7 +249,7 @@ Partial Public Class Fattura
             lblDaSaldare.ForeColor = Color.Black
         End If
     End Sub
-    Private Sub cmdSaveIndirizzi_Click(sender As Object, e As EventArgs) Handles cmdSaveProdotti.Click
+    Private Sub cmdSaveProdotti_Click(sender As Object, e As EventArgs) Handles cmdSaveProdotti.Click
         Try
             If Not DatiObbligatoriIndirizzo() Then Exit Sub
             Dim rowNew = New DataGridViewRow()

@@ -33,7 +33,7 @@ Partial Public Class FatturaAcquisto
             mostraErrore(ex)
         End Try
     End Sub
-    Private Sub dgrIndirizzi_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrProdotti.CellClick
+    Private Sub dgrProdotti_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrProdotti.CellClick
         Try
             If e.RowIndex = -1 Then Exit Sub
 
@@ -375,7 +375,7 @@ Partial Public Class FatturaAcquisto
                 'idProd
                 NewRow.Cells(cellIndex).Value = TryParse(row.Item("IdProdotto"), 0)
                 ' Skips columns 2 and 3 (delete and select buttons), which keeps the indexes used
-                ' in dgrIndirizzi_CellClick.
+                ' in dgrProdotti_CellClick.
                 cellIndex += 3
                 'Descr
                 NewRow.Cells(cellIndex).Value = TryParse(row.Item("NomeProdotto"), "")

@@ -17,7 +17,7 @@ Public Class FrmAnteprimaStampa
 
     End Sub
 
-    Private Sub FrmStampa_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmAnteprimaStampa_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Sub provvisoria che visualizza il report appena creato sulla scheda "Anteprima di stampa"
         If File.Exists(nomeFile) Then

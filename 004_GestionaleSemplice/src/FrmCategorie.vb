@@ -268,7 +268,7 @@ Public Class FrmCategorie
         End Try
     End Sub
 
-    Private Sub TipiPagamento_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmCategorie_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             ' InitGriglia must run before LoadLista, which exits when the grid has no columns.
             InitGriglia()

@@ -111,7 +111,7 @@ Public Class FrmEleDocPassivi
         End Try
     End Sub
 
-    Private Sub dgLista_CellClick(sender As Object, e As ZalmeLia.ZalmeLiaArgs) Handles GsGrid.CmdEliminaClick
+    Private Sub dgLista_CmdEliminaClick(sender As Object, e As ZalmeLia.ZalmeLiaArgs) Handles GsGrid.CmdEliminaClick
         Try
             Dim _valori() As String = Split(e.IdValue, "|")
             Using Db = New GSDataModel

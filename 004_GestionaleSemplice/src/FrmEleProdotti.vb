@@ -5,7 +5,7 @@ Imports System.Data.Entity.Infrastructure
 Imports GestionaleSempliceDataModels.PrivateModels
 
 Public Class FrmEleProdotti
-    Private Sub Ordini_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FrmEleProdotti_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             InitGriglia()
             loadCboFiltri()

@@ -266,7 +266,7 @@ Public Class FrmIva
         End Try
     End Sub
 
-    Private Sub TipiPagamento_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
+    Private Sub FrmIva_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         Try
             ' InitGriglia must come before LoadLista, which returns early on a grid without
             ' columns. ClearForm sets RowEdit to -1, its add-mode value.

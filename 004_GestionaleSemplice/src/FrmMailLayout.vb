@@ -105,7 +105,7 @@ Public Class FrmMailLayout
             _valuta = value
         End Set
     End Property
-    Private Sub FrmStampa_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmMailLayout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblMessaggio.Text = "Vuole inviare una mail al cliente con il documento in allegato al seguente indirizzo e-mail?"
         ' The address box starts empty when the customer has no email.
         txtMail.Text = TryParse(Cliente.email, "")

@@ -272,7 +272,7 @@ Public Class FrmMovimenti
         End Try
     End Sub
 
-    Private Sub TipiPagamento_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FrmMovimenti_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             InitGriglia()
             LoadLista()

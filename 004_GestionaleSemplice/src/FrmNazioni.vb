@@ -207,7 +207,7 @@ Public Class FrmNazioni
         End Try
     End Sub
 
-    Private Sub TipiPagamento_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmNazioni_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             ' InitGriglia must run before LoadLista, which exits early when the grid has no
             ' columns.

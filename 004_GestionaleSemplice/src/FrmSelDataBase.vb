@@ -6,7 +6,7 @@ Public Class FrmSelDataBase
         ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
     End Sub
 
-    Private Sub FrmStampa_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FrmSelDataBase_Load(sender As Object, e As EventArgs) Handles Me.Load
         Call LoadLayoutStampa()
         If cboNegozio.Items.Count = 1 Then
             ' The handler is called here with Nothing for sender and e, so it must not read

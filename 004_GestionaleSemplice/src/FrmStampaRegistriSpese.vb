@@ -29,7 +29,7 @@ Public Class FrmStampaRegistriSpese
 
 #Region "Controlli Form"
 
-	Private Sub FrmStampa_Load(sender As Object, e As EventArgs) Handles Me.Load
+	Private Sub FrmStampaRegistriSpese_Load(sender As Object, e As EventArgs) Handles Me.Load
 		Dim Data As Date = Date.Now
 
 		dtDal.Value = Data

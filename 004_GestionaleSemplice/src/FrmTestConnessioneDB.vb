@@ -5,7 +5,7 @@ Public Class FrmTestConnessioneDB
         InitializeComponent()
     End Sub
 
-    Private Sub FrmStampa_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmTestConnessioneDB_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
 
