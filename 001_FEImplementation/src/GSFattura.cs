@@ -33,8 +33,6 @@ namespace FEImplementation
         /// </summary>
         public FluentValidation.Results.ValidationResult CreaFattura(long idFattura)
         {
-            DataModel.Status status = new DataModel.Status();
-            status.Code = "OK";
             // Starts from a private-party invoice instance; the transmitter country is always IT,
             // whatever country the seller record holds.
             FatturaOrdinaria fattura = FatturaOrdinaria.CreateInstance(Instance.Privati);
@@ -156,8 +154,7 @@ namespace FEImplementation
                         // only when non-zero.
                         if (datiDettagioLinea.sconto != 0 || datiDettagioLinea.ImportoSconto != 0)
                         {
-                            string tipo = "SC";
-                            ScontoMaggiorazione scontoMaggiorazione = new ScontoMaggiorazione() { Tipo = tipo };
+                            ScontoMaggiorazione scontoMaggiorazione = new ScontoMaggiorazione() { Tipo = "SC" };
                             if (datiDettagioLinea.ImportoSconto != 0)
                                 scontoMaggiorazione.Importo = datiDettagioLinea.ImportoSconto;
                             if (datiDettagioLinea.sconto != 0)
@@ -174,17 +171,17 @@ namespace FEImplementation
                 List<FE_SelDatiRiepilogo> lstDatiRiepilogo = dal.GetDatiRiepilogoById(idFattura);
                 foreach (FE_SelDatiRiepilogo datiRiepilogo in lstDatiRiepilogo)
                 {
-                    DatiRiepilogo datiRepilogo = new DatiRiepilogo();
-                    datiRepilogo.AliquotaIVA = datiRiepilogo.PIva;
+                    DatiRiepilogo riepilogo = new DatiRiepilogo();
+                    riepilogo.AliquotaIVA = datiRiepilogo.PIva;
                     // The taxable amount is rounded to 2 decimals and the difference is kept as
                     // Arrotondamento, e.g. 10.005 gives 10.01 and 0.005.
-                    decimal rndImp = Math.Round(datiRiepilogo.SubImponibile, 2, MidpointRounding.AwayFromZero);
-                    datiRepilogo.Arrotondamento = rndImp - datiRiepilogo.SubImponibile;
-                    datiRepilogo.ImponibileImporto = rndImp;
-                    datiRepilogo.Imposta = Math.Round(datiRiepilogo.SubImposta, 2, MidpointRounding.AwayFromZero);
-                    datiRepilogo.Natura = datiRiepilogo.Natura;
-                    datiRepilogo.RiferimentoNormativo = datiRiepilogo.RiferimentoNormativo;
-                    fatturaElettronicaBody.DatiBeniServizi.DatiRiepilogo.Add(datiRepilogo);
+                    decimal imponibileArrotondato = Math.Round(datiRiepilogo.SubImponibile, 2, MidpointRounding.AwayFromZero);
+                    riepilogo.Arrotondamento = imponibileArrotondato - datiRiepilogo.SubImponibile;
+                    riepilogo.ImponibileImporto = imponibileArrotondato;
+                    riepilogo.Imposta = Math.Round(datiRiepilogo.SubImposta, 2, MidpointRounding.AwayFromZero);
+                    riepilogo.Natura = datiRiepilogo.Natura;
+                    riepilogo.RiferimentoNormativo = datiRiepilogo.RiferimentoNormativo;
+                    fatturaElettronicaBody.DatiBeniServizi.DatiRiepilogo.Add(riepilogo);
                 }
                 
 
@@ -204,8 +201,7 @@ namespace FEImplementation
                 fattura.WriteXml(stdWriter);
             }
 
-            ValidationResult result = fattura.Validate();
-            return result;
+            return fattura.Validate();
         }
     }
 }

@@ -38,7 +38,7 @@ namespace GestionaleSempliceDataModels
                 FiltroIdNumDoc = IdNumDoc;
             }
 
-            short[] allowedStatus = { tipologia };
+            short[] tipologieAmmesse = { tipologia };
             // When credit notes are not numbered on their own, invoices and credit notes share one
             // sequence, and both types are searched.
             if (!NumeraSeparatamenteNCF)
@@ -46,14 +46,14 @@ namespace GestionaleSempliceDataModels
                 
                 if (tipologia == (short)enTipodocumento.Fatture_di_vendita || tipologia == (short)enTipodocumento.Note_di_credito_da_clienti)
                 {
-                    allowedStatus = new short[] { short.Parse(((short)enTipodocumento.Note_di_credito_da_clienti).ToString()), short.Parse(((short)enTipodocumento.Fatture_di_vendita).ToString()) };
+                    tipologieAmmesse = new short[] { (short)enTipodocumento.Note_di_credito_da_clienti, (short)enTipodocumento.Fatture_di_vendita };
                 }
 
             }
 
             
 
-            lsProgressivo = _db.Ordine.Where(p => allowedStatus.Contains(p.tipologia) && p.dataOrdine.Value.Year == Anno && p.IdNumDoc == FiltroIdNumDoc)
+            lsProgressivo = _db.Ordine.Where(p => tipologieAmmesse.Contains(p.tipologia) && p.dataOrdine.Value.Year == Anno && p.IdNumDoc == FiltroIdNumDoc)
                                       .OrderByDescending(p => p.numero)
                                       .Select(p => p.numero)
                                       .FirstOrDefault();
@@ -86,7 +86,7 @@ namespace GestionaleSempliceDataModels
                 FiltroIdNumDoc = IdNumDoc;
             }
 
-            short[] allowedStatus = { tipologia };
+            short[] tipologieAmmesse = { tipologia };
             // Same shared invoice/credit note sequence as getNewProgressivo. The two rules must
             // stay identical, or a number one method hands out could be rejected by the other.
             if (!NumeraSeparatamenteNCF)
@@ -94,7 +94,7 @@ namespace GestionaleSempliceDataModels
 
                 if (tipologia == (short)enTipodocumento.Fatture_di_vendita || tipologia == (short)enTipodocumento.Note_di_credito_da_clienti)
                 {
-                    allowedStatus = new short[] { short.Parse(((short)enTipodocumento.Note_di_credito_da_clienti).ToString()), short.Parse(((short)enTipodocumento.Fatture_di_vendita).ToString()) };
+                    tipologieAmmesse = new short[] { (short)enTipodocumento.Note_di_credito_da_clienti, (short)enTipodocumento.Fatture_di_vendita };
                 }
 
             }
@@ -104,14 +104,14 @@ namespace GestionaleSempliceDataModels
             // same day may come in any number order.
             lsProgressivo = _db.Ordine.Where(p => 
                 ((DbFunctions.TruncateTime(p.dataOrdine.Value) < DbFunctions.TruncateTime(Data) &&
-                allowedStatus.Contains(p.tipologia) && 
+                tipologieAmmesse.Contains(p.tipologia) && 
                 p.dataOrdine.Value.Year == Data.Year && p.IdNumDoc == FiltroIdNumDoc && 
                 p.numero > Progressivo)
                 || (DbFunctions.TruncateTime(p.dataOrdine.Value) > DbFunctions.TruncateTime(Data) &&
-                allowedStatus.Contains(p.tipologia) &&
+                tipologieAmmesse.Contains(p.tipologia) &&
                 p.dataOrdine.Value.Year == Data.Year && p.IdNumDoc == FiltroIdNumDoc &&
                 p.numero < Progressivo)
-                || (allowedStatus.Contains(p.tipologia) &&
+                || (tipologieAmmesse.Contains(p.tipologia) &&
                 p.dataOrdine.Value.Year == Data.Year && p.IdNumDoc == FiltroIdNumDoc &&
                 p.numero == Progressivo))
                 && p.idOrdine != IdOrdine                
@@ -137,7 +137,7 @@ namespace GestionaleSempliceDataModels
             try
             {
 
-                Dictionary<int, string> docTrapid = new Dictionary<int, string>()
+                Dictionary<int, string> descrizioni = new Dictionary<int, string>()
                                                     {
                                                         {(int)enTipodocumento.Fatture_di_vendita , "Fattura" },
                                                         {(int)enTipodocumento.Ricevute_Fiscali , "Ricevuta Fiscale" },
@@ -147,7 +147,7 @@ namespace GestionaleSempliceDataModels
                                                         {(int)enTipodocumento.Ordini_da_clienti, "Ordine" }
                                                     };
 
-                return docTrapid[id];
+                return descrizioni[id];
             }
             catch (Exception)
             {
@@ -162,7 +162,7 @@ namespace GestionaleSempliceDataModels
             try
             {
 
-                Dictionary<int, string> docTrapid = new Dictionary<int, string>()
+                Dictionary<int, string> descrizioni = new Dictionary<int, string>()
                                                     {
                                                         {(int)enSottoTipoDocumento.Sottotipo_Fattura , "Fattura" },
                                                         {(int)enSottoTipoDocumento.Sottotipo_Fattura_Accompagnatoria , "Fattura Accompagnatoria" },
@@ -170,7 +170,7 @@ namespace GestionaleSempliceDataModels
                                                         {(int)enSottoTipoDocumento.Sottotipo_Fattura_Acconto_Parz , "Fattura Acconto" }
                                                     };
 
-                return docTrapid[id];
+                return descrizioni[id];
             }
             catch (Exception)
             {

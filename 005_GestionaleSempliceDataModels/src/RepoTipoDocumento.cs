@@ -26,10 +26,10 @@ namespace GestionaleSempliceDataModels
         {
             // Type 2 is left out unless NumeraSeparatamenteNCF is true. The list is not cached and
             // is read fresh on each call.
-            List<GestionaleSempliceDataModels.PrivateModels.KeyValuePair> Listaunita = _db.Bas_TipologiaDocumento.Where(p => ((!NumeraSeparatamenteNCF && p.IdTipoDoc != 2) || NumeraSeparatamenteNCF)).OrderBy(p => p.DesTipoDoc).
+            List<GestionaleSempliceDataModels.PrivateModels.KeyValuePair> listaTipiDocumento = _db.Bas_TipologiaDocumento.Where(p => ((!NumeraSeparatamenteNCF && p.IdTipoDoc != 2) || NumeraSeparatamenteNCF)).OrderBy(p => p.DesTipoDoc).
                  Select(p => new GestionaleSempliceDataModels.PrivateModels.KeyValuePair { Key = p.IdTipoDoc, Value = p.DesTipoDoc }).ToList();
-            Listaunita.Insert(0, new GestionaleSempliceDataModels.PrivateModels.KeyValuePair { Key = 0, Value = "" });
-            return Listaunita;
+            listaTipiDocumento.Insert(0, new GestionaleSempliceDataModels.PrivateModels.KeyValuePair { Key = 0, Value = "" });
+            return listaTipiDocumento;
         }
 
 

@@ -165,9 +165,9 @@ namespace WebAPIB2BTest
                 // request stream is opened.
                 objRequest.ContentLength = buffer.Length;
 
-                using (Stream reqst = objRequest.GetRequestStream())
+                using (Stream requestStream = objRequest.GetRequestStream())
                 {
-                    reqst.Write(buffer, 0, buffer.Length);
+                    requestStream.Write(buffer, 0, buffer.Length);
                 }
 
 
@@ -187,9 +187,9 @@ namespace WebAPIB2BTest
 
 
 
-                    using (var respstrem = objResponse.GetResponseStream())
+                    using (var responseStream = objResponse.GetResponseStream())
                     {
-                        using (var sr = new StreamReader(respstrem, enc))
+                        using (var sr = new StreamReader(responseStream, enc))
                         {
                             result = sr.ReadToEnd();
                         }

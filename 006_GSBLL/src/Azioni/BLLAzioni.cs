@@ -67,19 +67,19 @@ namespace GSBLL.Azioni
                 var elenco = new List<AzioneSend>();
                 foreach (var az in this._repoAzioni.getAzioniOdierneDaEseguire(idtipoazione))
                 {
-                    var altro = new AzioneSend();
-                    altro.DataPreCarico = az.DataPreCarico;
-                    altro.IdAzione = az.IdAzione;
-                    altro.DesEsitoAzione = az.DesEsitoAzione;
-                    altro.TestoAzione = az.TestoAzione;
-                    altro.OggettoAzione = az.OggettoAzione;
-                    altro.Cellulare = az.Cellulare;
-                    altro.Email = az.Email;
-                    altro.IdTipoAzione = az.IdTipoAzione;
-                    altro.DataAzione = az.DataAzione;
-                    altro.IdAccountEmail = az.IdAccountEmail;
+                    var azione = new AzioneSend();
+                    azione.DataPreCarico = az.DataPreCarico;
+                    azione.IdAzione = az.IdAzione;
+                    azione.DesEsitoAzione = az.DesEsitoAzione;
+                    azione.TestoAzione = az.TestoAzione;
+                    azione.OggettoAzione = az.OggettoAzione;
+                    azione.Cellulare = az.Cellulare;
+                    azione.Email = az.Email;
+                    azione.IdTipoAzione = az.IdTipoAzione;
+                    azione.DataAzione = az.DataAzione;
+                    azione.IdAccountEmail = az.IdAccountEmail;
 
-                    elenco.Add(altro);
+                    elenco.Add(azione);
                 }
                 return elenco;
 
