@@ -270,7 +270,7 @@ Partial Public Class Fattura
                 ' Catch.
                 If Convert.ToBoolean(ContributiAbilita.getValore()) = True And tipologia <> 6 And IdSottoTipoFattura <> 4 Then
                     Me.ckbContributiAbilita.Checked = Convert.ToBoolean(ContributiAbilita.getValore())
-                    Me.txtContributiDes.Text = CType(Utility.TryParse(ContributiDes.getValore(), ""), String)
+                    Me.txtContributiDes.Text = Utility.TryParse(ContributiDes.getValore(), "")
                     Me.txtContributiVal.Text = Utility.EuroOut(ContributiVal.getValore(), "2")
 
                     Me.txtContributiImporto.Visible = True

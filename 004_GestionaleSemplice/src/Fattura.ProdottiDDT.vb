@@ -209,7 +209,7 @@ NextElements:
             If CboDocCliente.SelectedItem Is Nothing OrElse CType(CboDocCliente.SelectedItem, GestionaleSempliceDataModels.PrivateModels.KeyValuePairString).Key = "0" Then Exit Sub
 
             'modifica 03/08/2018
-            'gestione pagamenti mantis: 5691
+            'gestione pagamenti
             Dim items = CType(CboDocCliente.SelectedItem, GestionaleSempliceDataModels.PrivateModels.KeyValuePairString)
             IdDocumento = TryParse(items.Key.Split("|")(1), 0)
 

@@ -386,7 +386,7 @@ Partial Public Class FatturaAcquisto
                 MyRow.Cells(column).Value = Utility.TryParse(txt_testoLibero.Text, "")
                 MyRow.Cells(IndexColTipoRow).Value = "5"
             Else
-                MyRow.Cells(column).Value = CStr(CboProdotto.Text)
+                MyRow.Cells(column).Value = CboProdotto.Text
                 MyRow.Cells(IndexColTipoRow).Value = "1"
 
             End If
@@ -405,12 +405,12 @@ Partial Public Class FatturaAcquisto
             If iva > -1 Then
                 MyRow.Cells(column).Value = iva
             Else
-                MyRow.Cells(column).Value = CStr("")
+                MyRow.Cells(column).Value = ""
             End If
             column = column + 1
             MyRow.Cells(column).Value = txt_Imponibile.Text
             column = column + 1
-            MyRow.Cells(column).Value = CStr(txtLordo.Text)
+            MyRow.Cells(column).Value = txtLordo.Text
             column = column + 1
             MyRow.Cells(column).Value = Utility.TryParse(CboContoSpese.SelectedValue, 0)
             ' An edited row is already in the grid, so only new rows are added.

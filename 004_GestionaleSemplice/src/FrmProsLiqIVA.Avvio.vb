@@ -143,7 +143,7 @@ Partial Public Class FrmProsLiqIVA
                 ' Format with "00" pads day and month to two digits, so 5 becomes "05".
                 fileName += "dal " + Format(dtpDataDal.Value.Day, "00") + "-" + Format(dtpDataDal.Value.Month, "00") + "-" + dtpDataDal.Value.Year.ToString + " al " + Format(dtpDataAl.Value.Day, "00") + "-" + Format(dtpDataAl.Value.Month, "00") + "-" + dtpDataAl.Value.Year.ToString
             Else
-                fileName += cboPartizione.Text.ToString + " " + cboAnno.SelectedValue.ToString
+                fileName += cboPartizione.Text + " " + cboAnno.SelectedValue.ToString
             End If
 
             ' Only a non-empty sign marks the file name as amount-filtered; an amount with no sign
@@ -216,7 +216,7 @@ Partial Public Class FrmProsLiqIVA
             If ckbSelezionaDate.Checked = True Then
                 fileName += "dal " + Format(dtpDataDal.Value.Day, "00") + "-" + Format(dtpDataDal.Value.Month, "00") + "-" + dtpDataDal.Value.Year.ToString + " al " + Format(dtpDataAl.Value.Day, "00") + "-" + Format(dtpDataAl.Value.Month, "00") + "-" + dtpDataAl.Value.Year.ToString
             Else
-                fileName += cboPartizione.Text.ToString + " " + cboAnno.SelectedValue.ToString
+                fileName += cboPartizione.Text + " " + cboAnno.SelectedValue.ToString
             End If
 
 

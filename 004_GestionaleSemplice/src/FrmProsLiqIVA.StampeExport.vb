@@ -42,7 +42,7 @@ Partial Public Class FrmProsLiqIVA
                 str &= ("dal " & Format(dtpDataDal.Value.Day, "00") & "-" & Format(dtpDataDal.Value.Month, "00") & "-" & dtpDataDal.Value.Year.ToString & " al " & Format(dtpDataAl.Value.Day, "00") & "-" & Format(dtpDataAl.Value.Month, "00") & "-" & dtpDataAl.Value.Year.ToString)
 
             Else
-                str &= (cboPartizione.Text.ToString & " " & cboAnno.SelectedValue.ToString)
+                str &= (cboPartizione.Text & " " & cboAnno.SelectedValue.ToString)
 
             End If
             ' Choosing a sign marks the file name, so a filtered printout can be told apart from a
@@ -139,7 +139,7 @@ Partial Public Class FrmProsLiqIVA
                 str &= ("dal " & Format(dtpDataDal.Value.Day, "00") & "-" & Format(dtpDataDal.Value.Month, "00") & "-" & dtpDataDal.Value.Year.ToString & " al " & Format(dtpDataAl.Value.Day, "00") & "-" & Format(dtpDataAl.Value.Month, "00") & "-" & dtpDataAl.Value.Year.ToString)
 
             Else
-                str &= (cboPartizione.Text.ToString & " " & cboAnno.SelectedValue.ToString)
+                str &= (cboPartizione.Text & " " & cboAnno.SelectedValue.ToString)
 
             End If
             If SegnoImp <> "" Then
@@ -199,7 +199,7 @@ Partial Public Class FrmProsLiqIVA
                 str &= ("dal " & Format(dtpDataDal.Value.Day, "00") & "-" & Format(dtpDataDal.Value.Month, "00") & "-" & dtpDataDal.Value.Year.ToString & " al " & Format(dtpDataAl.Value.Day, "00") & "-" & Format(dtpDataAl.Value.Month, "00") & "-" & dtpDataAl.Value.Year.ToString)
 
             Else
-                str &= (cboPartizione.Text.ToString & " " & cboAnno.SelectedValue.ToString)
+                str &= (cboPartizione.Text & " " & cboAnno.SelectedValue.ToString)
 
             End If
             If SegnoImp <> "" Then
@@ -255,7 +255,7 @@ Partial Public Class FrmProsLiqIVA
                 strNomeFile &= ("dal " & Format(dtpDataDal.Value.Day, "00") & "-" & Format(dtpDataDal.Value.Month, "00") & "-" & dtpDataDal.Value.Year.ToString & " al " & Format(dtpDataAl.Value.Day, "00") & "-" & Format(dtpDataAl.Value.Month, "00") & "-" & dtpDataAl.Value.Year.ToString)
 
             Else
-                strNomeFile &= (cboPartizione.Text.ToString & " " & cboAnno.SelectedValue.ToString)
+                strNomeFile &= (cboPartizione.Text & " " & cboAnno.SelectedValue.ToString)
 
             End If
             If SegnoImp <> "" Then

@@ -101,7 +101,7 @@ Partial Public Class StampaDaLayout
             row = tabella.AddRow()
             row.HeadingFormat = True
             row.Style = "Intestazione"
-            row.Cells(CInt(0)).AddParagraph(Utility.TryParseDefault(drL("Etichetta"), "Pagamenti"))
+            row.Cells(0).AddParagraph(Utility.TryParseDefault(drL("Etichetta"), "Pagamenti"))
             ' Takes the text before the first "m" and turns "." into "," so the number parses with
             ' a comma decimal; "30.5mm" gives 30.5.
             altezza = Utility.TryParse(Left(drL("Height"), drL("Height").ToString().IndexOf("m")).Replace(".", ","), 0.0)
@@ -116,7 +116,7 @@ Partial Public Class StampaDaLayout
             ' gives 22 mm.
             row.Height = Utility.TryParse(altezza - altezzaLabel, "") & "mm"
             Dim contatore As Integer = 0
-            Dim cellaprodotto As Paragraph = row.Cells(CInt(0)).AddParagraph()
+            Dim cellaprodotto As Paragraph = row.Cells(0).AddParagraph()
 
             ' All payments go into one paragraph of one cell, not one row each.
             For Each dr As DataRow In dsPagamenti.Tables(0).Rows
@@ -157,10 +157,10 @@ Partial Public Class StampaDaLayout
         Dim drP As DataRow
         ' The layout must hold a row for module 43, and one for 45 below; otherwise indexing (0)
         ' throws.
-        drP = dslayout.Tables(0).Select("IdModulo = " & CStr(43))(0)
+        drP = dslayout.Tables(0).Select("IdModulo = " & 43)(0)
 
         Dim drt As DataRow
-        drt = dslayout.Tables(0).Select("IdModulo = " & CStr(45))(0)
+        drt = dslayout.Tables(0).Select("IdModulo = " & 45)(0)
 
         Dim Borders As String
         Borders = Utility.TryParse(drt("Borders"), "")
@@ -211,7 +211,7 @@ Partial Public Class StampaDaLayout
                 ' Columns are read in ColumnItem order, the same order used for alignment below.
                 ' i0 advances for every layout column, even an unknown type, so cells stay under
                 ' their columns and an unknown type leaves its cell empty.
-                For Each drLP0 In dslayout.Tables(0).Select("IdModulo = " & CStr(44), "ColumnItem ASC")
+                For Each drLP0 In dslayout.Tables(0).Select("IdModulo = " & 44, "ColumnItem ASC")
                     Select Case drLP0("TipoEtichetta")
                         Case "stringa"
                             strcelladatorigaProdotto = Utility.TryParse(dr0(drLP0("ColonnaDBProdotti")), "")
@@ -264,7 +264,7 @@ Partial Public Class StampaDaLayout
         Dim t As Integer = 0
         ' Alignment is set by column index after filling, so it must follow the same ColumnItem
         ' order as the cells.
-        For Each drLP In dslayout.Tables(0).Select("IdModulo = " & CStr(44), "ColumnItem ASC")
+        For Each drLP In dslayout.Tables(0).Select("IdModulo = " & 44, "ColumnItem ASC")
             If InStr(Utility.TryParseDefault(drLP("TextAlign"), ""), "Left") Then
                 tabellaP.Columns(CInt(i)).Format.Alignment = ParagraphAlignment.Left
             ElseIf InStr(Utility.TryParseDefault(drLP("TextAlign"), ""), "Right") Then

@@ -85,8 +85,6 @@ Public Class StampaProsLiqIVA
         tbPS.Rows.Height = 20
         tbPS.Rows.VerticalAlignment = MigraDoc.DocumentObjectModel.Tables.VerticalAlignment.Top
 
-        Dim DXColD As Double = ((mygfx.PageSize.Width - 240 - XmargineS - XmargineD) / 2)
-
         ' The widths add up to 535 points. That is the drawable width of a 595-point page with
         ' 30-point margins on each side.
         tbPS.AddColumn(255)
