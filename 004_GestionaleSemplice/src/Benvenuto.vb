@@ -182,8 +182,8 @@ Public Class Benvenuto
         Cursor = Cursors.WaitCursor
         Dim f As New Fattura()
         f.idOrdine = 0
-        f.tipologia = 1
-        f.IdSottoTipoFattura = 1
+        f.tipologia = EnumTipologieDocumenti.FATTURA
+        f.IdSottoTipoFattura = IdSottotipo.Immediata
         f.ShowDialog()
         f.Dispose()
         Cursor = Cursors.Default

@@ -69,7 +69,7 @@ Partial Public Class Fattura
 
             ' Shipping fields are used only by subtype 2 and transport documents. For every other
             ' document the tab is removed and IBSpedizione stays False.
-            If IdSottoTipoFattura = 2 OrElse tipologia = EnumTipologieDocumenti.DOCUMENTO_TRASPORTO Then
+            If IdSottoTipoFattura = IdSottotipo.Accompagnatoria OrElse tipologia = EnumTipologieDocumenti.DOCUMENTO_TRASPORTO Then
                 IBSpedizione = True
                 LoadPorto()
                 LoadAspettoBeni()
@@ -86,7 +86,7 @@ Partial Public Class Fattura
 
 
             '----Parcelle layout
-            If IdSottoTipoFattura = 4 Then
+            If IdSottoTipoFattura = IdSottotipo.Acconto Then
                 Me.lblDesGruppi.Visible = False
                 Me.chk_testolibero.Visible = False
                 Me.CboGruppi.Visible = False
@@ -107,7 +107,7 @@ Partial Public Class Fattura
             End If
 
             ' Subtype 3 gets the same layout but keeps the expense panel visible.
-            If IdSottoTipoFattura = 3 Then
+            If IdSottoTipoFattura = IdSottotipo.Differita Then
                 Me.lblDesGruppi.Visible = False
                 Me.CboGruppi.Visible = False
                 Me.chk_testolibero.Visible = False
@@ -131,7 +131,7 @@ Partial Public Class Fattura
 
             ' Subtype 3 never allows adding product lines; DisabilitaInsertProdotti enforces this
             ' whatever it is passed.
-            If IdSottoTipoFattura = 3 Then
+            If IdSottoTipoFattura = IdSottotipo.Differita Then
                 DisabilitaInsertProdotti(False)
             End If
 
@@ -165,7 +165,7 @@ Partial Public Class Fattura
             LoadValute()
 
             ' A transport document has no payments, balances or expenses, so IBPagamenti is False.
-            If tipologia = 6 Then
+            If tipologia = EnumTipologieDocumenti.DOCUMENTO_TRASPORTO Then
                 LoadTipoDocTrasporto()
                 pnl_ImportiSaldi.Visible = False
                 tabExtras.TabPages.Remove(tabPagamenti)
@@ -174,13 +174,13 @@ Partial Public Class Fattura
 
             End If
 
-            If tipologia = 7 OrElse tipologia = 3 Then
+            If tipologia = EnumTipologieDocumenti.ORDINECLIENTE OrElse tipologia = EnumTipologieDocumenti.PREVENTIVO Then
                 'ordine e preventivo
                 Me.lbl_DocCliente.Visible = False
                 Me.CboDocCliente.Visible = False
             End If
 
-            If tipologia = 7 Then
+            If tipologia = EnumTipologieDocumenti.ORDINECLIENTE Then
                 LoadStatoOrdine()
             End If
 
@@ -268,7 +268,7 @@ Partial Public Class Fattura
                 ' Unlike the flags read through TryParse, Convert.ToBoolean has no fallback, so a
                 ' value that is not a Boolean makes it throw and the load stops at the outer
                 ' Catch.
-                If Convert.ToBoolean(ContributiAbilita.getValore()) = True And tipologia <> 6 And IdSottoTipoFattura <> 4 Then
+                If Convert.ToBoolean(ContributiAbilita.getValore()) = True And tipologia <> EnumTipologieDocumenti.DOCUMENTO_TRASPORTO And IdSottoTipoFattura <> IdSottotipo.Acconto Then
                     Me.ckbContributiAbilita.Checked = Convert.ToBoolean(ContributiAbilita.getValore())
                     Me.txtContributiDes.Text = Utility.TryParse(ContributiDes.getValore(), "")
                     Me.txtContributiVal.Text = Utility.EuroOut(ContributiVal.getValore(), "2")
@@ -439,7 +439,7 @@ Partial Public Class Fattura
             End If
 
             ' No transport document is offered from type 3.
-            If tipologia <> 3 AndAlso Utility.CountDDT() Then
+            If tipologia <> EnumTipologieDocumenti.PREVENTIVO AndAlso Utility.CountDDT() Then
 
                 Dim AddSubNuovo As New MenuItem("Documento di trasporto", New EventHandler(AddressOf MenuNuovoClick))
                 AddSubNuovo.Tag = "6|0|" & EnumTipologieDocumenti.ORDINECLIENTE
@@ -569,7 +569,7 @@ Partial Public Class Fattura
 
     Private Sub DisabilitaInsertProdotti(CheckorApply As Boolean)
         ' For subtype 3 every product-entry control is disabled, even when True is passed.
-        If IdSottoTipoFattura = 3 Then
+        If IdSottoTipoFattura = IdSottotipo.Differita Then
             CheckorApply = False
         End If
         Me.chk_testolibero.Enabled = CheckorApply

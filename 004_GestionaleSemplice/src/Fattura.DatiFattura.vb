@@ -114,7 +114,7 @@ Partial Public Class Fattura
         cboNumerazione.ValueMember = "IdNumDoc"
         Dim valTipo As Integer = tipologia
         ' Type 2 uses the numbering list of type 1 unless NumeraSeparatamenteNCF is set.
-        If tipologia = 2 AndAlso Not NumeraSeparatamenteNCF Then valTipo = 1
+        If tipologia = EnumTipologieDocumenti.NOTACREDITO AndAlso Not NumeraSeparatamenteNCF Then valTipo = 1
 
         Dim t As New RepoNumerazioneDocumenti
         cboNumerazione.DataSource = t.ListaNumerazioneDocumentiAttivi(valTipo)

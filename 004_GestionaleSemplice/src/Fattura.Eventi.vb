@@ -200,7 +200,7 @@ Partial Public Class Fattura
 
         'prima di visualizzare controllo che ce ne sia almeno uno (se st_Fattura_Immediata no xkè si svalorizza in fase di update)
         'st_Ddt_SuGiacenza, st_Fattura_DifferitaPerordineSuGiacenza
-        If tipologia <> 7 AndAlso IdSottoTipoFattura <> 3 Then
+        If tipologia <> EnumTipologieDocumenti.ORDINECLIENTE AndAlso IdSottoTipoFattura <> IdSottotipo.Differita Then
 
             ' The warehouse reason is shown only if at least one product row (type 1) has the
             ' movement flag set to 1. An empty grid hides it.
@@ -244,7 +244,7 @@ Partial Public Class Fattura
         Dim ivaProdotto As Iva = New RepoIva().getIvaById(IdIva)
         codice_iva = ivaProdotto.tasso
 
-        If IdSottoTipoFattura = 4 Then
+        If IdSottoTipoFattura = IdSottotipo.Acconto Then
 
             '**** cas speciale Acquisto DEd lordo decreto
 
@@ -620,7 +620,7 @@ Partial Public Class Fattura
 
         If dgrPagamenti.Rows.Count = 0 AndAlso totaleFatturaDaSaldareTemp <> 0 Then
             txtImportoPagamento.Text = TxtTotaleDovuto.Text
-            chkSaldato.Checked = IdSottoTipoFattura = 4 'actacquisto buono valore per il magazzino dare valore di saldato 
+            chkSaldato.Checked = IdSottoTipoFattura = IdSottotipo.Acconto 'actacquisto buono valore per il magazzino dare valore di saldato 
             ' Goes through the normal save path, so DatiObbligatoriPagamento still applies. If it
             ' rejects the data, no row is added and the sum check below fails.
             cmdSavePagamento_Click(Nothing, Nothing)

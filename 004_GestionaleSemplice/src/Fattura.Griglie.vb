@@ -38,8 +38,8 @@ Partial Public Class Fattura
                 Dim IdDDT As Long = TryParse(dr("IdDDT"), 0)
                 ' When duplicating, only lines with IdTipologiaRow = 1 are copied. Their DDT link
                 ' is reset to 0, so the copy carries no transport document id.
-                If Not Duplica OrElse IdTipologiaRow = 1 Then
-                    If Duplica AndAlso IdTipologiaRow = 1 Then IdDDT = 0
+                If Not Duplica OrElse IdTipologiaRow = PrivateModels.Enum.TipoDettaglioFattura.NORMALE Then
+                    If Duplica AndAlso IdTipologiaRow = PrivateModels.Enum.TipoDettaglioFattura.NORMALE Then IdDDT = 0
                     gRow.Cells(i).Value = TryParse(dr("IdProdOrdine"), 0)
                     i += 1
                     gRow.Cells(i).Value = TryParse(dr("idProdotto"), 0)
@@ -48,9 +48,9 @@ Partial Public Class Fattura
                     ' skips the two image columns (4, 5) to reach the description at 6.
                     gRow.Cells(i).Value = "" 'lotto
                     ' Cells 4 and 5 are the Elimina and Modifica image columns. A transparent
-                    ' bitmap replaces their icon: only the delete icon on advance-payment lines
+                    ' bitmap replaces their icon: only the delete icon on the lines of a deferred invoice
                     ' other than type 6, both icons on lines that have a linked record.
-                    If IdSottoTipoFattura = 3 AndAlso IdTipologiaRow <> 6 Then '3=Acconto
+                    If IdSottoTipoFattura = IdSottotipo.Differita AndAlso IdTipologiaRow <> TipoRige.DDT Then
                         gRow.Cells(4).Value = New Bitmap(My.Resources.trasparente22)
                     ElseIf TryParse(dr("ExistsCollegato"), 0) = 1 Then
                         gRow.Cells(4).Value = New Bitmap(My.Resources.trasparente22)
@@ -62,7 +62,7 @@ Partial Public Class Fattura
                     gRow.Cells(i).Value = TryParse(dr("nome"), "")
                     ' Type 4 lines leave quantity and price blank and show no discount. Only VAT,
                     ' taxable and gross amounts are filled.
-                    If IdTipologiaRow = 4 Then
+                    If IdTipologiaRow = TipoRige.ACCONTO Then
                         i += 1
                         gRow.Cells(i).Value = ""
                         i += 1
@@ -149,7 +149,7 @@ Partial Public Class Fattura
             End If
         End If
         ' Runs for every subtype except 4, whether or not any line was loaded.
-        If Me.IdSottoTipoFattura <> 4 Then
+        If Me.IdSottoTipoFattura <> IdSottotipo.Acconto Then
             DisabilitaInsertProdotti(True)
             DisabilitaInsertDocumenti(True)
         End If
@@ -204,7 +204,7 @@ Partial Public Class Fattura
         dgTxt = New DataGridViewTextBoxColumn
         ' Subtype 4 lists documents rather than products: a wider description column and hidden
         ' quantity, price and discount.
-        If Me.IdSottoTipoFattura = 4 Then
+        If Me.IdSottoTipoFattura = IdSottotipo.Acconto Then
             dgTxt.HeaderText = "Documento"
             dgTxt.Width = 430
         Else
@@ -216,18 +216,18 @@ Partial Public Class Fattura
         dgTxt = New DataGridViewTextBoxColumn
         dgTxt.HeaderText = "Q.ta"
         dgTxt.DefaultCellStyle = styleCentered
-        dgTxt.Visible = Not Me.IdSottoTipoFattura = 4
+        dgTxt.Visible = Not Me.IdSottoTipoFattura = IdSottotipo.Acconto
         dgTxt.Width = 50
         Me.dgrProdotti.Columns.Add(dgTxt)
         dgTxt = New DataGridViewTextBoxColumn
         dgTxt.HeaderText = "Prezzo"
-        dgTxt.Visible = Not Me.IdSottoTipoFattura = 4
+        dgTxt.Visible = Not Me.IdSottoTipoFattura = IdSottotipo.Acconto
         dgTxt.DefaultCellStyle = styleCentered
         dgTxt.Width = 90
         Me.dgrProdotti.Columns.Add(dgTxt)
         dgTxt = New DataGridViewTextBoxColumn
         dgTxt.HeaderText = "Sconto %"
-        dgTxt.Visible = Not Me.IdSottoTipoFattura = 4
+        dgTxt.Visible = Not Me.IdSottoTipoFattura = IdSottotipo.Acconto
         dgTxt.DefaultCellStyle = styleCentered
         dgTxt.Width = 70
         Me.dgrProdotti.Columns.Add(dgTxt)
@@ -363,7 +363,7 @@ Partial Public Class Fattura
         dgTxt.HeaderText = "Saldato"
         dgTxt.DefaultCellStyle = styleCentered
         ' The paid column is hidden when tipologia is 7.
-        dgTxt.Visible = Not Me.tipologia = 7
+        dgTxt.Visible = Not Me.tipologia = EnumTipologieDocumenti.ORDINECLIENTE
         dgTxt.Width = 60
         Me.dgrPagamenti.Columns.Add(dgTxt)
         dgTxt = New DataGridViewTextBoxColumn

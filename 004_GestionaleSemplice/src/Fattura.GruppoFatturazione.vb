@@ -37,7 +37,7 @@ Partial Public Class Fattura
                     row.Cells(IndexSiglaMisura).Value = p.Siglamisura
                     row.Cells(IndexRiferimento).Value = p.Riferimento
                     row.Cells(IndexTipologiaProdotto).Value = p.IdTipoProd
-                    If p.FlgMovMagazzino = 1 AndAlso tipologia <> 3 AndAlso tipologia <> 7 Then
+                    If p.FlgMovMagazzino = 1 AndAlso tipologia <> EnumTipologieDocumenti.PREVENTIVO AndAlso tipologia <> EnumTipologieDocumenti.ORDINECLIENTE Then
                         lbl_desmovmaga.Visible = True
                         CboCausale.Visible = True
                     End If

@@ -65,7 +65,7 @@ Partial Public Class Fattura
 
                     ' A type 4 row is skipped when a grid row already carries the same order id in
                     ' IndexOrdineOriginarioFAcconto, so the same adjustment is never added twice.
-                    If TipoRow = 4 Then 'cerchiamo se già presente un ddt collegato
+                    If TipoRow = TipoRige.ACCONTO Then 'cerchiamo se già presente un ddt collegato
                         Dim footerFocus = False
                         For jj As Integer = 0 To dgrProdotti.Rows.Count - 1
                             If IdOrdineRiga = dgrProdotti.Rows(jj).Cells(IndexOrdineOriginarioFAcconto).Value Then
@@ -92,7 +92,7 @@ Partial Public Class Fattura
                     c += 1
                     row.Cells(c).Value = ""
 
-                    If IdSottoTipoFattura = 3 OrElse TipoRow = 4 Then
+                    If IdSottoTipoFattura = IdSottotipo.Differita OrElse TipoRow = TipoRige.ACCONTO Then
                         Dim StatusOrdine As Bitmap = New Bitmap(My.Resources.trasparente22)
                         row.Cells(4).Value = StatusOrdine
                     End If
@@ -187,7 +187,7 @@ NextElements:
             If IdDDT = 0 OrElse IdDDT = TryParse(dgrProdotti.Rows(i).Cells(IndexColDDT).Value, 0) Then
                 idRow = TryParse(dgrProdotti.Rows(i).Cells(0).Value, 0)
                 If idRow > 0 Then ListaDelProdotti.Add(idRow)
-                If tipologia = 1 AndAlso TryParse(dgrProdotti.Rows(i).Cells(IndexColTipoRow).Value, -1) = 4 Then
+                If tipologia = EnumTipologieDocumenti.FATTURA AndAlso TryParse(dgrProdotti.Rows(i).Cells(IndexColTipoRow).Value, -1) = TipoRige.ACCONTO Then
                     ListaBonificaFattAcconto.Add(CLng(TryParse(dgrProdotti.Rows(i).Cells(IndexOrdineOriginarioFAcconto).Value, 0)))
                 End If
                 dgrProdotti.Rows.RemoveAt(i)
@@ -215,7 +215,7 @@ NextElements:
 
             ' Subtype 4 only copies the advance payment amount of the selected order into the
             ' gross field and never adds rows.
-            If IdSottoTipoFattura = 4 Then
+            If IdSottoTipoFattura = IdSottotipo.Acconto Then
 
                 Using ctx As New GestionaleSempliceDataModels.GSDataModel
 
@@ -310,7 +310,7 @@ NextElements:
         Try
             ' Subtype 4 works from the gross amount, the other subtypes from price, quantity and
             ' discount.
-            If IdSottoTipoFattura = 4 Then
+            If IdSottoTipoFattura = IdSottotipo.Acconto Then
                 CalcolaImponibileDettaglio_DaLordo(Nothing, Nothing)
             Else
                 CalcolaImponibileDettaglio()

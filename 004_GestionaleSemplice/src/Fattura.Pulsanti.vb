@@ -14,7 +14,7 @@ Partial Public Class Fattura
             If SalvaModifiche(False) Then
                 Dim accountRow As DataRow = GetImpostazioniAccountEmail(1)
                 ' A missing or unparsable FlgAbilitaInvio reads as 0, which skips the mail layout.
-                If (tipologia = 1 Or tipologia = 2 Or tipologia = 3) And IntToBool(TryParse(accountRow("FlgAbilitaInvio"), 0), False) Then
+                If (tipologia = EnumTipologieDocumenti.FATTURA Or tipologia = EnumTipologieDocumenti.NOTACREDITO Or tipologia = EnumTipologieDocumenti.PREVENTIVO) And IntToBool(TryParse(accountRow("FlgAbilitaInvio"), 0), False) Then
                     Dim cliente As New ClsClienti(TryParse(cboCliente.SelectedValue, 0))
                     Dim frmMailLayout As New FrmMailLayout With {.Cliente = cliente, .idOrdine = idOrdine, .tipologia = CByte(tipologia), .IdSottoTipoFattura = IdSottoTipoFattura, .dataOrdine = TryParse(dtpData.Value, New Date(1900, 1, 1)), .propNumero = TryParse(txtNumeroFattura.Text, 0)}
                     ' Number 12 with numbering "/A" gives protocol "12/A"; a non-numeric number
@@ -47,7 +47,7 @@ Partial Public Class Fattura
             ' to the invoice.
             idOrdineRelativo = idOrdine
             idOrdine = 0
-            tipologia = 2
+            tipologia = EnumTipologieDocumenti.NOTACREDITO
             IdSottoTipoFattura = 0
             LoadNumerazione()
             loading = False

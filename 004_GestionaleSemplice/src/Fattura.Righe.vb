@@ -90,7 +90,7 @@ Partial Public Class Fattura
                     ' IdSottoTipoFattura is 4. Otherwise the sub exits before entering edit
                     ' mode: RowIndexIndirizzo stays unchanged and the button still reads
                     ' "Aggiungi".
-                    If IdSottoTipoFattura = 4 Then
+                    If IdSottoTipoFattura = IdSottotipo.Acconto Then
                         SetDropDownValuePair(CboIva, tryparseDecimal(dgrProdotti.Rows(rowindex).Cells(10).Value, 0))
                         txt_Imponibile.Text = dgrProdotti.Rows(rowindex).Cells(11).Value
                         txtLordo.Text = dgrProdotti.Rows(rowindex).Cells(12).Value
@@ -345,7 +345,7 @@ Partial Public Class Fattura
                     rowNew.Cells(IndexColFlgMovMagazzino).Value = _prodotto.FlgMovMagazzino
                     ' Stock movement controls appear only for products that move stock, and
                     ' not when tipologia is 3 or 7.
-                    If (_prodotto.FlgMovMagazzino = 1 AndAlso tipologia <> 3 AndAlso tipologia <> 7) Then  'solo reso/fattura normale
+                    If (_prodotto.FlgMovMagazzino = 1 AndAlso tipologia <> EnumTipologieDocumenti.PREVENTIVO AndAlso tipologia <> EnumTipologieDocumenti.ORDINECLIENTE) Then  'solo reso/fattura normale
                         lbl_desmovmaga.Visible = True
                         CboCausale.Visible = True
                     End If
@@ -365,7 +365,7 @@ Partial Public Class Fattura
             RefreshTotali()
 
             ' With sub-type 4 the insert controls keep their current state.
-            If IdSottoTipoFattura <> 4 Then
+            If IdSottoTipoFattura <> IdSottotipo.Acconto Then
                 DisabilitaInsertDocumenti(False)
                 DisabilitaInsertProdotti(True)
             End If

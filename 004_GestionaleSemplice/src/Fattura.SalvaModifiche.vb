@@ -148,7 +148,7 @@ Partial Public Class Fattura
             End If
             ' The transport document type is read only for tipologia 6 with its panel shown.
             ' Otherwise 0 is stored as NULL.
-            If tipologia = 6 Then
+            If tipologia = EnumTipologieDocumenti.DOCUMENTO_TRASPORTO Then
                 If pnl_tipodoctrasporto.Visible Then
                     IdTipoDocTrasporto = Utility.TryParse(cboTipoDocTrasporto.SelectedValue, 0)
                 End If
@@ -171,13 +171,13 @@ Partial Public Class Fattura
             Dim Causale As String = CboCausale.Text
             Select Case tipologia
                 Case 1
-                    If IdSottoTipoFattura <> 3 Then
+                    If IdSottoTipoFattura <> IdSottotipo.Differita Then
                         ModelSegno = False
                         ModelIdCausaleMovMagazzino = CboCausale.SelectedValue
                     End If
                     ' State 2 applies only to a new document, where idOrdine is 0. For an existing
                     ' one it is written only when Pnl_StatoOrdine is visible.
-                    If IdSottoTipoFattura = 4 And idOrdine = 0 Then statoOrdineModel = 2
+                    If IdSottoTipoFattura = IdSottotipo.Acconto And idOrdine = 0 Then statoOrdineModel = 2
                 Case 2
                     ModelSegno = True
                     ModelIdCausaleMovMagazzino = CboCausale.SelectedValue
@@ -402,7 +402,7 @@ Partial Public Class Fattura
                                 ModelIdProdOrdine = ProdottoOrdineDaSalvare.IdProdOrdine
 
                                 'salvo i prodotti impegnati
-                                If tipologia = 7 And flgMovMagazzino = 1 Then
+                                If tipologia = EnumTipologieDocumenti.ORDINECLIENTE And flgMovMagazzino = 1 Then
                                     ' Reservations apply only to tipologia 7 rows with the stock
                                     ' flag set. An existing reservation only has its quantity
                                     ' updated.
@@ -452,12 +452,12 @@ Partial Public Class Fattura
                                 ' DDT_Collegato, and never for tipologia 2. In an existing
                                 ' document only new rows get one, so stored links are not
                                 ' duplicated. IdDDT may be 0 here.
-                                If Not idTipoRow = TipoRige.DDT And Not idTipoRow = TipoRige.DDT_Collegato And Not tipologia = 2 Then
+                                If Not idTipoRow = TipoRige.DDT And Not idTipoRow = TipoRige.DDT_Collegato And Not tipologia = EnumTipologieDocumenti.NOTACREDITO Then
                                     If IdProdOrdineRiga = 0 Then
                                         model11.Ass_DDT_Fatture.Add(New Ass_DDT_Fatture With {.IdDDT = IdDDTRiga, .IdFattura = idOrdine})
                                     End If
                                     'se la riga contine riferimenti di un ordine collegato lo aggiorno a completato
-                                    If Not IdSottoTipoFattura = 4 Then
+                                    If Not IdSottoTipoFattura = IdSottotipo.Acconto Then
                                         ' A positive status in the row's linked-order column is
                                         ' written to the order whose id is the row's IdDDT.
                                         ' Sub-type 4 skips this.
@@ -541,7 +541,7 @@ Partial Public Class Fattura
                                 model11.Entry(datiOrdine).State = EntityState.Modified
                             Next
 
-                            If tipologia = 7 Then
+                            If tipologia = EnumTipologieDocumenti.ORDINECLIENTE Then
                                 ' The raw delete runs at once inside the transaction, while the
                                 ' reservations queued for insert above are written only by the
                                 ' SaveChanges below. A closed order (state 5) therefore loses
@@ -693,7 +693,7 @@ Partial Public Class Fattura
 
 
                                 'salvo i prodotti impegnati
-                                If tipologia = 7 And flgMovMagazzino = 1 Then
+                                If tipologia = EnumTipologieDocumenti.ORDINECLIENTE And flgMovMagazzino = 1 Then
                                     'salvo l'impegnato
                                     ListaDelProdottiImpegnati.Add(New Dat_ProdottiImpegnati With {.IdProdOrdine = ModelIdProdOrdine, .IdProdotto = ModelId, .IdOrdine = idOrdine, .Qta = Qta})
                                 End If
@@ -703,12 +703,12 @@ Partial Public Class Fattura
                                     ' Nothing.
                                     ListaDelMovimenti.Add(New MovimentoMagazzino With {.IdProdOrdine = ModelProdottoOrdine.IdProdOrdine, .idProdotto = ModelId, .idTipoMovimento = ModelIdCausaleMovMagazzino, .data = ModelDataFattura, .qta = Qta, .lotto = lotto, .scadenza = scadenza, .causale = Causale, .segno = ModelSegno, .idCliente = idCliente, .idDocumentoVendita = idOrdine, .prezzoVendita = Prezzo})
                                 End If
-                                If Not idTipoRow = TipoRige.DDT And Not idTipoRow = TipoRige.DDT_Collegato And Not tipologia = 2 Then
+                                If Not idTipoRow = TipoRige.DDT And Not idTipoRow = TipoRige.DDT_Collegato And Not tipologia = EnumTipologieDocumenti.NOTACREDITO Then
                                     ' In a new document every qualifying row gets a link, since
                                     ' none exist yet.
                                     model11.Ass_DDT_Fatture.Add(New Ass_DDT_Fatture With {.IdDDT = IdDDTRiga, .IdFattura = idOrdine})
                                     'se la riga contine riferimenti di un ordine collegato lo aggiorno a completato
-                                    If Not IdSottoTipoFattura = 4 Then
+                                    If Not IdSottoTipoFattura = IdSottotipo.Acconto Then
                                         Dim ModelStDaUsare As Byte = Utility.TryParse(riga.Cells(IndexStOrdineCollegato).Value, 0)
                                         If ModelStDaUsare > 0 Then
                                             Dim DatiOrdine As Ordine = model11.Ordine.FirstOrDefault(Function(c) c.idOrdine = IdDDTRiga)

@@ -55,17 +55,17 @@ Partial Public Class Fattura
             Dim numerazione As String = Utility.TryParse(cboNumerazione.Text, "")
             Dim strTmp As String = ""
 
-            If tipologia = 1 Then
+            If tipologia = EnumTipologieDocumenti.FATTURA Then
                 strTmp = "Fattura "
-            ElseIf tipologia = 2 Then
+            ElseIf tipologia = EnumTipologieDocumenti.NOTACREDITO Then
                 strTmp = "Nota di Credito "
-            ElseIf (tipologia = 3) Then
+            ElseIf (tipologia = EnumTipologieDocumenti.PREVENTIVO) Then
                 strTmp = "Preventivo "
-            ElseIf tipologia = 6 Then
+            ElseIf tipologia = EnumTipologieDocumenti.DOCUMENTO_TRASPORTO Then
                 strTmp = "DDT "
-            ElseIf tipologia = 7 Then
+            ElseIf tipologia = EnumTipologieDocumenti.ORDINECLIENTE Then
                 strTmp = "Ordine Cliente "
-            ElseIf tipologia = 10 Then
+            ElseIf tipologia = EnumTipologieDocumenti.RICEVUTARICEVUTAFISCALE Then
                 strTmp = "Ricevuta Fiscale "
             End If
 
@@ -164,7 +164,7 @@ Partial Public Class Fattura
 
         ' The transport document type is required only for tipologia 6 while its panel is
         ' visible.
-        If tipologia = 6 AndAlso pnl_tipodoctrasporto.Visible Then
+        If tipologia = EnumTipologieDocumenti.DOCUMENTO_TRASPORTO AndAlso pnl_tipodoctrasporto.Visible Then
             If Utility.TryParse(cboTipoDocTrasporto.SelectedValue, 0) = 0 Then
                 MessageErrore = MessageErrore & vbCrLf & " - Selezionare tipologia Doc. di trasporto"
             End If

@@ -87,7 +87,7 @@ Partial Public Class FatturaAcquisto
                 msg &= vbCrLf & " - Tipologia pagamento"
             End If
         ' The destination address is required only for return notes (type 5).
-        If Idtipologia = 5 Then
+        If Idtipologia = PrivateModels.Enum.TipologiaDocumenti.ResoFornitore Then
             If cboIndirizzoDestinazione.SelectedValue Is Nothing OrElse cboIndirizzoDestinazione.SelectedValue <= 0 Then
                 msg &= vbCrLf & " - Selezionare indirizzo di destinazione"
             End If

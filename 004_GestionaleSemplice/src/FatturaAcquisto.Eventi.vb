@@ -326,7 +326,7 @@ Partial Public Class FatturaAcquisto
 
                 ' Type 5 is the return slip. The supplier handler must fill the address list
                 ' before the saved address can be selected in it.
-                If Idtipologia = 5 Then
+                If Idtipologia = PrivateModels.Enum.TipologiaDocumenti.ResoFornitore Then
                     cboProvenienzaFornitore_SelectedIndexChanged(Nothing, Nothing)
                     SetDropDownValuePair(Me.cboIndirizzoDestinazione, TryParse(rowFattura.Item("IdIndirizzoSpedizione"), 0))
                     cboIndirizzoDestinazione_SelectedIndexChanged(Nothing, Nothing)
@@ -461,7 +461,7 @@ Partial Public Class FatturaAcquisto
             Me.txtNumeroFattura.TextAlign = HorizontalAlignment.Right
             ' The type must be set before LoadNumerazione and GeneraNumeroFattura so both use the
             ' return-slip numbering.
-            Idtipologia = 5
+            Idtipologia = PrivateModels.Enum.TipologiaDocumenti.ResoFornitore
             dtpData.Value = DateTime.Now
             LoadNumerazione()
             GeneraNumeroFattura()
@@ -522,7 +522,7 @@ Partial Public Class FatturaAcquisto
 
     Private Sub cboProvenienzaFornitore_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboProvenienzaFornitore.SelectedIndexChanged
         Try
-            If Idtipologia = 5 Then
+            If Idtipologia = PrivateModels.Enum.TipologiaDocumenti.ResoFornitore Then
                 cboIndirizzoDestinazione.DisplayMember = "Value"
                 cboIndirizzoDestinazione.ValueMember = "Key"
                 Dim idF As Integer = TryParse(cboProvenienzaFornitore.SelectedValue, 0)

@@ -53,7 +53,7 @@ Partial Public Class FatturaAcquisto
                         ' Nothing.
                         fattura.IdFattRelativa = IIf(IdFatturaRelativa = 0, Nothing, IdFatturaRelativa)
                         ' Only return notes (type 5) keep a shipping address.
-                        If Idtipologia = 5 Then
+                        If Idtipologia = PrivateModels.Enum.TipologiaDocumenti.ResoFornitore Then
                             fattura.IdIndirizzoSpedizione = Utility.TryParse(cboIndirizzoDestinazione.SelectedValue, 0)
                         End If
                         md.FatturaAcquisto.Add(fattura)
@@ -177,7 +177,7 @@ Partial Public Class FatturaAcquisto
                 ListaDelPagamenti.Clear()
                 ListaDelProdotti.Clear()
             Else
-                If Idtipologia = 4 Then
+                If Idtipologia = PrivateModels.Enum.TipologiaDocumenti.FatturaAcquisto Then
                     MessageBox.Show("Fattura registrata con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     MessageBox.Show("Bolla di reso registrata con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -481,7 +481,7 @@ Partial Public Class FatturaAcquisto
         CboCausale.DisplayMember = "Value"
         CboCausale.ValueMember = "Key"
         Dim Repo As New RepoTipoMovimentiMagazzino
-        If Idtipologia = 4 Then
+        If Idtipologia = PrivateModels.Enum.TipologiaDocumenti.FatturaAcquisto Then
             CboCausale.DataSource = Repo.ListaMovCarico
             Utility.SetDropDownValuePair(CboCausale, Repo.MovCaricoPredefinito)
         Else

@@ -16,8 +16,8 @@ Partial Public Class FatturaAcquisto
         Dim Protocollo As Integer = Utility.TryParse(txt_protocollo.Text, 0)
         Dim k As Short = Utility.TryParse(cboNumerazione.SelectedValue, 0)
         ' Type 4 (invoice) loads stock, type 5 (return note) unloads it.
-        Dim segnomov As Boolean = Idtipologia = 4
-        Dim tipomovimento As Integer = If(Idtipologia = 4 OrElse Idtipologia = 5, CboCausale.SelectedValue, -1)
+        Dim segnomov As Boolean = Idtipologia = PrivateModels.Enum.TipologiaDocumenti.FatturaAcquisto
+        Dim tipomovimento As Integer = If(Idtipologia = PrivateModels.Enum.TipologiaDocumenti.FatturaAcquisto OrElse Idtipologia = PrivateModels.Enum.TipologiaDocumenti.ResoFornitore, CboCausale.SelectedValue, -1)
         Using md As New GSDataModel
             Using Transaction As DbContextTransaction = md.Database.BeginTransaction
                 Try
@@ -35,7 +35,7 @@ Partial Public Class FatturaAcquisto
                         .Note = Utility.TryParse(txtNote.Text, "")
                         .ImportoDaSaldare = Utility.tryparseDecimal(lblDaSaldare.Text, 0)
                         .ImportoSaldato = Utility.tryparseDecimal(lblSaldato.Text, 0)
-                        If Idtipologia = 5 Then .IdIndirizzoSpedizione = Utility.TryParse(cboIndirizzoDestinazione.SelectedValue, 0)
+                        If Idtipologia = PrivateModels.Enum.TipologiaDocumenti.ResoFornitore Then .IdIndirizzoSpedizione = Utility.TryParse(cboIndirizzoDestinazione.SelectedValue, 0)
                     End With
 
                     ' The movements of the document's lines are written anew from the grid.
@@ -121,7 +121,7 @@ Partial Public Class FatturaAcquisto
             LoadDettagliPagamenti()
             ListaDelPagamenti.Clear()
             ListaDelProdotti.Clear()
-        ElseIf Idtipologia = 4 Then
+        ElseIf Idtipologia = PrivateModels.Enum.TipologiaDocumenti.FatturaAcquisto Then
             MessageBox.Show("Fattura modificata con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             MessageBox.Show("Bolla di reso modificata con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -159,7 +159,7 @@ Public Class FrmCercaClientiFornitori
         With newCol
             .HeaderText = "Cellulare"
             .Tag = "cell|ASC"
-            If IDTipoAzione = 2 Then
+            If IDTipoAzione = TipologieAzioni.Email Then
                 .Visible = False
             End If
         End With
@@ -170,7 +170,7 @@ Public Class FrmCercaClientiFornitori
             .HeaderText = "Email"
             .Tag = "email|ASC"
             .Width = 200
-            If IDTipoAzione = 3 Then
+            If IDTipoAzione = TipologieAzioni.Sms Then
                 .Visible = False
             End If
         End With

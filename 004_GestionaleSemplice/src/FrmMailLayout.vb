@@ -223,7 +223,7 @@ Public Class FrmMailLayout
                 ' no leading word.
                 testoEmail = testoEmail.Replace("[dataordine]", " del " & DateOutput(DTSet.Tables(0).Rows(0).Item("dataOrdine")))
             Else
-                If tipologia = 3 Then
+                If tipologia = EnumTipologieDocumenti.PREVENTIVO Then
                     testoEmail = testoEmail.Replace("[numordine]", " da lei richiesto")
                     testoEmail = testoEmail.Replace("[dataordine]", "")
                 Else

@@ -337,7 +337,7 @@ Public Class Main
 
         frm = New Fattura
         frm.idOrdine = 0
-        frm.tipologia = 3 'preventivo
+        frm.tipologia = EnumTipologieDocumenti.PREVENTIVO
         frm.ShowDialog()
         frm.Dispose()
 
@@ -680,7 +680,7 @@ Public Class Main
 
     Private Sub ImmediataToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImmediataToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = 1, .IdSottoTipoFattura = 1}
+        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = EnumTipologieDocumenti.FATTURA, .IdSottoTipoFattura = IdSottotipo.Immediata}
         frm.ShowDialog()
         frm.Dispose()
         Me.Cursor = Cursors.Default
@@ -688,7 +688,7 @@ Public Class Main
 
     Private Sub DifferitaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DifferitaToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = 1, .IdSottoTipoFattura = 3}
+        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = EnumTipologieDocumenti.FATTURA, .IdSottoTipoFattura = IdSottotipo.Differita}
 
         frm.ShowDialog()
         frm.Dispose()
@@ -697,7 +697,7 @@ Public Class Main
 
     Private Sub AccompagantoriaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AccompagantoriaToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = 1, .IdSottoTipoFattura = 2}
+        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = EnumTipologieDocumenti.FATTURA, .IdSottoTipoFattura = IdSottotipo.Accompagnatoria}
 
         frm.ShowDialog()
         frm.Dispose()
@@ -707,7 +707,7 @@ Public Class Main
 
     Private Sub DocumentoDiTraspostoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DocumentoDiTraspostoToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = 6}
+        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = EnumTipologieDocumenti.DOCUMENTO_TRASPORTO}
         frm.ShowDialog()
         frm.Dispose()
         Me.Cursor = Cursors.Default
@@ -748,7 +748,7 @@ Public Class Main
 
     Private Sub OrdineClienteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OrdineClienteToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = 7}
+        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = EnumTipologieDocumenti.ORDINECLIENTE}
         frm.ShowDialog()
         frm.Dispose()
         Me.Cursor = Cursors.Default
@@ -759,7 +759,7 @@ Public Class Main
         'tipo fattura = 1 ovverosia fattura
         'sottotipo fattura = 4 ovverosia sottotipo: acconto
         Me.Cursor = Cursors.WaitCursor
-        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = 1, .IdSottoTipoFattura = 4}
+        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = EnumTipologieDocumenti.FATTURA, .IdSottoTipoFattura = IdSottotipo.Acconto}
         frm.ShowDialog()
         frm.Dispose()
         Me.Cursor = Cursors.Default
@@ -890,7 +890,7 @@ Public Class Main
 
     Private Sub RicevutaFiscaleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RicevutaFiscaleToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = 10, .IdSottoTipoFattura = 0}
+        Dim frm As Fattura = New Fattura With {.idOrdine = 0, .tipologia = EnumTipologieDocumenti.RICEVUTARICEVUTAFISCALE, .IdSottoTipoFattura = 0}
         frm.ShowDialog()
         frm.Dispose()
         Me.Cursor = Cursors.Default
