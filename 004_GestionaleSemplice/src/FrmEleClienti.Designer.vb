@@ -110,7 +110,7 @@ Partial Class FrmEleClienti
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GsGrid.BackColor = System.Drawing.Color.FromArgb(CType(CType(194, Byte), Integer), CType(CType(217, Byte), Integer), CType(CType(247, Byte), Integer))
-        Me.GsGrid.CdmCustomText = "Custom"
+        Me.GsGrid.CmdCustomText = "Custom"
         Me.GsGrid.CmdAzioneVisibile = False
         Me.GsGrid.CmdEsportaVisibile = True
         Me.GsGrid.CmdNuovoVisibile = True

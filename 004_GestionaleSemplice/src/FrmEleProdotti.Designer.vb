@@ -109,7 +109,7 @@ Partial Class FrmEleProdotti
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.GsGrid.BackColor = System.Drawing.Color.SkyBlue
-        Me.GsGrid.CdmCustomText = "Custom"
+        Me.GsGrid.CmdCustomText = "Custom"
         Me.GsGrid.CmdAzioneVisibile = False
         Me.GsGrid.CmdEsportaVisibile = False
         Me.GsGrid.CmdNuovoVisibile = False

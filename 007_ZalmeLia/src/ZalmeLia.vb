@@ -121,7 +121,7 @@ Public Class ZalmeLia
     ''' <summary>
     ''' Text of the custom command button (CmdAzione).
     ''' </summary>
-    Public Property CdmCustomText As String
+    Public Property CmdCustomText As String
         Get
             Return CmdAzione.Text
         End Get

@@ -20,7 +20,7 @@ Public Class ScheduleEmail
             sched.PauseJob(New JobKey("qrzemailjob"))
             Thread.Sleep(5000)
             Dim Azioni As BLLAzioni = New BLLAzioni
-            Dim lst As ICollection(Of AzioneSend) = Azioni.getAzioniOrdiernedaEseguire(JalleNor.Azioni.Enumeratori.EnumSendAzioni.Email)
+            Dim lst As ICollection(Of AzioneSend) = Azioni.getAzioniOdierneDaEseguire(JalleNor.Azioni.Enumeratori.EnumSendAzioni.Email)
             Dim emailJob = (JobBuilder.Create(Of Email)().WithIdentity("qrzemailjob", "emailgroup")).Build()
             Dim triggers As Quartz.Collection.HashSet(Of ITrigger) = New Quartz.Collection.HashSet(Of ITrigger)
             For Each az As AzioneSend In lst

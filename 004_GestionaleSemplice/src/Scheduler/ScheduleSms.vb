@@ -32,7 +32,7 @@ Public Class ScheduleSms
             sched.PauseJob(New JobKey("qrzsmsjob"))
             Thread.Sleep(5000)
             Dim Azioni As BLLAzioni = New BLLAzioni
-            Dim lst As ICollection(Of AzioneSend) = Azioni.getAzioniOrdiernedaEseguire(JalleNor.Azioni.Enumeratori.EnumSendAzioni.Sms)
+            Dim lst As ICollection(Of AzioneSend) = Azioni.getAzioniOdierneDaEseguire(JalleNor.Azioni.Enumeratori.EnumSendAzioni.Sms)
             Dim triggers As Quartz.Collection.HashSet(Of ITrigger) = New Quartz.Collection.HashSet(Of ITrigger)
             Dim smsJob = (JobBuilder.Create(Of Sms)().WithIdentity("qrzsmsjob", "smsgroup")).Build()
             For Each az As AzioneSend In lst

@@ -43,13 +43,13 @@ namespace GestionaleSempliceDataModels.Azioni
         /// procedure's declared order. The array order does not matter, because values bind by
         /// name.
         /// </summary>
-        public List<AzioneLista> ListaAzioniPaging(int Pagina, int PageSze, string orderby, string filtro, DateTime? dataAzioneDal, DateTime? dataAzioneAl, int Evase, int? idtipoazione)
+        public List<AzioneLista> ListaAzioniPaging(int Pagina, int PageSize, string orderby, string filtro, DateTime? dataAzioneDal, DateTime? dataAzioneAl, int Evase, int? idtipoazione)
         {
             try
             {
                 // The last three filters start as DBNull so that an absent value reaches the
                 // procedure as SQL NULL. Indexes 5–7 below must stay in step with this array.
-                MySqlParameter[] array = new MySqlParameter[] { new MySqlParameter("@intPage", Pagina), new MySqlParameter("@intPageSize", PageSze), new MySqlParameter("@OrderBY", orderby),
+                MySqlParameter[] array = new MySqlParameter[] { new MySqlParameter("@intPage", Pagina), new MySqlParameter("@intPageSize", PageSize), new MySqlParameter("@OrderBY", orderby),
                 new MySqlParameter("@varchar", filtro), new MySqlParameter("@Evase", Evase),
                 new MySqlParameter("@idTipoAzione", System.DBNull.Value), new MySqlParameter("@DataDal", System.DBNull.Value),
                 new MySqlParameter("@DataAl", System.DBNull.Value)};

@@ -59,7 +59,7 @@ namespace GSBLL.Azioni
                 throw;
             }
         }
-        public ICollection<AzioneSend> getAzioniOrdiernedaEseguire(byte idtipoazione)
+        public ICollection<AzioneSend> getAzioniOdierneDaEseguire(byte idtipoazione)
         {
             try
             {
@@ -89,14 +89,14 @@ namespace GSBLL.Azioni
                 throw;
             }
         }
-        public ICollection<AzioneLista> ListaAzioniPaging(int Pagina, int PageSze, string orderby, string filtro, DateTime? dataAzioneDal, DateTime? dataAzioneAl
+        public ICollection<AzioneLista> ListaAzioniPaging(int Pagina, int PageSize, string orderby, string filtro, DateTime? dataAzioneDal, DateTime? dataAzioneAl
                                                         , int Evase, int? idtipoazione)
         {
             try
             {
                 if (orderby == "") { orderby = "o.dataAzione"; }
                 var res = new List<AzioneLista>();
-                foreach (var az in this._repoAzioni.ListaAzioniPaging(Pagina, PageSze, orderby, filtro, dataAzioneDal, dataAzioneAl, Evase, idtipoazione))
+                foreach (var az in this._repoAzioni.ListaAzioniPaging(Pagina, PageSize, orderby, filtro, dataAzioneDal, dataAzioneAl, Evase, idtipoazione))
                 {
                     res.Add(new AzioneLista
                     {
