@@ -58,7 +58,7 @@ namespace GestionaleSempliceDataModels
 
         public List<KeyValuePair> ListaComunibyCap(string cap)
         {
-            System.Collections.Generic.List<KeyValuePair> w = _db.Comune
+            System.Collections.Generic.List<KeyValuePair> lista = _db.Comune
                     .Where(p => p.CAP == cap)
                     .OrderBy(p => p.Nome)
                     .Select(p => new KeyValuePair()
@@ -66,12 +66,12 @@ namespace GestionaleSempliceDataModels
                         Key = p.IDComune,
                         Value = p.Nome
                     }).ToList();
-            w.Insert(0, new KeyValuePair() { Key = 0, Value = "" }); // aggiungo una stringa vuota come primo elemento.
-            return w;
+            lista.Insert(0, new KeyValuePair() { Key = 0, Value = "" }); // aggiungo una stringa vuota come primo elemento.
+            return lista;
         }
         public List<KeyValuePair> ListaComunibyNazione(short idNazione)
         {
-            System.Collections.Generic.List<KeyValuePair> w = _db.Comune
+            System.Collections.Generic.List<KeyValuePair> lista = _db.Comune
                     .Where(p => p.idNazione == idNazione)
                     .OrderBy(p => p.Nome)
                     .Select(p => new KeyValuePair()
@@ -79,12 +79,12 @@ namespace GestionaleSempliceDataModels
                         Key = p.IDComune,
                         Value = p.Nome + " CAP:" + p.CAP 
                     }).ToList();
-            w.Insert(0, new KeyValuePair() { Key = 0, Value = "" }); // aggiungo una stringa vuota come primo elemento.
-            return w;
+            lista.Insert(0, new KeyValuePair() { Key = 0, Value = "" }); // aggiungo una stringa vuota come primo elemento.
+            return lista;
         }
         public List<KeyValuePair> ListaComunibyProv(string sigla)
         {
-            System.Collections.Generic.List<KeyValuePair> w = _db.Comune
+            System.Collections.Generic.List<KeyValuePair> lista = _db.Comune
                     .Where(p => p.Provincia.Sigla == sigla)
                     .OrderBy(p => p.Nome)
                     .Select(p => new KeyValuePair()
@@ -92,8 +92,8 @@ namespace GestionaleSempliceDataModels
                         Key = p.IDComune,
                         Value = p.Nome
                     }).ToList();
-            w.Insert(0, new KeyValuePair() { Key = 0, Value = "" }); // aggiungo una stringa vuota come primo elemento.
-            return w;
+            lista.Insert(0, new KeyValuePair() { Key = 0, Value = "" }); // aggiungo una stringa vuota come primo elemento.
+            return lista;
         }
         /// <summary>
         /// Returns null when no municipality has this id.
