@@ -12,7 +12,6 @@ using System.Collections.Generic;
 using MySql.Data.MySqlClient;
 using System.IO;
 using System.Xml;
-using FluentValidation.Results;
 
 namespace FEImplementation
 {
