@@ -214,10 +214,10 @@ Public Class AziendaStep2
     End Sub
 
     ''' <summary>
-    ''' Any click empties the box. LostFocus puts the placeholder back when it is left empty.
+    ''' A click empties the box only while it shows the placeholder. LostFocus puts the placeholder back when it is left empty.
     ''' </summary>
     Private Sub txtSottotitolo_Click(sender As Object, e As EventArgs) Handles txtSottotitolo.Click
-        Me.txtSottotitolo.Text = ""
+        If Me.txtSottotitolo.Text = "Inserisci una Breve descrizione..." Then Me.txtSottotitolo.Text = ""
     End Sub
 
     Private Sub txtSottotitolo_LostFocus(sender As Object, e As EventArgs) Handles txtSottotitolo.LostFocus
@@ -238,20 +238,27 @@ Public Class AziendaStep2
                         ' Any earlier logo there is replaced.
                         If File.Exists(immagineAziendale) Then
                             File.Delete(immagineAziendale)
-                            ImageLogo.Image = Image.FromFile(.FileName)
+                            ImpostaLogo(.FileName)
                             ImageLogo.Image.Save(immagineAziendale, ImageFormat.Jpeg)
                         Else
-                            ImageLogo.Image = Image.FromFile(.FileName)
+                            ImpostaLogo(.FileName)
                             ImageLogo.Image.Save(immagineAziendale, ImageFormat.Jpeg)
                         End If
+                        lnkElimina.Visible = True
                     End If
                 End With
             End Using
-
-            lnkElimina.Visible = True
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+    End Sub
+
+    Private Sub ImpostaLogo(percorso As String)
+        Dim precedente As Image = ImageLogo.Image
+        Using img As Image = Image.FromFile(percorso)
+            ImageLogo.Image = New Bitmap(img)
+        End Using
+        If precedente IsNot Nothing Then precedente.Dispose()
     End Sub
 
     Private Sub AziendaStep2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -320,12 +327,10 @@ Public Class AziendaStep2
                 If Not File.Exists(immagineAziendale) Then
                     ImageLogo.Image = My.Resources.file
                 Else
-                    ' The logo is read through a stream that is closed right away, not through
-                    ' Image.FromFile. This releases the handle on the file that the upload and
+                    ' The logo is copied into a new bitmap and the file is closed right away.
+                    ' This releases the handle on the file that the upload and
                     ' delete handlers replace or remove.
-                    Dim fs As New System.IO.FileStream(immagineAziendale, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                    ImageLogo.Image = System.Drawing.Image.FromStream(fs)
-                    fs.Close()
+                    ImpostaLogo(immagineAziendale)
                     lnkElimina.Visible = True
                 End If
             End If
@@ -337,10 +342,10 @@ Public Class AziendaStep2
     Private Sub lnkElimina_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkElimina.LinkClicked
         Try
 
-            Dim fs As New System.IO.FileStream(immagineAziendale, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            ImageLogo.Image = System.Drawing.Image.FromStream(fs)
-            fs.Close()
             If File.Exists(immagineAziendale) Then
+                Dim fs As New System.IO.FileStream(immagineAziendale, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                ImageLogo.Image = System.Drawing.Image.FromStream(fs)
+                fs.Close()
                 System.IO.File.Delete(immagineAziendale)
                 ImageLogo.Image = My.Resources.file
                 MessageBox.Show("Logo eliminato con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Information)
