@@ -56,7 +56,7 @@ Public Class Benvenuto
             lblIndirizzo.Text = "Indirizzo: " & indirizzo.getValore & " Cap " & cap.getValore & " Città: " & citta.getValore & " provincia: " & provincia.getValore
             lblPartIva.Text = "Partita Iva: " & pIva.getValore
             lblCodFiscale.Text = "Codice Fiscale: " & codFiscale.getValore
-            If lblattivita.Text = "False" Or lblattivita.Text = "" Then
+            If tipologiaAttivita.getValore = "False" Or tipologiaAttivita.getValore = "" Then
                 lblattivita.Text = "Tipo di Attività: "
             Else
                 Dim sValue = tipologiaAttivita.getValore
@@ -86,7 +86,11 @@ Public Class Benvenuto
             If File.Exists(immagine) Then
                 Dim imgAziendale As FileStream
                 imgAziendale = New FileStream(immagine, FileMode.Open, FileAccess.Read)
-                logoAzienda.Image = Image.FromStream(imgAziendale)
+                Dim logoPrecedente = logoAzienda.Image
+                Using logoStream = Image.FromStream(imgAziendale)
+                    logoAzienda.Image = New Bitmap(logoStream)
+                End Using
+                If logoPrecedente IsNot Nothing Then logoPrecedente.Dispose()
                 imgAziendale.Close()
             End If
 
@@ -171,6 +175,7 @@ Public Class Benvenuto
 
 
         Catch ex As Exception
+            mostraErrore(ex)
         Finally
             ' Finally restores the cursor even when the dialog throws.
             Cursor = Cursors.Default
@@ -333,6 +338,7 @@ Public Class Benvenuto
                 dgListaAzioni.Rows.Add(dgRow)
             Next
         Catch ex As Exception
+            mostraErrore(ex)
 
         End Try
     End Sub
