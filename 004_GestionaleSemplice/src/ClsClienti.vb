@@ -40,7 +40,7 @@ Public Class ClsClienti
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@IdCliente", idcliente)
             adp.Fill(ds)
-            If Not ds Is Nothing AndAlso ds.Tables.Count > 0 Then
+            If Not ds Is Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 With ds.Tables(0).Rows(0)
                     Me.IdCliente = idcliente
                     tipologia = TryParse(.Item("tipologia"), 0)
