@@ -43,7 +43,7 @@ Public Class ClsProdotto
             adp.SelectCommand.CommandType = CommandType.StoredProcedure
             adp.SelectCommand.Parameters.AddWithValue("@idProdotto", idProdotto)
             adp.Fill(ds)
-            If Not ds Is Nothing AndAlso ds.Tables.Count > 0 Then
+            If Not ds Is Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 Me.idProdotto = idProdotto
                 ' Columns are read by name, so a column missing from the procedure's result makes
                 ' Item throw ArgumentException.
