@@ -261,16 +261,19 @@ Partial Public Class Fattura
                 txtPrezzo.Text = ""
                 Exit Sub
             Else
-                ' An empty or unreadable quantity counts as 1, so the whole net becomes the unit
-                ' price.
+                ' An empty or unreadable quantity counts as 1, so the whole net, before the
+                ' discount, becomes the unit price.
                 qta = Utility.tryparseDecimal(txtQta.Text, 1)
             End If
 
-            ' Net = gross / (1 + rate/100) × (1 − discount/100). For example gross 122, rate 22,
-            ' discount 10 gives 90; with quantity 4 the unit price is 22.50.
-            Dim imponibile As Decimal = ((Utility.tryparseDecimal(txtLordo.Text, 0)) / (1 + (codice_iva / 100))) * (1 - Utility.tryparseDecimal(txtSconto.Text, 0) / 100)
+            ' Net = gross / (1 + rate/100); unit price = net / (quantity × (1 − discount/100)).
+            ' For example gross 122, rate 22 gives 100; with discount 10 and quantity 4 the unit
+            ' price is 27.7778.
+            Dim imponibile As Decimal = (Utility.tryparseDecimal(txtLordo.Text, 0)) / (1 + (codice_iva / 100))
             txt_Imponibile.Text = Utility.EuroOut(imponibile, 4)
-            txtPrezzo.Text = Utility.EuroOut(imponibile / qta, 4)
+            Dim divisore As Decimal = qta * (1 - Utility.tryparseDecimal(txtSconto.Text, 0) / 100)
+            If divisore = 0 Then divisore = 1
+            txtPrezzo.Text = Utility.EuroOut(imponibile / divisore, 4)
         End If
 
 
@@ -331,7 +334,7 @@ Partial Public Class Fattura
 
                 'se non è inserita la aggiungo anche se inattivo
                 Dim repoNum As New RepoNumerazioneDocumenti
-                Dim Lista As List(Of PrivateModels.NumerazioneDocumenti) = repoNum.ListaNumerazioneDocumentiAttivi(tipologia)
+                Dim Lista As List(Of PrivateModels.NumerazioneDocumenti) = repoNum.ListaNumerazioneDocumentiAttivi(If(tipologia = EnumTipologieDocumenti.NOTACREDITO AndAlso Not NumeraSeparatamenteNCF, 1, tipologia))
                 Lista.Insert(0, repoNum.getNumerazioneDocumento(IdSelezionato))
 
                 cboNumerazione.DataSource = Lista
