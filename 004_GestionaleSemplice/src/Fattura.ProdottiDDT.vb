@@ -293,8 +293,8 @@ NextElements:
         If txtLordo.Text.Trim <> "" OrElse chk_testolibero.Checked = False Then txtLordo.Text = EuroOut(tryparseDecimal(txtLordo.Text, 0), "2")
     End Sub
     Private Sub txt_Lordo_Enter(sender As Object, e As EventArgs) Handles txtLordo.Enter
-        AddHandler txtLordo.TextChanged, AddressOf CalcolaImponibileDettaglio_DaLordo
         If txtLordo.Text.Trim <> "" OrElse chk_testolibero.Checked = False Then txtLordo.Text = EuroIn(txtLordo.Text, "2")
+        AddHandler txtLordo.TextChanged, AddressOf CalcolaImponibileDettaglio_DaLordo
     End Sub
 
     Private Sub CboIva_Leave(sender As Object, e As EventArgs) Handles CboIva.Leave
@@ -358,7 +358,7 @@ NextElements:
             ' give "15/A".
             f.propProtocollo = f.propNumero.ToString & cboNumerazione.Text
 
-            f.ShowDialog()
+            If f.ShowDialog() <> DialogResult.OK Then Exit Sub
 
             Cursor = System.Windows.Forms.Cursors.Default
 
