@@ -148,7 +148,7 @@ Partial Public Class Fattura
                 If ABIREGCONMIN > 0 Then
                     Using Db As New GSDataModel()
                         Dim leggiidEtRegime = (From c In Db.Bas_Regimi Where c.IdRegime = ABIREGCONMIN).FirstOrDefault
-                        Chk_RegimeMinimi.Text = Utility.TryParse(leggiidEtRegime.EtichettaRegime, "")
+                        If leggiidEtRegime IsNot Nothing Then Chk_RegimeMinimi.Text = Utility.TryParse(leggiidEtRegime.EtichettaRegime, "")
                     End Using
                 End If
 
@@ -531,6 +531,7 @@ Partial Public Class Fattura
                 _formFattura.tipologia = Utility.TryParse(vals(0), 0)
                 _formFattura.IdSottoTipoFattura = Utility.TryParse(vals(1), 0)
                 _formFattura.ShowDialog()
+                _formFattura.Dispose()
                 ' ShowDialog is modal, so this form closes only after the new document form has
                 ' been closed.
                 Me.Close()
