@@ -41,6 +41,7 @@ Partial Public Class Fattura
             ' A document issued from another ("Emetti") starts from that one.
             If idSelOrdine <> "" Then SetDropDownValuePairString(CboDocCliente, idSelOrdine)
         Catch ex As Exception
+            mostraErrore(ex)
         End Try
     End Sub
 
@@ -166,7 +167,7 @@ Partial Public Class Fattura
                 'Verifica se la Numerazione è stata disabilitata
                 If idDoc > 0 AndAlso TryParse(cboNumerazione.SelectedValue, 0) = 0 Then
                     Dim repoNumerazioneDocumenti As New RepoNumerazioneDocumenti
-                    Dim lista As List(Of NumerazioneDocumenti) = repoNumerazioneDocumenti.ListaNumerazioneDocumentiAttivi(tipologia)
+                    Dim lista As List(Of NumerazioneDocumenti) = repoNumerazioneDocumenti.ListaNumerazioneDocumentiAttivi(If(tipologia = EnumTipologieDocumenti.NOTACREDITO AndAlso Not NumeraSeparatamenteNCF, 1, tipologia))
                     lista.Insert(0, repoNumerazioneDocumenti.getNumerazioneDocumento(idDoc))
                     cboNumerazione.DataSource = lista
                     repoNumerazioneDocumenti = Nothing
