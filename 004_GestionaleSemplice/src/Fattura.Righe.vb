@@ -91,7 +91,7 @@ Partial Public Class Fattura
                     ' mode: RowIndexIndirizzo stays unchanged and the button still reads
                     ' "Aggiungi".
                     If IdSottoTipoFattura = IdSottotipo.Acconto Then
-                        SetDropDownValuePair(CboIva, tryparseDecimal(dgrProdotti.Rows(rowindex).Cells(10).Value, 0))
+                        SetDropDownValuePair(CboIva, TryParse(dgrProdotti.Rows(rowindex).Cells(IndexIdIva).Value, -1))
                         txt_Imponibile.Text = dgrProdotti.Rows(rowindex).Cells(11).Value
                         txtLordo.Text = dgrProdotti.Rows(rowindex).Cells(12).Value
 
