@@ -393,6 +393,8 @@ Partial Public Class FatturaAcquisto
             column = column + 1
             If Utility.TryParse(CboContoSpese.SelectedValue, 0) > 0 Then
                 MyRow.Cells(column).Value = CboContoSpese.Text
+            Else
+                MyRow.Cells(column).Value = ""
             End If
             column = column + 1
             MyRow.Cells(column).Value = txtQta.Text
