@@ -98,14 +98,14 @@ Partial Public Class FatturaAcquisto
     End Sub
 
     ''' <summary>
-    ''' The handler is attached before the text is rewritten, so the EuroIn assignment already
-    ''' recomputes net and unit price from the gross amount.
+    ''' The handler is attached after the text is rewritten, so the EuroIn assignment does not
+    ''' recompute net and unit price from the rounded gross amount.
     ''' </summary>
     Private Sub txtLordo_Enter(sender As Object, e As EventArgs) Handles txtLordo.Enter
-        AddHandler txtLordo.TextChanged, AddressOf CalcolaImponibileDettaglio_DaLordo
         If txtLordo.Text.Trim <> "" OrElse chk_testolibero.Checked = False Then
             txtLordo.Text = EuroIn(txtLordo.Text, "2")
         End If
+        AddHandler txtLordo.TextChanged, AddressOf CalcolaImponibileDettaglio_DaLordo
 
     End Sub
     ''' <summary>
@@ -135,7 +135,11 @@ Partial Public Class FatturaAcquisto
         Dim totaleSenzaIva As Decimal = totale / (1 + (iva / 100))
         txt_Imponibile.Text = EuroOut(totaleSenzaIva, 4)
 
-        txtPrezzo.Text = EuroOut(totaleSenzaIva / qta, 4)
+        If qta = 0 Then
+            txtPrezzo.Text = ""
+        Else
+            txtPrezzo.Text = EuroOut(totaleSenzaIva / qta, 4)
+        End If
     End Sub
     Private Sub CboProdotto_Validating(sender As Object, e As CancelEventArgs) Handles CboProdotto.Validating
         ' Index 0 is treated like no selection. Typed text that matches no product offers to
@@ -344,7 +348,7 @@ Partial Public Class FatturaAcquisto
             End If
 
         Catch ex As Exception
-
+            mostraErrore(ex)
         End Try
     End Sub
 
@@ -485,6 +489,7 @@ Partial Public Class FatturaAcquisto
             cboProvenienzaFornitore_SelectedIndexChanged(Nothing, Nothing)
             btnEmettiResoFornitore.Visible = False
         Catch ex As Exception
+            mostraErrore(ex)
         End Try
     End Sub
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
