@@ -15,6 +15,8 @@ Public Class FrmAccount
     ''' </summary>
     Dim pathimghtml As String = Application.StartupPath & "\Azienda\imghtml\"
 
+    Private salvaOk As Boolean = False
+
     Private Sub Opzioni_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Dim dtAcc = Utility.GetImpostazioniAccountEmail()
@@ -71,24 +73,20 @@ Public Class FrmAccount
                         ckbSSLAZ.Checked = Utility.IntToBool(Utility.TryParse(dtAcc.Select("idaccount = " & 2)(0)("FlgAbilitaSSL"), 0), False)
                     'Parametri email PEC per Fatturazione Elettronica
                     Case "SMTPServerPecFE"
-                        txtSmtpAZ.Text = Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("Server"), "")
+                        txtSmtpPecFE.Text = Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("Server"), "")
                     Case "SMTPMailPecFE"
-                        txtemailAZ.Text = Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("Email"), "")
+                        txtemailPecFE.Text = Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("Email"), "")
                     Case "SMTPUserPecFE"
-                        txtuserAZ.Text = Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("Utente"), "")
+                        txtuserPecFE.Text = Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("Utente"), "")
                     Case "SMTPPwdPecFE"
-                        txtpwdAZ.Text = Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("Pwd"), "")
-                    Case "SMTPCCPecFE"
-                        ckbCCNAZ.Checked = Utility.IntToBool(Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("FlgRiceviCopia"), 0), False)
-                    Case "SMTPSSLPecFE"
-                        ckbSSLAZ.Checked = Utility.IntToBool(Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("FlgAbilitaSSL"), 0), False)
+                        txtpwdPecFE.Text = Utility.TryParse(dtAcc.Select("idaccount = " & 7)(0)("Pwd"), "")
 
                 End Select
             Next
 
             Dim s As Setting = New Setting("SMTPAbilitaPecFE")
             ' The value is lower-cased before comparing, so both "True" and "true" enable the PEC
-            ' fields. The fields are filled only when PEC is enabled; otherwise they stay empty.
+            ' fields. When PEC is enabled, the fields are also filled from the account 7 row.
             If s.getValore.ToLower() = "true" Then
                 ckbAbilitaMailPecFE.Checked = True
                 Dim rows = dtAcc.Select("idaccount = " & 7)
@@ -127,6 +125,7 @@ Public Class FrmAccount
     ''' When IbAlert is False, the success message is suppressed, as the test buttons need.
     ''' </summary>
     Private Sub Salva(IbAlert As Boolean)
+        salvaOk = False
         Try
             If DatiObbligatori() = False Then
                 Exit Sub
@@ -206,6 +205,7 @@ Public Class FrmAccount
                 c.Utente = Utility.TryParse(txtuserPecFE.Text, "")
 
                 db.SaveChanges()
+                salvaOk = True
             End Using
             If IbAlert Then
                 MessageBox.Show("Modifica effettuata con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -231,6 +231,7 @@ Public Class FrmAccount
         Catch ex As Exception
             Utility.mostraErrore(ex)
         End Try
+        Return testohtml
     End Function
 
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
@@ -266,12 +267,12 @@ Public Class FrmAccount
             errors = "- valorizzare tutti i campi obbligatori (in giallo) nel Tab 'E-mail a Clienti'"
         End If
         If (ckbAbilitaMailAZ.Checked = True And (txtSmtpAZ.Text.Trim = "" OrElse txtemailAZ.Text.Trim = "" OrElse txtuserAZ.Text.Trim = "" OrElse txtpwdAZ.Text.Trim = "")) Then
-            errors = "- valorizzare tutti i campi obbligatori (in giallo) nel Tab 'E-mail da Azioni'"
+            errors &= vbCrLf & "- valorizzare tutti i campi obbligatori (in giallo) nel Tab 'E-mail da Azioni'"
         End If
 
         '####### Inizio Fatturazione Elettronica
         If (ckbAbilitaMailPecFE.Checked = True And (txtPecSdi.Text.Trim = "" OrElse txtSmtpPecFE.Text.Trim = "" OrElse txtemailPecFE.Text.Trim = "" OrElse txtuserPecFE.Text.Trim = "" OrElse txtpwdPecFE.Text.Trim = "")) Then
-            errors = "- valorizzare tutti i campi obbligatori (in giallo) nel Tab 'PEC per Fatturazione Elettronica'"
+            errors &= vbCrLf & "- valorizzare tutti i campi obbligatori (in giallo) nel Tab 'PEC per Fatturazione Elettronica'"
         End If
         '####### Fine Fatturazione Elettronica
 
@@ -295,13 +296,17 @@ Public Class FrmAccount
             ' Salva(False) saves without its success message, so the only message shown is the
             ' result of the send.
             Salva(False)
+            If Not salvaOk Then Exit Sub
             Me.Cursor = Cursors.WaitCursor
 
             ' 1 is the IdAccount of the client-mail row written in Salva.
             Dim m As New ClsEmail(1, True)
-            m.Initialize()
-            m.Send()
-            m.Dispose()
+            Try
+                m.Initialize()
+                m.Send()
+            Finally
+                m.Dispose()
+            End Try
 
             MessageBox.Show("Email inviata con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Catch ex As Exception
@@ -315,13 +320,17 @@ Public Class FrmAccount
         Try
 
             Salva(False)
+            If Not salvaOk Then Exit Sub
             Me.Cursor = Cursors.WaitCursor
 
             ' 2 is the IdAccount of the actions-mail row written in Salva.
             Dim m As New ClsEmail(2, True)
-            m.Initialize()
-            m.Send()
-            m.Dispose()
+            Try
+                m.Initialize()
+                m.Send()
+            Finally
+                m.Dispose()
+            End Try
 
             MessageBox.Show("Email inviata con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Catch ex As Exception
@@ -336,6 +345,7 @@ Public Class FrmAccount
         Try
             ' Salva runs first because the send below reads account 7 back from the database.
             Salva(False)
+            If Not salvaOk Then Exit Sub
             Me.Cursor = Cursors.WaitCursor
 
             Using db As New GestionaleSempliceDataModels.GSDataModel()
