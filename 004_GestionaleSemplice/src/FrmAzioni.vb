@@ -396,7 +396,7 @@ Public Class FrmAzioni
 
 
     ''' <summary>
-    ''' Returns Nothing after showing the error if any step fails.
+    ''' Shows the error and returns the text unchanged if any step fails.
     ''' </summary>
     Private Function ParseImmagini(ByVal testohtml As String, ByVal pathimg As String) As String
         Try
@@ -410,7 +410,7 @@ Public Class FrmAzioni
         Catch ex As Exception
             mostraErrore(ex)
         End Try
-        Return Nothing
+        Return testohtml
     End Function
 
     Private Sub cmdSaveIndirizzi_Click(sender As Object, e As EventArgs) Handles cmdSaveIndirizzi.Click
@@ -600,7 +600,7 @@ Public Class FrmAzioni
                                 idazione = daz.IdAzione
                                 If cboTipologia.SelectedValue = 2 Then
                                     daz.TestoAzione = ParseImmagini(strtesto_generico, CurrentAllegatiFilePath() & "Azioni\" & idazione.ToString & "\")
-                                    daz.TestoAzione = ParseTestoHtmlPerReplaceCostanti(strtesto_generico, d)
+                                    daz.TestoAzione = ParseTestoHtmlPerReplaceCostanti(daz.TestoAzione, d)
 
                                     If dgrAllegati.Rows.Count > 0 Then
                                         For Each r As DataGridViewRow In Me.dgrAllegati.Rows
@@ -637,15 +637,15 @@ Public Class FrmAzioni
                             Next
 
                             ' The staged originals are removed only after every recipient has
-                            ' received its copies.
+                            ' received its copies and the transaction is committed.
+                            ctx.SaveChanges()
+                            dbContextTransaction.Commit()
                             For Each stip As String In Me.ListaInsAllegati
                                 If IO.File.Exists(foldertemp & stip) Then
                                     IO.File.Delete(foldertemp & stip)
                                 End If
                             Next
                             Me.ListaInsAllegati.Clear()
-                            ctx.SaveChanges()
-                            dbContextTransaction.Commit()
 
                             Me.ListaDelAllegati.Clear()
                             Me.ListaInsAllegati.Clear()
