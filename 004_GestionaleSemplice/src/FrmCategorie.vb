@@ -10,6 +10,10 @@ Public Class FrmCategorie
     ''' which only stays valid until the rows are rebuilt or removed.
     ''' </summary>
     Private RowEdit As Integer
+    Private RowEditRow As DataGridViewRow
+    Private Sub dgrLista_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrLista.Sorted
+        If RowEdit <> -1 AndAlso RowEditRow IsNot Nothing Then RowEdit = RowEditRow.Index
+    End Sub
 
     Private Sub dgrLista_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrLista.CellDoubleClick
         Try
@@ -106,9 +110,9 @@ Public Class FrmCategorie
         Using ctx As GSDataModel = New GSDataModel()
             Dim listacats As New List(Of Categoria)
             listacats = (From c In ctx.Categoria Order By c.nome Select c).ToList
+            cboGenitore.DataSource = Nothing
+            cboGenitore.Items.Clear()
             If listacats.Count > 0 Then
-                cboGenitore.DataSource = Nothing
-                cboGenitore.Items.Clear()
                 Dim TabellaCategorie As New Dictionary(Of Integer, String)
                 ' Key 0 with an empty name stands for "no parent"; the save handler turns it into
                 ' Nothing. Dictionary.Add throws if a category id is also 0.
@@ -195,6 +199,7 @@ Public Class FrmCategorie
 
 
             RowEdit = rowindex
+            RowEditRow = dgrLista.Rows(rowindex)
             txtDescrizione.Text = CType(dgrLista.Rows(rowindex).Cells(4).Value, String)
             txtNome.Text = CType(dgrLista.Rows(rowindex).Cells(3).Value, String)
             cboGenitore.SelectedValue = dgrLista.Rows(rowindex).Cells(6).Value
