@@ -392,7 +392,7 @@ Public Class FrmCercaClientiFornitori
                                                                                     .Email = dgLista.Rows(e.RowIndex).Cells(9).Value})
             Else
                 dgLista.Rows(e.RowIndex).Cells(1).Value = 0
-                listaselezionati.RemoveAt(listaselezionati.FindIndex(Function(p) p.IdDest = dgLista.Rows(e.RowIndex).Cells(0).Value))
+                listaselezionati.RemoveAt(listaselezionati.FindIndex(Function(p) (p.IdDest = dgLista.Rows(e.RowIndex).Cells(0).Value) And (p.IsCliente = rdbCLienti.Checked)))
             End If
 
         Catch ex As Exception
@@ -420,7 +420,7 @@ Public Class FrmCercaClientiFornitori
 
 
         Catch ex As Exception
-
+            Utility.mostraErrore(ex)
         End Try
     End Sub
 
@@ -435,7 +435,7 @@ Public Class FrmCercaClientiFornitori
             ' are not added twice.
             For Each row In dgLista.Rows
                 row.Cells(1).value = 1
-                If listaselezionati.FindIndex(Function(p) p.IdDest = row.Cells(0).Value) < 0 Then
+                If listaselezionati.FindIndex(Function(p) (p.IdDest = row.Cells(0).Value) And (p.IsCliente = rdbCLienti.Checked)) < 0 Then
                     listaselezionati.Add(New ClsDestinatariAzione With {.IdDest = row.Cells(0).Value,
                                                                                     .IsCliente = rdbCLienti.Checked,
                                                                                     .Cognome = row.Cells(2).Value,
@@ -458,7 +458,7 @@ Public Class FrmCercaClientiFornitori
         Try
             For Each row In dgLista.Rows
                 row.Cells(1).value = 0
-                Dim indice As Integer = listaselezionati.FindIndex(Function(p) p.IdDest = row.Cells(0).Value)
+                Dim indice As Integer = listaselezionati.FindIndex(Function(p) (p.IdDest = row.Cells(0).Value) And (p.IsCliente = rdbCLienti.Checked))
                 If indice > -1 Then
                     listaselezionati.RemoveAt(indice)
                 End If
