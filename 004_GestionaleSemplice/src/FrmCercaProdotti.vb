@@ -72,6 +72,7 @@ Public Class FrmCercaProdotti
 
             cbo_CercaPer.DataSource = campiFiltro
         Catch Err As Exception
+            mostraErrore(Err)
         End Try
     End Sub
 
