@@ -851,6 +851,7 @@ Public Class FrmClienti
                             ListaDelIndirizzi.Clear()
                         Catch ex As Exception
                             ts.Rollback()
+                            IdSelCliente = 0
                             Throw
                         End Try
                     End Using
