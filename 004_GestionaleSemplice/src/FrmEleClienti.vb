@@ -353,7 +353,8 @@ Public Class FrmEleClienti
             ' IdSelCliente 0 here, unlike the row id passed on double click.
             Dim frm As New FrmClienti() With {.FormCalled = Me, .IdSelCliente = 0}
             frm.ShowDialog()
-        Catch
+        Catch ex As Exception
+            Utility.mostraErrore(ex)
         Finally
             ' by default: END change cursor
             Me.Cursor = Cursors.Default
