@@ -32,7 +32,7 @@ Public Class FrmEleDocPassivi
             Cbo_CercaPer.DataSource = _ListaOrder
             LoadContoSpese()
         Catch ex As Exception
-
+            Utility.mostraErrore(ex)
         End Try
     End Sub
     Private Sub InitGriglia()
@@ -65,7 +65,7 @@ Public Class FrmEleDocPassivi
             Dim _Adp As New MySql.Data.MySqlClient.MySqlDataAdapter("Sel_ListaDocumentiPassiviPaging", CurrentSession.DbConnection)
             _Adp.SelectCommand.CommandType = CommandType.StoredProcedure
             _Adp.SelectCommand.Parameters.AddWithValue("@intPage", GsGrid.NumeroPagina)
-            _Adp.SelectCommand.Parameters.AddWithValue("@intPageSize", GsGrid.RecordPerPagina)
+            _Adp.SelectCommand.Parameters.AddWithValue("@intPageSize", If(Pagesize = -1, GsGrid.RecordPerPagina, Pagesize))
             _Adp.SelectCommand.Parameters.AddWithValue("@OrderBY", Utility.TryParse(Me.GsGrid.OrderBy, "").Replace("|", " "))
             _Adp.SelectCommand.Parameters.AddWithValue("@varchar", _VarCerca)
             _Adp.SelectCommand.Parameters.AddWithValue("@ChkFattura", chkFattura)
@@ -105,9 +105,10 @@ Public Class FrmEleDocPassivi
             Cursor = Cursors.WaitCursor
             Dim frm As New FatturaAcquisto(Utility.TryParse(_valori(0), 0), Utility.TryParse(_valori(1), 4))
             frm.ShowDialog()
-            Cursor = Cursors.Default
         Catch ex As Exception
             Utility.mostraErrore(ex)
+        Finally
+            Cursor = Cursors.Default
         End Try
     End Sub
 
@@ -136,6 +137,7 @@ Public Class FrmEleDocPassivi
             Dim frm As New FatturaAcquisto(0, 4)
             frm.ShowDialog()
         Catch ex As Exception
+            Utility.mostraErrore(ex)
         Finally
             Cursor = Cursors.Default
         End Try
