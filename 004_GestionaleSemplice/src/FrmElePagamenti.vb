@@ -211,9 +211,10 @@ Public Class FrmElePagamenti
                 frmf.ShowDialog()
             End If
 
-            Me.Cursor = Cursors.Default
         Catch ex As Exception
             Utility.mostraErrore(ex)
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
 
     End Sub
