@@ -49,6 +49,7 @@ Public Class FrmEleProdotti
             lista.Add(New KeyValuePairString() With {.Key = " pr.nome", .Value = "Produttore"})
             cbo_CercaPer.DataSource = lista
         Catch ex As Exception
+            mostraErrore(ex)
 
         End Try
     End Sub
@@ -98,8 +99,9 @@ Public Class FrmEleProdotti
             Utility.TryParse(e.IdValue, 0)
             Cursor = Cursors.WaitCursor
             ' The product id is read from the first cell of the clicked row.
-            Dim frmProd As New FrmProdotti With {.IdProdotto = Utility.TryParse(GsGrid.DGGridView.Rows(e.RowIndex).Cells(0).Value, 0), .Copia = True}
-            frmProd.ShowDialog()
+            Using frmProd As New FrmProdotti With {.IdProdotto = Utility.TryParse(GsGrid.DGGridView.Rows(e.RowIndex).Cells(0).Value, 0), .Copia = True}
+                frmProd.ShowDialog()
+            End Using
         Catch ex As Exception
             mostraErrore(ex)
         Finally
@@ -110,8 +112,9 @@ Public Class FrmEleProdotti
     Private Sub dgLista_CellDoubleClick(sender As Object, e As ZalmeLiaArgs) Handles GsGrid.CellDoubleClick
         Try
             Cursor = Cursors.WaitCursor
-            Dim frmProd As New FrmProdotti With {.IdProdotto = Utility.TryParse(GsGrid.DGGridView.Rows(e.RowIndex).Cells(0).Value, 0)}
-            frmProd.ShowDialog()
+            Using frmProd As New FrmProdotti With {.IdProdotto = Utility.TryParse(GsGrid.DGGridView.Rows(e.RowIndex).Cells(0).Value, 0)}
+                frmProd.ShowDialog()
+            End Using
         Catch ex As Exception
             mostraErrore(ex)
         Finally
@@ -132,9 +135,11 @@ Public Class FrmEleProdotti
     Private Sub cmdNuovo_Click(sender As Object, e As EventArgs) Handles GsGrid.CmdNuovoClick
         Try
             Cursor = Cursors.WaitCursor
-            Dim frmProd As New FrmProdotti With {.IdProdotto = 0}
-            frmProd.ShowDialog()
+            Using frmProd As New FrmProdotti With {.IdProdotto = 0}
+                frmProd.ShowDialog()
+            End Using
         Catch ex As Exception
+            mostraErrore(ex)
         Finally
             Cursor = Cursors.Default
         End Try
