@@ -32,7 +32,8 @@ Public Class FrmFornitori
                 .ValueMember = "Item1"
                 .DataSource = items
             End With
-        Catch
+        Catch ex As Exception
+            Utility.mostraErrore(ex)
         End Try
     End Sub
 
@@ -359,6 +360,7 @@ Public Class FrmFornitori
             ' Set before LoadIndirizzi so the freshly loaded supplier does not count as having an
             ' address edit pending.
             ModificaIndirizzo = False
+            ListaDelIndirizzi = New List(Of Integer)
             LoadIndirizzi()
             ClearIndirizzo()
 
@@ -925,6 +927,7 @@ Public Class FrmFornitori
 
                         Catch ex As Exception
                             tx.Rollback()
+                            idNumber = 0
                             Throw
                         End Try
                     End Using
@@ -1017,7 +1020,7 @@ Public Class FrmFornitori
                 End If
             End If
         Catch ex As Exception
-
+            Utility.mostraErrore(ex)
         End Try
     End Sub
 
