@@ -382,6 +382,7 @@ Public Class FrmGruppiFatturazione
             txtSconto.Text = dgrListaProdotti.Rows(rowindex).Cells(9).Value
             Utility.SetDropDownValuePair(cboIva, Utility.tryparseDecimal(dgrListaProdotti.Rows(rowindex).Cells(10).Value, 0))
             RowIndexIndirizzo = rowindex
+            RowIndexIndirizzoRow = dgrListaProdotti.Rows(rowindex)
             cmdSaveIndirizzi.Text = "Modifica"
 
         Catch ex As Exception
@@ -570,6 +571,10 @@ Public Class FrmGruppiFatturazione
 #Region "Gestione datagridview indirizzi"
 
     Dim RowIndexIndirizzo As Integer
+    Dim RowIndexIndirizzoRow As DataGridViewRow
+    Private Sub dgrListaProdotti_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrListaProdotti.Sorted
+        If RowIndexIndirizzo <> -1 AndAlso RowIndexIndirizzoRow IsNot Nothing Then RowIndexIndirizzo = RowIndexIndirizzoRow.Index
+    End Sub
 
     Private Sub dgrListaProdotti_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgrListaProdotti.CellDoubleClick
         Try
@@ -590,7 +595,7 @@ Public Class FrmGruppiFatturazione
                 Dim iddett As Integer = Utility.TryParse(dgrListaProdotti.Rows(e.RowIndex).Cells(0).Value, 0)
                 ' Deletion from the database is deferred. The id is only queued here and removed
                 ' in ModificaGruppo. For a group not yet saved, the row simply leaves the grid.
-                If IdGruppoSel > 0 Then
+                If IdGruppoSel > 0 AndAlso iddett > 0 Then
                     ListaDelProdotti.Add(iddett)
                 End If
 
@@ -729,6 +734,7 @@ Public Class FrmGruppiFatturazione
                         dbContextTransaction.Commit()
                     Catch ex As Exception
                         dbContextTransaction.Rollback()
+                        IdGruppoSel = 0
                         Throw
                     End Try
                 End Using
@@ -811,7 +817,7 @@ Public Class FrmGruppiFatturazione
             ClearForm()
             LoadListaGruppi()
         Catch ex As Exception
-
+            Utility.mostraErrore(ex)
         End Try
     End Sub
 
