@@ -11,6 +11,10 @@ Public Class FrmIva
     ''' rate.
     ''' </summary>
     Private RowEdit As Integer
+    Private RowEditRow As DataGridViewRow
+    Private Sub dgrLista_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrLista.Sorted
+        If RowEdit <> -1 AndAlso RowEditRow IsNot Nothing Then RowEdit = RowEditRow.Index
+    End Sub
     Private Sub dgrLista_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgrLista.CellDoubleClick
         Try
             If e.RowIndex = -1 Then Exit Sub
@@ -183,6 +187,7 @@ Public Class FrmIva
     Private Sub fillDettaglio(rowindex As Integer)
         Try
             Me.RowEdit = rowindex
+            Me.RowEditRow = dgrLista.Rows(rowindex)
             ' Tasso is read back from the formatted grid text, so saving depends on
             ' tryparseDecimal accepting what EuroOut displayed.
             txtTasso.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(3).Value, "")
