@@ -27,7 +27,7 @@ Public Class FrmMagazzino
 
 
         Catch ex As Exception
-
+            Utility.mostraErrore(ex)
         End Try
     End Sub
 
@@ -652,7 +652,7 @@ Public Class FrmMagazzino
             Dim dataGiacenze As New DateTime(Me.dateGiacenze.Value.Date.Year, Me.dateGiacenze.Value.Date.Month, Me.dateGiacenze.Value.Date.Day, 23, 59, 59)
             giacenze.StampaDocumento(dataGiacenze)
         Catch ex As Exception
-
+            Utility.mostraErrore(ex)
         End Try
     End Sub
 
@@ -690,7 +690,7 @@ Public Class FrmMagazzino
                 dgLista.Columns(e.ColumnIndex).Tag = dgLista.Columns(e.ColumnIndex).Tag.ToString.Replace("|ASC", "|DESC")
             End If
         Catch ex As Exception
-
+            Utility.mostraErrore(ex)
         End Try
     End Sub
 End Class
