@@ -7,6 +7,7 @@ Public Class FrmNumerazioneDocumenti
     ''' updates the record whose id is in that row.
     ''' </summary>
     Private RowEdit As Integer
+    Private RowEditRow As DataGridViewRow
     Public IdTipologia As Integer
 
 
@@ -21,6 +22,10 @@ Public Class FrmNumerazioneDocumenti
         cboTipoDocumento.DataSource = rip.ListaUnitaTipoDocumento(visualizzaNoteCredito)
         rip = Nothing
 
+    End Sub
+
+    Private Sub dgrLista_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrLista.Sorted
+        If RowEdit <> -1 AndAlso RowEditRow IsNot Nothing Then RowEdit = RowEditRow.Index
     End Sub
 
     Private Sub dgrLista_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgrLista.CellDoubleClick
@@ -182,6 +187,7 @@ Public Class FrmNumerazioneDocumenti
     Private Sub fillDettaglio(ByVal rowindex As Integer)
         Try
             RowEdit = rowindex
+            RowEditRow = dgrLista.Rows(rowindex)
             txtNome.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(3).Value, "")
             ' The Attivo column holds the text made by ConvertBitToString in LoadLista, so only
             ' "Si" counts as checked.
@@ -242,7 +248,7 @@ Public Class FrmNumerazioneDocumenti
             End If
         Catch ex As Exception
             Utility.mostraErrore(ex)
-            Return False
+            Return True
         End Try
     End Function
     Private Sub LoadLista()
