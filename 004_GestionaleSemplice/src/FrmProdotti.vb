@@ -715,10 +715,10 @@ Public Class FrmProdotti
     End Sub
 
     Private Sub txtPrezzoIvato_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrezzoIvato.Enter
-        AddHandler txtPrezzoIvato.TextChanged, AddressOf txtPrezzoIvato_TextChanged
         If Not (txtPrezzoIvato.Text.Trim = String.Empty) Then
             txtPrezzoIvato.Text = Utility.EuroIn(txtPrezzoIvato.Text, "2")
         End If
+        AddHandler txtPrezzoIvato.TextChanged, AddressOf txtPrezzoIvato_TextChanged
     End Sub
 
 
@@ -789,11 +789,11 @@ Public Class FrmProdotti
     ''' </summary>
     Private Sub txtCostoAcqIvaInc_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCostoAcqIvaInc.Enter
 
-        AddHandler txtCostoAcqIvaInc.TextChanged, AddressOf txtCostoAcqIvaInc_TextChanged
-
         If Not (txtCostoAcqIvaInc.Text.Trim = String.Empty) Then
             txtCostoAcqIvaInc.Text = Utility.EuroIn(txtCostoAcqIvaInc.Text, "2")
         End If
+
+        AddHandler txtCostoAcqIvaInc.TextChanged, AddressOf txtCostoAcqIvaInc_TextChanged
 
     End Sub
 
