@@ -224,10 +224,9 @@ Partial Public Class FrmProsLiqIVA
             fileName += ".pdf"
             If nomeRegistro <> "" Then
 
-                ' Only backslashes are removed here, while the analytic print uses
-                ' SostituisciCarattereSpeciale, so the two prints can suggest different file names
-                ' for the same series.
-                fileName = Replace(fileName, ".pdf", " (prot. " + Replace(nomeRegistro, "\", "") + ").pdf")
+                ' Special characters are replaced here with SostituisciCarattereSpeciale, as in the
+                ' analytic print, so the two prints suggest the same suffix for the same series.
+                fileName = Replace(fileName, ".pdf", " (prot. " + SostituisciCarattereSpeciale(nomeRegistro) + ").pdf")
             End If
             'sfoglio cartelle
             Dim _percorso As String = ClsCurrent.CurrentPathFilePdf
