@@ -380,7 +380,7 @@ Partial Public Class FrmProsLiqIVA
                 .DefaultCellStyle = Cs
                 .Visible = False
             End With
-            Me.dgrVendite.Columns.Add(t)
+            .Columns.Add(t)
 
         End With
 
