@@ -29,10 +29,12 @@ Partial Public Class FrmProsLiqIVA
                 Exit Sub
             End If
 
-            ' Cancel returns an empty string, and the UShort conversion throws on it. It also
-            ' throws on text that is not a whole number from 0 to 65535. Either way the empty
-            ' Catch ends the handler without printing.
-            intPagineIniziali = InputBox("Numera pagine a partire da:", Utility.projectName, "1")
+            ' Cancel returns an empty string and ends the handler without printing. Text that is
+            ' not a whole number from 0 to 65535 makes the UShort conversion throw, and the Catch
+            ' shows the error.
+            Dim pagine As String = InputBox("Numera pagine a partire da:", Utility.projectName, "1")
+            If pagine = "" Then Exit Sub
+            intPagineIniziali = pagine
 
             'imposta il nome del PDF
             str = "Prospetto liquidazione Iva "
@@ -53,7 +55,7 @@ Partial Public Class FrmProsLiqIVA
             str &= ".pdf"
             Dim defaultPath As String = ClsCurrent.CurrentPathFilePdf
             Dim fileDlg As New System.Windows.Forms.SaveFileDialog
-            fileDlg.InitialDirectory = defaultPath & str
+            fileDlg.InitialDirectory = defaultPath
             fileDlg.Filter = "pdf files (*.pdf)|*.pdf"
             fileDlg.AddExtension = True
             fileDlg.DefaultExt = "pdf"
@@ -103,6 +105,7 @@ Partial Public Class FrmProsLiqIVA
 
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -148,7 +151,7 @@ Partial Public Class FrmProsLiqIVA
             str &= ".pdf"
             Dim defaultPath As String = ClsCurrent.CurrentPathFilePdf
             Dim fileDlg As New System.Windows.Forms.SaveFileDialog
-            fileDlg.InitialDirectory = defaultPath & str
+            fileDlg.InitialDirectory = defaultPath
             fileDlg.Filter = "pdf files (*.pdf)|*.pdf"
             fileDlg.AddExtension = True
             fileDlg.DefaultExt = "pdf"
@@ -166,6 +169,8 @@ Partial Public Class FrmProsLiqIVA
         Catch ex As Exception
             If ex.Message.IndexOf("###") > -1 Then
                 MessageBox.Show(Replace(ex.Message, "###", ""), Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                Utility.mostraErrore(ex)
             End If
         End Try
     End Sub
@@ -208,7 +213,7 @@ Partial Public Class FrmProsLiqIVA
             str &= ".pdf"
             Dim defaultPath As String = ClsCurrent.CurrentPathFilePdf
             Dim fileDlg As New System.Windows.Forms.SaveFileDialog
-            fileDlg.InitialDirectory = defaultPath & str
+            fileDlg.InitialDirectory = defaultPath
             fileDlg.Filter = "pdf files (*.pdf)|*.pdf"
             fileDlg.AddExtension = True
             fileDlg.DefaultExt = "pdf"
@@ -225,6 +230,8 @@ Partial Public Class FrmProsLiqIVA
         Catch ex As Exception
             If ex.Message.IndexOf("###") > -1 Then
                 MessageBox.Show(Replace(ex.Message, "###", ""), Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                Utility.mostraErrore(ex)
             End If
         End Try
     End Sub
@@ -264,7 +271,7 @@ Partial Public Class FrmProsLiqIVA
             strNomeFile &= ".pdf"
             Dim defaultPath As String = ClsCurrent.CurrentPathFilePdf
             Dim fileDlg As New System.Windows.Forms.SaveFileDialog
-            fileDlg.InitialDirectory = defaultPath & strNomeFile
+            fileDlg.InitialDirectory = defaultPath
             fileDlg.Filter = "pdf files (*.pdf)|*.pdf"
             fileDlg.AddExtension = True
             fileDlg.DefaultExt = "pdf"
@@ -335,10 +342,12 @@ Partial Public Class FrmProsLiqIVA
 
 
         Catch ex As Exception
-            ' Only messages carrying the ### marker are shown, with the marker removed. Any other
-            ' exception ends the handler with no message.
+            ' A message carrying the ### marker is shown with the marker removed; any other
+            ' exception goes to mostraErrore.
             If ex.Message.IndexOf("###") > -1 Then
                 MessageBox.Show(Replace(ex.Message, "###", ""), Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                Utility.mostraErrore(ex)
             End If
         Finally
             ' The cursor is reset here as well, so an exception during drawing never leaves the
