@@ -56,9 +56,9 @@ Public Class FrmStampaRegistriSpese
 				NomeFile = "Stampa Registro Spese dal " & Utility.DateOutput(DataDal).Replace("-", "_") & " al " & Utility.DateOutput(DataAl).Replace("-", "_")
 			End If
 
-			Dim objDialog As SaveFileDialog = New SaveFileDialog()
+			Using objDialog As SaveFileDialog = New SaveFileDialog()
 
-			objDialog.InitialDirectory = PathFile & NomeFile
+			objDialog.InitialDirectory = PathFile
 			objDialog.Filter = "pdf files (*.pdf)|*.pdf"
 			objDialog.AddExtension = True
 			objDialog.DefaultExt = "pdf"
@@ -77,6 +77,7 @@ Public Class FrmStampaRegistriSpese
 					Stampa.StampaRegistroSpese(DataDal, DataAl, False, "dal " & Utility.DateOutput(DataDal) & " al " & Utility.DateOutput(DataAl), objDialog.FileName)
 				End If
 			End If
+			End Using
 
 			Cursor = Cursors.Default
 
