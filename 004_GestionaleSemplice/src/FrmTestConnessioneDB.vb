@@ -78,7 +78,7 @@ Public Class FrmTestConnessioneDB
 
 
         Catch ex As Exception
-            Throw ex
+            Utility.mostraErrore(ex)
 
         Finally
             ' Runs after Close and after errors too, restoring the idle cursor and text.
