@@ -34,8 +34,8 @@ Public Class FtpClient
             Dim buffLength As Integer = 20 * 1024
             Dim buff(buffLength - 1) As Byte
             Dim contentLen As Integer
-            Dim fs As FileStream = fileInfo.OpenRead()
-            Dim strm As Stream = request.GetRequestStream()
+            Using fs As FileStream = fileInfo.OpenRead()
+            Using strm As Stream = request.GetRequestStream()
             contentLen = fs.Read(buff, 0, buffLength)
             ' The bar maximum is the file length plus one buffer. Each step adds the full 20480
             ' even for a short last chunk: a 50,000-byte file gives three steps (61,440) against a
@@ -48,7 +48,9 @@ Public Class FtpClient
                 RaiseEvent ProgressBar(buffLength)
             End While
             strm.Close()
+            End Using
             fs.Close()
+            End Using
             RaiseEvent Finish()
         Catch ex As Exception
             Throw ex
@@ -93,12 +95,13 @@ Public Class FtpClient
             reqsize.Credentials = New NetworkCredential(Me.UserFTP, Me.PwdFTP)
             Dim responsesize As FtpWebResponse = reqsize.GetResponse()
             Dim size As Long = responsesize.ContentLength
+            responsesize.Close()
             Dim request As FtpWebRequest = FtpWebRequest.Create(New Uri(_destinazione & "/" & Me.FileName))
             request.Method = WebRequestMethods.Ftp.DownloadFile ' RETR
             request.UseBinary = True
             request.Credentials = New NetworkCredential(Me.UserFTP, Me.PwdFTP)
             request.Method = Net.WebRequestMethods.Ftp.DownloadFile
-            Dim response As FtpWebResponse = request.GetResponse()
+            Using response As FtpWebResponse = request.GetResponse()
             Dim responseStream As Stream
             Dim reader As StreamReader
             responseStream = response.GetResponseStream()
@@ -122,6 +125,7 @@ Public Class FtpClient
 
             reader.Close()
             response.Close()
+            End Using
 
         Catch ex As Exception
             Throw ex
@@ -164,16 +168,17 @@ Public Class FtpClient
             Dim request As FtpWebRequest = FtpWebRequest.Create(New Uri(_destinazione))
             request.Method = WebRequestMethods.Ftp.ListDirectoryDetails
             request.Credentials = New NetworkCredential(Me.UserFTP, Me.PwdFTP)
-            Dim response As FtpWebResponse = request.GetResponse()
+            Dim fileList As String()
+            Using response As FtpWebResponse = request.GetResponse()
             Dim responseStream As Stream
             Dim reader As StreamReader
             responseStream = response.GetResponseStream()
             reader = New StreamReader(responseStream)
-            Dim fileList As String()
             ' Lines are split on CRLF only, and empty lines are dropped.
             fileList = reader.ReadToEnd().Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             reader.Close()
             response.Close()
+            End Using
             For Each FileName As String In fileList
                 Try
                     ' Expects a fixed-width listing with the name starting at column 55. Shorter
