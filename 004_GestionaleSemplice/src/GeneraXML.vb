@@ -136,7 +136,7 @@ Public Class GeneraXML
         Dim FEUfficioProvincia As String
         FEUfficioProvincia = "  <Provincia>" + provinciaUff + "</Provincia>"
         Dim FEUfficioNazione As String
-        FEUfficioNazione = "  <Nazione>" + paese.ToUpper + "</Nazione>"
+        FEUfficioNazione = "  <Nazione>" + paeseUff.ToUpper + "</Nazione>"
 
         'Sezione Dati Generali Documento
         Dim FEGeneralDTipoDocumento As String
@@ -149,10 +149,9 @@ Public Class GeneraXML
         FEGeneralDNumero = "  <Numero>" + numDoc.ToUpper + "</Numero>"
         Dim FEGeneralDCausale As String
         ' The causale is split at 200 characters. A 250-character text gives 200 and then 50; a
-        ' text of 200 or fewer gives an empty second part. Both lines assign the same variable, so
-        ' the second value is what remains.
+        ' text of 200 or fewer gives only the first part. The second tag is appended to the first.
         FEGeneralDCausale = "  <Causale>" + Left(causaleDoc.ToUpper, 200) + "</Causale>"
-        FEGeneralDCausale = "  <Causale>" + Mid(causaleDoc.ToUpper, 201) + "</Causale>"
+        If Len(causaleDoc) > 200 Then FEGeneralDCausale = FEGeneralDCausale + "  <Causale>" + Mid(causaleDoc.ToUpper, 201) + "</Causale>"
 
         If flgImpostaBollo = True Then
         End If
