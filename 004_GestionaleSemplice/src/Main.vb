@@ -52,7 +52,8 @@ Public Class Main
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         End Try
     End Function
 
@@ -137,7 +138,7 @@ Public Class Main
                 License.Script.ValidaDatabase(Windows.Forms.Application.StartupPath, CurrentSession.CurrentDBName, Utility.VersioneInUso, Utility.scriptDB, CurrentSession.DbConnection, CurrentSession.DbMasterConnection)
             End If
         Catch ex As Exception
-            If ex.Message.IndexOf("#") > -1 Then
+            If ex.Message.IndexOf("#") = 0 Then
                 MessageBox.Show(ex.Message.Substring(1), Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show(ex.Message, Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Error)
