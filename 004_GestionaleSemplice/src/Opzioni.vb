@@ -150,7 +150,7 @@ Public Class Opzioni
 
 
         Catch ex As Exception
-
+            Utility.mostraErrore(ex)
         End Try
 
     End Sub
