@@ -12,7 +12,7 @@ Public Class Backup
                 License.Script.BackupDatabase(cloudBackup.LocalFolder, GestionaleSempliceDataModels.CurrentSession.CurrentDBName, GestionaleSempliceDataModels.CurrentSession.DbConnection)
             End If
         Catch ex As Exception
-
+            Throw New JobExecutionException(ex)
         End Try
 
     End Sub
