@@ -24,6 +24,7 @@ Public Class Email
             ' Value throws when the action has no e-mail account; that lands in the Catch and is
             ' recorded as an error.
             Dim sendmail As New ClsEmail(azioneSend.IdAccountEmail.Value, False)
+            Try
             sendmail.Destinatario = azioneSend.Email
             sendmail.Oggetto = azioneSend.OggettoAzione
             sendmail.Testo = azioneSend.TestoAzione
@@ -36,7 +37,12 @@ Public Class Email
             Next
 
             sendmail.Send()
-            sendmail.Dispose()
+            Finally
+                For Each allegato As Net.Mail.Attachment In sendmail.Allegati
+                    allegato.Dispose()
+                Next
+                sendmail.Dispose()
+            End Try
             sendmail = Nothing
             ' imposta l'azione ok
             BLLAzioni.validaAzioni(idAzione, "OK")
