@@ -17,7 +17,7 @@ Public Class ScheduleEmail
 
     Sub Execute(context As IJobExecutionContext) Implements IJob.Execute
         Try
-            sched.PauseJob(New JobKey("qrzemailjob"))
+            sched.PauseJob(New JobKey("qrzemailjob", "emailgroup"))
             Thread.Sleep(5000)
             Dim Azioni As BLLAzioni = New BLLAzioni
             Dim lst As ICollection(Of AzioneSend) = Azioni.getAzioniOdierneDaEseguire(JalleNor.Azioni.Enumeratori.EnumSendAzioni.Email)
@@ -35,10 +35,10 @@ Public Class ScheduleEmail
             sched.ScheduleJob(emailJob, triggers, True)
             Azioni = Nothing
         Catch ex As Exception
-
+            Throw New JobExecutionException(ex)
         Finally
             ' Resume runs whether or not scheduling succeeded.
-            sched.ResumeJob(New JobKey("qrzemailjob"))
+            sched.ResumeJob(New JobKey("qrzemailjob", "emailgroup"))
 
         End Try
     End Sub
