@@ -29,7 +29,7 @@ Public Class ScheduleSms
             Dim PwdSetting = New Setting("PASSWORDSMS")
             Dim password As String = Utility.TryParse(PwdSetting.getValore, "")
 
-            sched.PauseJob(New JobKey("qrzsmsjob"))
+            sched.PauseJob(New JobKey("qrzsmsjob", "smsgroup"))
             Thread.Sleep(5000)
             Dim Azioni As BLLAzioni = New BLLAzioni
             Dim lst As ICollection(Of AzioneSend) = Azioni.getAzioniOdierneDaEseguire(JalleNor.Azioni.Enumeratori.EnumSendAzioni.Sms)
@@ -50,9 +50,10 @@ Public Class ScheduleSms
             sched.ScheduleJob(smsJob, triggers, True)
             Azioni = Nothing
         Catch ex As Exception
+            Throw New JobExecutionException(ex)
         Finally
             ' Resume runs whether or not scheduling succeeded.
-            sched.ResumeJob(New JobKey("qrzsmsjob"))
+            sched.ResumeJob(New JobKey("qrzsmsjob", "smsgroup"))
         End Try
     End Sub
 End Class
