@@ -226,6 +226,7 @@ Public Class Stampa
             renderer.RenderObject(gfx, X, Y, W, Tbl)
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -294,6 +295,7 @@ Public Class Stampa
             renderer.RenderObject(gfx, X, Y, W, Tbl)
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -1211,7 +1213,7 @@ Public Class Stampa
     Private Function clearString(ByVal str As String) As String
 
 
-        Return str.Replace("\r\n", " ").Replace("\t", " ").Replace(vbTab, " ")
+        Return str.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ")
 
     End Function
 #End Region
