@@ -152,9 +152,9 @@ Partial Public Class StampaDaLayout
         ' "25.5mm" parses as 25.5 under a comma-decimal culture. The value must contain the "m"
         ' unit: with none, IndexOf gives -1 and Left raises an error.
         Dim valueH As Double = TryParse(Left(CStr(drL("Height")), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
-        ' The label row is the label font size plus 2 mm, so "6mm" gives 8. The same rule as
-        ' Height applies: the text must carry the "m" unit.
-        Dim valueHT As Double = TryParse(Left(CStr(drL("LabelFontSize")), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 2
+        ' The label row is the label font size plus 2 mm, so "6mm" gives 8. The size is read
+        ' from the Intestazione style, so its default and unit apply here too.
+        Dim valueHT As Double = sStyle.Font.Size.Millimeter + 2
 
         prow.Height = TryParse(valueHT, "") & "mm"
         ' A value of 1 draws a line between the label and the amount.
@@ -306,7 +306,7 @@ Partial Public Class StampaDaLayout
                     If TryParse(drL("Etichetta"), "") <> "" Then
                         prow.Cells(0).AddParagraph(TryParseDefault(drL("Etichetta"), ""))
                         Dim valueH As Double = TryParse(Left(CStr(drL("Height")), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
-                        Dim valueHT As Double = TryParse(Left(CStr(drL("LabelFontSize")), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 2
+                        Dim valueHT As Double = sStyle.Font.Size.Millimeter + 2
 
                         prow.Height = TryParse(valueHT, "") & "mm"
                         If TryParse(drL("GrigliaTabella"), 0) = 1 Then
