@@ -104,9 +104,9 @@ Partial Public Class StampaDaLayout
             row.Cells(0).AddParagraph(Utility.TryParseDefault(drL("Etichetta"), "Pagamenti"))
             ' Takes the text before the first "m" and turns "." into "," so the number parses with
             ' a comma decimal; "30.5mm" gives 30.5.
-            altezza = Utility.TryParse(Left(drL("Height"), drL("Height").ToString().IndexOf("m")).Replace(".", ","), 0.0)
+            altezza = AltezzaInMm(drL("Height"))
             ' The label row is the label font size plus 2 mm, so "6mm" gives 8.
-            altezzaLabel = Utility.TryParse(Left(drL("LabelFontSize"), drL("LabelFontSize").ToString().IndexOf("m")).Replace(".", ","), 0.0) + 2
+            altezzaLabel = StyleLabel.Font.Size.Millimeter + 2
             row.Height = Utility.TryParse(altezzaLabel, "") & "mm"
             If Utility.TryParse(drL("GrigliaTabella"), 0) = 1 Then row.Borders.Bottom.Visible = True Else row.Borders.Bottom.Visible = False
 
@@ -184,8 +184,8 @@ Partial Public Class StampaDaLayout
         tabellaP.Rows.HeightRule = RowHeightRule.Exactly
         tabellaP.Rows.Height = Utility.TryParseDefault(drt("Height"), "5mm")
         Dim righeinserite As Integer = 0
-        Dim altezzaPrezzi As Double = Utility.TryParse(Left(drP("Height"), drP("Height").ToString().IndexOf("m")).Replace(".", ","), 0.0)
-        Dim altezzatabellaP As Double = Utility.TryParse(Left(drt("Height"), drt("Height").ToString().IndexOf("m")).Replace(".", ","), 0.0)
+        Dim altezzaPrezzi As Double = AltezzaInMm(drP("Height"))
+        Dim altezzatabellaP As Double = tabellaP.Rows.Height.Millimeter
         ' Worked example: 40 mm of area with 5 mm rows gives 8, less one, so 7.
         Dim righemassime As Short = Math.Floor(altezzaPrezzi / altezzatabellaP) - 1
 
@@ -199,6 +199,7 @@ Partial Public Class StampaDaLayout
 
             For Each dr0 In dsPagamenti.Tables(0).Rows
                 righeinserite += 1
+                If righeinserite > righemassime Then Exit For
 
                 Dim row0 As Row
 
@@ -279,6 +280,13 @@ Partial Public Class StampaDaLayout
         render.RenderObject(gfx, PosX, PosY, Width, tabellaP)
 
     End Sub
+
+    Private Function AltezzaInMm(ByVal valore As Object) As Double
+        Dim s As String = valore.ToString
+        Dim i As Integer = s.IndexOf("m")
+        If i < 0 Then Return Utility.TryParse(s.Replace(".", ","), 0.0) * 25.4 / 72
+        Return Utility.TryParse(Strings.Left(s, i).Replace(".", ","), 0.0)
+    End Function
 
 #End Region
 
