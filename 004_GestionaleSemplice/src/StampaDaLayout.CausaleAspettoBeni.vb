@@ -51,15 +51,14 @@ Partial Public Class StampaDaLayout
 
         Dim I As Integer = 0
 
-        ' The height is read up to its first "m" and its dot is turned into a comma, so "60mm"
-        ' gives 60 and "7.5mm" gives "7,5". A value with no "m" makes IndexOf return -1, and
-        ' Left then throws on the negative length.
-        Dim ImpLinea As Double = TryParse(Microsoft.VisualBasic.Left(drLinea("Height"), drLinea("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
-        Dim ImpIntest As Double = TryParse(Microsoft.VisualBasic.Left(drIntestazione("Height"), drIntestazione("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
+        ' Both heights are read as units and taken in millimetres, so "60mm" gives 60 and
+        ' "7.5mm" gives 7.5. The header height is the same value given to the rows above.
+        Dim altLinea As Unit = TryParseDefault(drLinea("Height"), "0mm")
+        Dim ImpLinea As Double = altLinea.Millimeter
+        Dim ImpIntest As Double = table.Rows.Height.Millimeter
         ' Body height over header row height, minus one. For example, 60mm and 5mm give
-        ' Floor(12) - 1 = 11. A header height of zero makes the division infinite, and the
-        ' conversion to Short then throws.
-        Dim numerorighe As Short = Math.Floor(ImpLinea / ImpIntest) - 1
+        ' Floor(12) - 1 = 11. A header height of zero gives no rows.
+        Dim numerorighe As Short = If(ImpIntest > 0, Math.Floor(ImpLinea / ImpIntest) - 1, 0)
 
 
         If dsSpese IsNot Nothing Then
