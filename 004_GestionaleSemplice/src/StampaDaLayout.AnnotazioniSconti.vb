@@ -282,9 +282,9 @@ Partial Public Class StampaDaLayout
         '-----------------------------
         ' dettaglio
         Dim H1 As Double = TryParse(Left(drL("Height"), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
-        ' The heading row is the label font size plus 2mm, so "6mm" gives 8. LabelFontSize is read
-        ' raw here, so it needs the same "m" as Height.
-        Dim h2 As Double = TryParse(Left(drL("LabelFontSize"), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 2
+        ' The heading row is the label font size plus 2mm, so "6mm" gives 8. The size is read from
+        ' the Intestazione style, so its default and unit apply here too.
+        Dim h2 As Double = styleEtichetta.Font.Size.Millimeter + 2
         r.Height = TryParse(h2, "") & "mm"
         ' A value of 1 draws a rule between the heading and the list of discounts.
         If TryParse(drL("GrigliaTabella"), 0) = 1 Then
