@@ -296,9 +296,8 @@ Partial Public Class StampaDaLayout
         rowE.HeadingFormat = True
         rowE.Format.Font.Name = Utility.TryParse(dr("LabelFontName"), "")
         rowE.Format.Font.Size = Utility.TryParse(dr("LabelFontSize"), "")
-        ' The header spacing follows ElementFontSize of module 14, while the header font size
-        ' comes from LabelFontSize.
-        rowE.Format.LineSpacing = Utility.TryParse(Left(dr("ElementFontSize"), dr("ElementFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 0.2 & "mm"
+        ' The header spacing follows the header font size set above (LabelFontSize of module 14).
+        rowE.Format.LineSpacing = rowE.Format.Font.Size.Millimeter + 0.2 & "mm"
         If InStr(Utility.TryParse(dr("LabelFontStyle"), ""), "Italic") <> 0 Then
             rowE.Format.Font.Italic = True
         Else
