@@ -145,21 +145,21 @@ Partial Public Class StampaDaLayout
         parag.AddText(RelevantInfo)
         parag.AddLineBreak()
 
-        ' PrepareDocument must run before RenderObject. Any failure here is swallowed and the page
-        ' is produced without this block.
+        ' PrepareDocument must run before RenderObject. Any failure here is passed on to the
+        ' caller.
         Try
             render.PrepareDocument()
             render.RenderObject(gfx, PosX, PosY, width, tab)
 
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
 
     ''' <summary>
-    ''' Draws the document-type title. Unlike the address block, a rendering failure here propagates
+    ''' Draws the document-type title. As in the address block, a rendering failure here propagates
     ''' to the caller.
     ''' </summary>
     Public Sub StampaTipoDocumento(ByVal idtipologia As Integer, ByVal idtipofattura As Integer, ByVal dr As DataRow, ByVal drL As DataRow, ByVal gfx As XGraphics)
