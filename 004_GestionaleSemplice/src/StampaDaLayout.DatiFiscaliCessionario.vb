@@ -243,8 +243,9 @@ Partial Public Class StampaDaLayout
         ' Keeps the text before the first "m" of a value like "200mm" and turns the decimal point
         ' into a comma, so "12.5mm" becomes "12,5". The parse therefore expects a comma as the
         ' decimal separator.
-        Dim PosY As Double = Utility.TryParse(Strings.Left((drIntestaz("Height")), drIntestaz("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
-        Dim RowHeight As Double = Utility.TryParse(Strings.Left((drProdotti("Height")), drProdotti("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
+        ' A value without a unit is taken as points and converted to millimetres.
+        Dim PosY As Double = AltezzaInMm(drIntestaz("Height"))
+        Dim RowHeight As Double = AltezzaInMm(Utility.TryParseDefault(drProdotti("Height"), "5mm"))
         ' Rows that fit on one page: the header module's height divided by the product row height,
         ' minus one. For example, 200mm and 8mm give Floor(25) - 1 = 24 rows.
         Dim NumMaxProd As Int16 = Math.Floor(PosY / RowHeight) - 1
@@ -268,6 +269,7 @@ Partial Public Class StampaDaLayout
                 Dim maxRows As Integer = 0
                 Dim rows As Integer = 0
                 For Each riga As String In righeDes
+                    rows = 1
 
                     dt = MisuraTesto(riga, styleDes.Font)
                     w = Utility.tryparseDouble(dt.Width, 0.0)
