@@ -46,7 +46,7 @@ Partial Public Class StampaDaLayout
         ' with the dot swapped for a comma. For example, a table height of 100mm with 5mm rows
         ' gives Floor(100 / 5) - 1 = 19 lines per page.
         Dim tothr As Double = Utility.TryParse(Left(dr3("Height"), dr3("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
-        Dim hr As Double = Utility.TryParse(Left(dr4("Height"), dr4("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
+        Dim hr As Double = table3.Rows.Height.Millimeter
         Dim nRighe As Short = Floor(tothr / hr) - 1
         Dim row As MigraDoc.DocumentObjectModel.Tables.Row
 
@@ -198,6 +198,10 @@ Partial Public Class StampaDaLayout
                             Dim dr1 As DataRow = dsLayout.Tables(0).Select("idModulo = 1")(0)
                             StampaLogoCedente(gfx, Utility.TryParse(dr1("PosX"), ""), Utility.TryParse(dr1("PosY"), ""), Utility.TryParse(dr1("Width"), ""), Utility.TryParse(dr1("Height"), ""))
                         End If
+                        Dim myArray As DataRow() = dsLayout.Tables(0).Select("idModulo = 42")
+                        For Each drrow As DataRow In myArray
+                            StampaBoxImmagine(drrow, gfx)
+                        Next
 
                         If dsLayout.Tables(0).Select("idModulo = 2").Length > 0 Then
                             Dim dr1 As DataRow = dsLayout.Tables(0).Select("idModulo = 2")(0)
@@ -281,13 +285,13 @@ Partial Public Class StampaDaLayout
                     End If
                     Dim ColumnItem As Integer = 0
                     For Each drrowDW As DataRow In dsLayout.Tables(0).Select("IdModulo = 13", "ColumnItem ASC")
+                        Dim colonnaDB As Object = drrowDW("ColonnaDBProdotti")
                         ' Both sides of this And are evaluated, so every ColonnaDBProdotti named
                         ' in the layout must exist as a column of the product table.
                         If Utility.TryParse(drrowDW("ColonnaDBProdotti"), "").ToLower() = "prezzo" And Utility.tryparseDecimal(dritem(drrowDW("ColonnaDBProdotti")), 0D) = 0 Then
                             If InStr(Utility.TryParse(drrowDW("CustomOption"), "").ToLower(), "accontoimpsuprezzosi") <> 0 Then
-                                ' This changes the shared layout row, so every later product and
-                                ' any later read of dsLayout take this column from "imponibile".
-                                drrowDW("ColonnaDBProdotti") = "imponibile"
+                                ' Only this product takes this column from "imponibile".
+                                colonnaDB = "imponibile"
                             Else
                                 ' The cell stays empty, but the column index still advances so the
                                 ' remaining values keep their columns.
@@ -298,19 +302,19 @@ Partial Public Class StampaDaLayout
                         ' An unknown TipoEtichetta leaves the cell empty.
                         Select Case drrowDW("TipoEtichetta")
                             Case "stringa"
-                                row.Cells(ColumnItem).AddParagraph(clearString(Utility.TryParse(dritem(drrowDW("ColonnaDBProdotti")), "")))
+                                row.Cells(ColumnItem).AddParagraph(clearString(Utility.TryParse(dritem(colonnaDB), "")))
                             Case "decimal"
-                                row.Cells(ColumnItem).AddParagraph(clearString(Utility.tryparseDecimal(dritem(drrowDW("ColonnaDBProdotti")), 0D)))
+                                row.Cells(ColumnItem).AddParagraph(clearString(Utility.tryparseDecimal(dritem(colonnaDB), 0D)))
 
                             Case "euro"
-                                row.Cells(ColumnItem).AddParagraph(Utility.ValutaOutSimbolo(valuta, Utility.tryparseDecimal(dritem(drrowDW("ColonnaDBProdotti")), 0D), "2"))
+                                row.Cells(ColumnItem).AddParagraph(Utility.ValutaOutSimbolo(valuta, Utility.tryparseDecimal(dritem(colonnaDB), 0D), "2"))
 
                             Case "euro2"
-                                row.Cells(ColumnItem).AddParagraph(Utility.ValutaOutSimbolo(valuta, Utility.tryparseDecimal(dritem(drrowDW("ColonnaDBProdotti")), 0D), 2))
+                                row.Cells(ColumnItem).AddParagraph(Utility.ValutaOutSimbolo(valuta, Utility.tryparseDecimal(dritem(colonnaDB), 0D), 2))
                             Case "euro3"
-                                row.Cells(ColumnItem).AddParagraph(Utility.ValutaOutSimbolo(valuta, Utility.tryparseDecimal(dritem(drrowDW("ColonnaDBProdotti")), 0D), 3))
+                                row.Cells(ColumnItem).AddParagraph(Utility.ValutaOutSimbolo(valuta, Utility.tryparseDecimal(dritem(colonnaDB), 0D), 3))
                             Case "euro4"
-                                row.Cells(ColumnItem).AddParagraph(Utility.ValutaOutSimbolo(valuta, Utility.tryparseDecimal(dritem(drrowDW("ColonnaDBProdotti")), 0D), 4))
+                                row.Cells(ColumnItem).AddParagraph(Utility.ValutaOutSimbolo(valuta, Utility.tryparseDecimal(dritem(colonnaDB), 0D), 4))
 
                         End Select
                         ColumnItem += 1
