@@ -44,6 +44,8 @@ Partial Public Class StampaDaLayout
                 ' up. For example, 45 mm of text in a 30 mm column gives 49.5 / 30 = 1.65, so 2
                 ' lines.
                 rowspanInternal = Ceiling((lunghezza * 1.1) / (maxwidth))
+            Else
+                rowspanInternal = 1
             End If
 
             nriga = nriga + rowspanInternal
@@ -183,7 +185,7 @@ Partial Public Class StampaDaLayout
         ' Height must contain an "m", otherwise Left gets -1 and throws.
         Dim heightRow As Double = Utility.TryParse(Microsoft.VisualBasic.Left(drL("Height"), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0)
         ' The header is the label font size plus 2 mm. For example, "6mm" gives an 8 mm header.
-        Dim heightTest As Double = Utility.TryParse(Microsoft.VisualBasic.Left(drL("LabelFontSize"), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0) + 2
+        Dim heightTest As Double = stileLB.Font.Size.Millimeter + 2
         boldRow.Height = Utility.TryParse(heightTest, "") + "mm"
         If Utility.TryParse(drL("GrigliaTabella"), 0) = 1 Then
             boldRow.Borders.Bottom.Visible = True
@@ -296,7 +298,7 @@ Partial Public Class StampaDaLayout
         boldRow.Style = "Intestazione"
         boldRow.Cells(0).AddParagraph(Utility.TryParseDefault(drL("Etichetta"), "Imponibile"))
         Dim heightRow As Double = Utility.TryParse(Microsoft.VisualBasic.Left(drL("Height"), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0)
-        Dim heightTest As Double = Utility.TryParse(Microsoft.VisualBasic.Left(drL("LabelFontSize"), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0) + 2
+        Dim heightTest As Double = stileLB.Font.Size.Millimeter + 2
         boldRow.Height = Utility.TryParse(heightTest, "") + "mm"
         If Utility.TryParse(drL("GrigliaTabella"), 0) = 1 Then
             boldRow.Borders.Bottom.Visible = True
