@@ -104,7 +104,7 @@ Partial Public Class StampaDaLayout
         ' and any dot becomes a comma before parsing. "30mm" gives 30, "4.5mm" gives 4,5.
         Dim h As Double = Utility.TryParse(Left(drL("Height"), drL("Height").ToString().IndexOf("m")).Replace(".", ","), 0.0)
         ' Heading row height is the label font size plus 2 mm, so "6mm" gives 8.
-        Dim h1 As Double = Utility.TryParse(Left(drL("LabelFontSize"), drL("LabelFontSize").ToString().IndexOf("m")).Replace(".", ","), 0.0) + 2
+        Dim h1 As Double = style3.Font.Size.Millimeter + 2
         row.Height = Utility.TryParse(h1, "") & "mm"
         ' Only GrigliaTabella = 1 draws the line between heading and body.
         If Utility.TryParse(drL("GrigliaTabella"), 0) = 1 Then
@@ -187,6 +187,7 @@ Partial Public Class StampaDaLayout
                     End If
 
             End Select
+            If Utility.TryParse(drM("FLGFCI"), 0) <> 1 Then totaleImporto += Utility.tryparseDecimal(drM("SubImposta"), 0D)
             par.AddLineBreak()
         Next
         ' The document must be prepared before any object in it can be rendered onto gfx.
@@ -290,7 +291,7 @@ Partial Public Class StampaDaLayout
         ' Same height split as the tax box: the heading takes the label font size plus 2 mm, the
         ' body takes the rest.
         Dim h As Double = Utility.TryParse(Left(drL("Height"), drL("Height").ToString().IndexOf("m")).Replace(".", ","), 0.0)
-        Dim h1 As Double = Utility.TryParse(Left(drL("LabelFontSize"), drL("LabelFontSize").ToString().IndexOf("m")).Replace(".", ","), 0.0) + 2
+        Dim h1 As Double = style3.Font.Size.Millimeter + 2
         row.Height = Utility.TryParse(h1, "") & "mm"
         If Utility.TryParse(drL("GrigliaTabella"), 0) = 1 Then
             row.Borders.Bottom.Visible = True
