@@ -100,7 +100,7 @@ Partial Public Class StampaDaLayout
         Dim aMeasure = Utility.TryParse(Left(drL("Height"), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
         ' The label row is 2 mm taller than the label font. For example, LabelFontSize "6mm" gives
         ' 8.
-        Dim aMeasure2 = Utility.TryParse(Left(drL("LabelFontSize"), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 2.0
+        Dim aMeasure2 = stylelabel.Font.Size.Millimeter + 2.0
         r.Height = Utility.TryParse(aMeasure2, "") & "mm"
         ' A GrigliaTabella of 1 draws a line between the label and the value.
         If Utility.TryParse(drL("GrigliaTabella"), 0) = 1 Then
@@ -215,7 +215,7 @@ Partial Public Class StampaDaLayout
         ' Height must end in a millimetre suffix. Without an "m", IndexOf returns -1 and Left
         ' raises an ArgumentException.
         Dim aMeasure = Utility.TryParse(Left(drL("Height"), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
-        Dim aMeasure2 = Utility.TryParse(Left(drL("LabelFontSize"), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 2.0
+        Dim aMeasure2 = stylelabel.Font.Size.Millimeter + 2.0
         r.Height = Utility.TryParse(aMeasure2, "") & "mm"
         If Utility.TryParse(drL("GrigliaTabella"), 0) = 1 Then
             r.Borders.Bottom.Visible = True
