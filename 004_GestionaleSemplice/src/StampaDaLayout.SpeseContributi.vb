@@ -115,11 +115,11 @@ Partial Public Class StampaDaLayout
 
                 'ALTEZZA DEL SINGOLO CAMPO PREFISSO 2
                 Dim altezza As Double
-                ' Height and LabelFontSize must contain an "m" unit such as "40mm"; the text
+                ' Height must contain an "m" unit such as "40mm"; the text
                 ' before the first "m" is taken, and a dot becomes a comma before parsing.
                 Dim altezzad As Double = Utility.TryParse(Left(drL("Height"), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
                 ' The header row is the label font size plus 2 mm: "6mm" gives 8 mm.
-                Dim altezzadL As Double = Utility.TryParse(Left(drL("LabelFontSize"), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 2
+                Dim altezzadL As Double = st1.Font.Size.Millimeter + 2
                 altezza = altezzadL
                 r.Height = Utility.TryParse(altezza, "") & "mm"
                 ' A GrigliaTabella value of 1 draws a line between the header and the amount.
@@ -241,7 +241,7 @@ Partial Public Class StampaDaLayout
                 Dim altezzad As Double = Utility.TryParse(Left(drL("Height"), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
                 ' Same height split as the charges box: "6mm" label and "40mm" Height give rows of
                 ' 8 mm and 32 mm.
-                Dim altezzadL As Double = Utility.TryParse(Left(drL("LabelFontSize"), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 2
+                Dim altezzadL As Double = st1.Font.Size.Millimeter + 2
                 altezza = altezzadL
                 r.Height = Utility.TryParse(altezza, "") & "mm"
                 If Utility.TryParse(drL("GrigliaTabella"), 0) = 1 Then
