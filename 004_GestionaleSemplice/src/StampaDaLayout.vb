@@ -40,7 +40,7 @@ Partial Public Class StampaDaLayout
         Dim myImage As Shapes.Image = paragraph.AddImage(immagine)
         ' The bitmap is opened only to read its pixel size. GDI+ keeps the file open until
         ' Dispose.
-        Dim bmp = New Bitmap(immagine)
+        Using bmp = New Bitmap(immagine)
         ' Width over height, e.g. 400x200 px gives 2 (landscape) and 200x400 px gives 0.5. A
         ' square image gives 1 and takes the portrait branch.
         Dim ratio As Double = bmp.Width / bmp.Height
@@ -65,7 +65,7 @@ Partial Public Class StampaDaLayout
         ' The image's own width is passed, so the drawn width is W for landscape images and the
         ' computed mm width for portrait ones.
         renderer.RenderObject(gfx, X, Y, TryParse(myImage.Width, ""), myImage)
-        bmp.Dispose()
+        End Using
 
     End Sub
 
@@ -90,7 +90,7 @@ Partial Public Class StampaDaLayout
 
         If File.Exists(immagine) Then
             Dim myImage As Shapes.Image = p.AddImage(immagine)
-            Dim bmp As New Bitmap(immagine)
+            Using bmp As New Bitmap(immagine)
             Dim ratio As Double = bmp.Width / bmp.Height
             'se immagine proporzionata allora accetta quella che hai(default) 
             If TryParse(drL("Borders"), "").ToUpper = "PROPORZIONINO" Then
@@ -114,7 +114,7 @@ Partial Public Class StampaDaLayout
 
             renderer.PrepareDocument()
             renderer.RenderObject(gfx, X, Y, TryParse(myImage.Width, ""), myImage)
-            bmp.Dispose()
+            End Using
 
         End If
 
