@@ -65,6 +65,7 @@ Public Class StampaFattura
             ' Otherwise it draws on the caller's page with the caller's XGraphics, and saving is
             ' left to the caller.
             If pdfdoc Is Nothing And pdfpage Is Nothing Then
+                mygfx = Nothing
                 mydoc = New PdfDocument
                 mypag = mydoc.AddPage
                 mygfx = XGraphics.FromPdfPage(mypag)
@@ -181,6 +182,9 @@ Public Class StampaFattura
             ' Release resources.
             If Not _connection Is Nothing AndAlso _connection.State = ConnectionState.Open Then
                 _connection.Close()
+            End If
+            If pdfdoc Is Nothing And pdfpage Is Nothing AndAlso mygfx IsNot Nothing Then
+                mygfx.Dispose()
             End If
         End Try
 
