@@ -218,8 +218,8 @@ Public Class StampaGiacenze
     End Sub
 
     Private Function clearString(str As String) As String
-        ' vbTab turns tab characters into spaces before the name goes into a fixed-height cell.
-        Return str.Replace("\r\n", " ").Replace("\t", " ").Replace(vbTab, " ")
+        ' Tabs and line breaks become spaces before the name goes into a fixed-height cell.
+        Return str.Replace("\r\n", " ").Replace("\t", " ").Replace(vbTab, " ").Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
     End Function
 
 End Class
