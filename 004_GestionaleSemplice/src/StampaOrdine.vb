@@ -103,17 +103,17 @@ Public Class StampaOrdine
             Dim dsSubTot As New DataSet
 
             ' Two SELECTs in one batch: Fill puts the lines in Tables(0) and the per-VAT totals in
-            ' Tables(1). Here the subtotal is price times quantity with no discount applied, and
-            ' lines without a matching product are left out. Example: at rate 22, 3 x 10 and 2 x 5
-            ' give 40.
+            ' Tables(1). Here the subtotal is the sum of each line's taxable amount, and lines
+            ' without a matching product are included. Example: at rate 22, lines with taxable
+            ' amounts 30 and 10 give 40.
             Dim daSubTot As New MySqlDataAdapter(" SELECT Po.Iva,Po.qta,PO.nome,PO.Sconto,PO.Prezzo, PO.SiglaMisura as misura," _
                   & " PO.imponibile, Po.Lordo" _
                   & " FROM ProdottoOrdine PO" _
                   & " where IdOrdine = @IdOrdine; " _
-              & " SELECT Iva as PIva, SUM(PREZZO*qta) AS SubImponibile " _
+              & " SELECT Iva as PIva, SUM(imponibile) AS SubImponibile " _
                 & " FROM ( " _
-                & " SELECT PR.Riferimento, Po.Iva,Po.qta,PR.nome,PO.Sconto,PO.Prezzo, M.sigla as misura " _
-                & " FROM ProdottoOrdine PO INNER JOIN " _
+                & " SELECT PR.Riferimento, Po.Iva,Po.qta,PR.nome,PO.Sconto,PO.Prezzo, PO.imponibile, M.sigla as misura " _
+                & " FROM ProdottoOrdine PO LEFT JOIN " _
                 & " Prodotto PR ON PO.idProdotto = PR.idProdotto " _
                 & "	LEFT JOIN Misura M ON M.IdMisura = PR.idMisura" _
                 & " WHERE IdOrdine = @IdOrdine " _
