@@ -227,6 +227,9 @@ Public Class StampaRegIvaAcq
                 render.RenderObject(mygfx, XmargineS, 200, mygfx.PageSize.Width - XmargineS - XmargineD, mytable)
                 ' qui stampa il footer
                 printfooter(Mid(elem, InStr(elem, "|") + 1, 4), mygfx, sec, render)
+                If Xden <> "" Then
+                    MsgBox("Totali non coerenti con le righe Iva: " & Xden.TrimEnd(" "c, ","c), MsgBoxStyle.Exclamation)
+                End If
 
             End If
             ' After the invoice list the summary always starts on a page of its own.
@@ -240,11 +243,11 @@ Public Class StampaRegIvaAcq
                 objp.AddFormattedText("Registro Iva Acquisti " & elem.Replace("|", " "), TextFormat.Underline)
                 render.PrepareDocument()
                 render.RenderObject(mygfx, XmargineS, Yrow, mygfx.PageSize.Width - XmargineS - XmargineD, objp)
+                If File.Exists(immagine) Then
+                    wlogo = s.StampaLogoCedente(mygfx, XmargineS, Yrow + 30)
+                End If
+                s.StampaIntestazioneCedente(Nothing, mygfx, XmargineS + wlogo + 10, Yrow + 30, wIntCed)
             End If
-            If File.Exists(immagine) Then
-                wlogo = s.StampaLogoCedente(mygfx, XmargineS, Yrow + 30)
-            End If
-            s.StampaIntestazioneCedente(Nothing, mygfx, XmargineS + wlogo + 10, Yrow + 30, wIntCed)
 
             Dim mytableriep As Table = CreaTabellaRiepilogo(sec)
             Dim ImponibileTot As String = "0"
