@@ -199,6 +199,9 @@ Public Class StampaRegIvaVendite
                 docrender.PrepareDocument()
                 docrender.RenderObject(mygfx, XmargineS, 200, mygfx.PageSize.Width - XmargineS - XmargineD, table)
                 printfooter(Mid(elem, InStr(elem, "|") + 1, 4), mygfx, docsection, docrender)
+                If stringa <> "" Then
+                    MsgBox("Totali non coerenti con le righe Iva: " + stringa.TrimEnd(", ".ToCharArray()), MsgBoxStyle.Exclamation)
+                End If
             End If
             ' Only the per-invoice listing leaves the last page filled, so the summary then gets a
             ' page of its own. Otherwise it goes on the first page.
@@ -210,11 +213,11 @@ Public Class StampaRegIvaVendite
                 objp.AddFormattedText("Registro Iva Vendite " + elem.Replace("|", " "), TextFormat.Underline)
                 docrender.PrepareDocument()
                 docrender.RenderObject(mygfx, XmargineS, Yrow, mygfx.PageSize.Width - XmargineS - XmargineD, objp)
+                If System.IO.File.Exists(immagine) Then
+                    wlogo = mystamp.StampaLogoCedente(mygfx, XmargineS, Yrow + 30)
+                End If
+                mystamp.StampaIntestazioneCedente(Nothing, mygfx, XmargineS + wlogo + 10, Yrow + 30, wIntCed)
             End If
-            If System.IO.File.Exists(immagine) Then
-                wlogo = mystamp.StampaLogoCedente(mygfx, XmargineS, Yrow + 30)
-            End If
-            mystamp.StampaIntestazioneCedente(Nothing, mygfx, XmargineS + wlogo + 10, Yrow + 30, wIntCed)
             table = CreaTabellaRiepilogo(docsection)
 
             ' Kept as text: 206 turns the Decimal into a string and CDec at 215 parses it back
