@@ -134,9 +134,9 @@ Public Class StampaRegistriSpese
 
             Dim table4 As Table = CreaTabella(t_section)
 
-            ' Each invoice takes a 60-point detail row plus a 15-point total row, i.e. hsezreg
-            ' (75). The table starts at y 200 and leaves 60 points at the bottom. On an A4 page
-            ' 842 points high: Floor((842 - 60 - 200) / 75) = 7 invoices per page.
+            ' Each invoice takes at least a 60-point detail row plus a 15-point total row, i.e.
+            ' hsezreg (75). The table starts at y 200 and leaves 60 points at the bottom. On an A4
+            ' page 842 points high: Floor((842 - 60 - 200) / 75) = 7 slots per page.
             Dim Nrighe As Integer = Floor((mygfx.PageSize.Height - 60 - 200) / hsezreg)
 
             Dim totdec As Decimal = 0
@@ -146,7 +146,9 @@ Public Class StampaRegistriSpese
             For Each rowd In ds.Tables(0).Rows
 
                 'Verificare il passaggio a nuova pagina
-                cont += 1
+                Dim nspese As Integer = ds.Tables(1).Select("IdFatturaAcquisto = " & rowd("IdFatturaAcquisto").ToString).Length
+                Dim slot As Integer = CInt(Ceiling((Max(hsezreg - hsezsubreg, nspese * hsezsubreg) + hsezsubreg) / hsezreg))
+                cont += slot
                 If cont > Nrighe Then
                     'Stampa totali parz/progr
                     t_renderer.PrepareDocument()
@@ -180,9 +182,9 @@ Public Class StampaRegistriSpese
                     ' same section.
                     table4 = CreaTabella(t_section)
 
-                    ' This is set to 1, not 0, because the row about to be added already occupies
-                    ' the new page.
-                    cont = 1
+                    ' This is set to the slots of the invoice about to be added, because it already
+                    ' occupies the new page.
+                    cont = slot
                 End If
 
 
@@ -424,9 +426,9 @@ Public Class StampaRegistriSpese
         Table4.TopPadding = 2
         Table4.LeftPadding = 4
         Table4.RightPadding = 4
-        ' Rows never grow past their set height, so the fixed per-page invoice count holds. Text
-        ' taller than the row is cut off.
-        Table4.Rows.HeightRule = RowHeightRule.Exactly
+        ' Rows are at least their set height and grow with their content; taller invoices take
+        ' more slots of the per-page count.
+        Table4.Rows.HeightRule = RowHeightRule.AtLeast
         ' 75 - 15 = 60 points. Together with the 15-point total row this gives the hsezreg slot
         ' that the page capacity is divided by.
         Table4.Rows.Height = hsezreg - hsezsubreg
