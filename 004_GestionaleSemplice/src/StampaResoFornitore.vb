@@ -83,9 +83,9 @@ Public Class StampaResoFornitore
             da1.SelectCommand.Parameters.AddWithValue("@IdOrdine", IdOrdine)
             da1.Fill(ds1)
 
-            If ds IsNot Nothing AndAlso ds.Tables.Count > 0 Then
-                ' Only the first row is used, so the query must return at least one row for
-                ' IdOrdine.
+            If ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
+                ' Only the first row is used; when the query returns no row for IdOrdine
+                ' nothing is printed.
                 Dim dr As DataRow = ds.Tables(0).Rows(0)
                 Dim st As New Stampa
                 If IO.File.Exists(immagine) Then
