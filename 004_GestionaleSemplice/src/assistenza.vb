@@ -63,4 +63,23 @@ Public Class assistenza
         TextBox1.Text = ""
 
     End Sub
+
+    Private Sub assistenza_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+
+        Timer2.Stop()
+        Timer1.Stop()
+
+        If ascolto IsNot Nothing Then ascolto.Stop()
+
+        If flusso IsNot Nothing Then
+            flusso.Close()
+            flusso = Nothing
+        End If
+
+        If cliente IsNot Nothing Then
+            cliente.Close()
+            cliente = Nothing
+        End If
+
+    End Sub
 End Class
