@@ -59,7 +59,9 @@ Public Class StampaXlsx
             Dim path As String = savefile.FileName
             ' The path is returned only after a successful save. Build and save errors propagate
             ' to the caller.
-            SalvaFile(path, CreaFoglio(ListaField, dt))
+            Using package As ExcelPackage = CreaFoglio(ListaField, dt)
+                SalvaFile(path, package)
+            End Using
             Return path
         Catch ex As Exception
             Throw
