@@ -378,7 +378,7 @@ Public Class FrmMailLayout
                 FrmEleDocAttivi.LoadGriglia()
             End If
         Catch ex As Exception
-            Throw ex
+            mostraErrore(ex)
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -32,7 +32,7 @@ Public Class FrmSelDataBase
             ClsCurrent.Initialize(CShort(Utility.TryParse(cboNegozio.SelectedValue, 0)))
             Me.Close()
         Catch ex As Exception
-            Throw ex
+            Utility.mostraErrore(ex)
         Finally
             Me.Cursor = Cursors.Default
         End Try
