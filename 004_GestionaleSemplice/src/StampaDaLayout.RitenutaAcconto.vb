@@ -106,7 +106,7 @@ Partial Public Class StampaDaLayout
                 Dim heightTotal As Double = TryParse(Strings.Left(drL("Height"), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
                 ' The heading row is the label font size plus 2mm, e.g. LabelFontSize "6mm" gives
                 ' 8mm.
-                Dim heightText As Double = TryParse(Strings.Left(drL("LabelFontSize"), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 2
+                Dim heightText As Double = myStyleOF.Font.Size.Millimeter + 2
                 rowOtherFields.Height = TryParse(heightText, "") & "mm"
                 ' GrigliaTabella = 1 draws a line under the heading only.
                 If TryParse(drL("GrigliaTabella"), 0) = 1 Then
@@ -256,7 +256,7 @@ Partial Public Class StampaDaLayout
         row.Cells(1).AddParagraph("Totale Dovuto")
         ' Heading row height is label font size + 2mm. The value row gets what remains of Height.
         Dim heightTotal As Double = TryParse(Strings.Left(drL("Height"), drL("Height").ToString.IndexOf("m")).Replace(".", ","), 0.0)
-        Dim heightText As Double = TryParse(Strings.Left(drL("LabelFontSize"), drL("LabelFontSize").ToString.IndexOf("m")).Replace(".", ","), 0.0) + 2
+        Dim heightText As Double = myStyle.Font.Size.Millimeter + 2
         row.Height = TryParse(heightText, "") & "mm"
         ' GrigliaTabella = 1 draws a line under the heading row only.
         If TryParse(drL("GrigliaTabella"), 0) = 1 Then
