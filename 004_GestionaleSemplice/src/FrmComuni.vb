@@ -8,6 +8,10 @@ Imports GestionaleSempliceDataModels.PrivateModels
 Public Class FrmComuni
     ''' <summary>-1 means add mode; otherwise the grid row index being edited.</summary>
     Private RowEdit As Integer
+    Private RowEditRow As DataGridViewRow
+    Private Sub dgrLista_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrLista.Sorted
+        If RowEdit <> -1 AndAlso RowEditRow IsNot Nothing Then RowEdit = RowEditRow.Index
+    End Sub
     Private btnEsci As Button
 
     Private Sub LoadNazioni()
@@ -150,6 +154,7 @@ Public Class FrmComuni
     Private Sub fillDettaglio(rowindex As Integer)
         Try
             RowEdit = rowindex
+            RowEditRow = dgrLista.Rows(rowindex)
             txtNome.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(3).Value, "")
             txtCap.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(4).Value, "")
             txtCodCatastale.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(8).Value, "")

@@ -3,6 +3,10 @@ Imports GestionaleSempliceDataModels
 
 Public Class FrmMovimenti
     Private RowEdit As Integer
+    Private RowEditRow As DataGridViewRow
+    Private Sub dgrLista_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrLista.Sorted
+        If RowEdit <> -1 AndAlso RowEditRow IsNot Nothing Then RowEdit = RowEditRow.Index
+    End Sub
     Private btnEsci As Button
     Private Sub btnEsci_Click(sender As Object, e As EventArgs)
         Me.Close()
@@ -194,6 +198,7 @@ Public Class FrmMovimenti
             radUp.Enabled = False
             radDown.Enabled = False
             RowEdit = rowindex
+            RowEditRow = dgrLista.Rows(rowindex)
             txtCausale.Text = TryParse(dgrLista.Rows(rowindex).Cells(4).Value, "")
             txtCodice.Text = TryParse(dgrLista.Rows(rowindex).Cells(3).Value, "")
             If TryParse(dgrLista.Rows(rowindex).Cells(5).Value, "") = "Carico" Then

@@ -3,6 +3,10 @@ Imports GestionaleSempliceDataModels
 Public Class FrmNazioni
     Private btnEsci As Button
     Dim RowEdit As Integer
+    Dim RowEditRow As DataGridViewRow
+    Private Sub dgrLista_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrLista.Sorted
+        If RowEdit <> -1 AndAlso RowEditRow IsNot Nothing Then RowEdit = RowEditRow.Index
+    End Sub
 
     Private Sub dgrLista_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrLista.CellDoubleClick
         Try
@@ -138,6 +142,7 @@ Public Class FrmNazioni
             ' This stores a grid row index, not an id, so it stays valid only until the grid is
             ' reloaded or a row is removed.
             RowEdit = rowindex
+            RowEditRow = dgrLista.Rows(rowindex)
             Me.txtNome.Text = Utility.TryParse(Me.dgrLista.Rows(rowindex).Cells(3).Value, "")
             Me.txtSigla.Text = Utility.TryParse(Me.dgrLista.Rows(rowindex).Cells(4).Value, "")
             cmdSaveIndirizzi.Text = "Modifica"

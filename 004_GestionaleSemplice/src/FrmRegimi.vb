@@ -6,6 +6,10 @@ Imports GestionaleSempliceDataModels
 Public Class FrmRegimi
     ''' <summary>-1 means add mode; otherwise the grid row index being edited.</summary>
     Private RowEdit As Integer
+    Private RowEditRow As DataGridViewRow
+    Private Sub dgrLista_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrLista.Sorted
+        If RowEdit <> -1 AndAlso RowEditRow IsNot Nothing Then RowEdit = RowEditRow.Index
+    End Sub
     Private btnEsci As Button
 
     Private Sub dgrLista_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgrLista.CellDoubleClick
@@ -111,6 +115,7 @@ Public Class FrmRegimi
     Private Sub fillDettaglio(rowindex As Integer)
         Try
             RowEdit = rowindex
+            RowEditRow = dgrLista.Rows(rowindex)
             txtNome.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(3).Value, "")
             txtTestoStampa.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(4).Value, "")
             chkPredefinito.Checked = Utility.TryParse(dgrLista.Rows(rowindex).Cells(5).Value, "") = "Si"

@@ -5,6 +5,10 @@ Imports GestionaleSempliceDataModels
 Public Class FrmSpese
 #Region "Variabili"
     Dim RowEdit As Integer
+    Dim RowEditRow As DataGridViewRow
+    Private Sub dgrLista_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrLista.Sorted
+        If RowEdit <> -1 AndAlso RowEditRow IsNot Nothing Then RowEdit = RowEditRow.Index
+    End Sub
     Private btnEsci As Button
 #End Region
 #Region "Property"
@@ -179,6 +183,7 @@ Public Class FrmSpese
     Private Sub fillDettaglio(ByVal rowindex As Integer)
         Try
             RowEdit = rowindex
+            RowEditRow = dgrLista.Rows(rowindex)
             txtNome.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(3).Value, "")
             txtImporto.Text = Utility.TryParse(dgrLista.Rows(rowindex).Cells(4).Value, "")
             ' The Attivo cell holds the text written by ConvertBitToString in LoadLista; only the
