@@ -166,6 +166,7 @@ Public Class FrmCercaTestiAzioni
                 End If
             End If
         Catch ex As Exception
+            mostraErrore(ex)
         End Try
     End Sub
     Private Sub btnEsci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
