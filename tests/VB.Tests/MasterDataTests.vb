@@ -163,6 +163,13 @@ Public Class MasterDataTests
                 Assert.Equal(2, g.Rows.Count)
                 Dim id = Valore("SELECT idFornitore FROM Fornitore WHERE ragioneSociale = 'Ferramenta Rossi Srl' AND piva = '00743110157' AND cf = 'RSSMRA85T10A562S'")
                 Assert.Equal("Via Emilia 3", Valore("SELECT indirizzo FROM IndirizzoFornitore I JOIN Comune C ON C.IDComune = I.idComune WHERE idFornitore = @f AND C.Nome = 'Lodi'", id))
+                ' An address removed but not saved on one supplier stays when another supplier is saved.
+                Dim rossi = g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = CInt(id)).Index
+                Clic(f, "dgLista_CellClick", New DataGridViewCellEventArgs(3, rossi))
+                Clic(f, "dgrIndirizzi_CellClick", New DataGridViewCellEventArgs(1, 0))
+                Clic(f, "dgLista_CellClick", New DataGridViewCellEventArgs(3, 1 - rossi))
+                Clic(f, "cmdSave_Click")
+                Assert.Equal(1L, Valore("SELECT COUNT(*) FROM IndirizzoFornitore WHERE idFornitore = @f", id))
 
                 Scegli(Ctl(Of ComboBox)(f, "cbo_CercaPer"), "Ragione Sociale")
                 Testo(f, "txtCerca", "rossi")
@@ -301,6 +308,22 @@ Public Class MasterDataTests
     Public Sub TableItemIsAddedAndDeleted(form As String, campi As String, tabella As String, colonna As String)
         Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
             AggiungiEdElimina(CType(Activator.CreateInstance(GetType(FrmIva).Assembly.GetType("GestionaleSemplice." & form)), Form), campi, tabella, colonna, ui)
+        End Using
+    End Sub
+
+    ''' <summary>The rate being edited follows a sort of the list: the save changes that rate and no other.</summary>
+    <Fact>
+    Public Sub VatRateEditedAfterSortingTheListIsTheOneSaved()
+        Using db As New TestDb, ui As New TestUi(DialogResult.Yes)
+            Using f As New FrmIva
+                f.Show()
+                Dim g = Ctl(Of DataGridView)(f, "dgrLista")
+                Clic(f, "dgrLista_CellDoubleClick", New DataGridViewCellEventArgs(4, g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(4).Value) = "10%").Index))
+                g.Sort(g.Columns(0), System.ComponentModel.ListSortDirection.Descending)
+                Testo(f, "txtDescrizione", "Iva dieci")
+                Clic(f, "cmdSaveIndirizzi_Click")
+            End Using
+            Assert.Equal("Iva 22%,Iva dieci,Iva 5%,Iva 4%", Valore("SELECT GROUP_CONCAT(descrizione ORDER BY idIva) FROM Iva WHERE idIva <= 4"))
         End Using
     End Sub
 

@@ -287,8 +287,9 @@ Public Class SalesDocumentsTests
         End Using
     End Sub
 
+    ''' <summary>A line with no VAT rate is refused; a gross amount typed for a discounted line gives back the unit price and net that the line computes forward.</summary>
     <Fact>
-    Public Sub Riga_SenzaIva_ERifiutata()
+    Public Sub Riga_SenzaIvaRifiutata_DalLordoPrezzoEImponibile()
         Using db As New TestDb, ui As New TestUi()
             ClsCurrent.Initialize(1)
             Anagrafiche()
@@ -298,6 +299,12 @@ Public Class SalesDocumentsTests
             Riga(f, 1, -1, "1,00", "0,00")
             Assert.Empty(C(Of DataGridView)(f, "dgrProdotti").Rows)
             Assert.Contains("- Iva", ui.Messaggi.Single())
+            Utility.SetDropDownValuePair(C(Of ComboBox)(f, "CboIva"), 1)
+            C(Of TextBox)(f, "txtQta").Text = "2,00"
+            C(Of TextBox)(f, "txtSconto").Text = "10,00"
+            GetType(Fattura).GetMethod("txt_Lordo_Enter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
+            C(Of TextBox)(f, "txtLordo").Text = "54,90"
+            Assert.Equal("25,0000 45,0000", C(Of TextBox)(f, "txtPrezzo").Text & " " & C(Of TextBox)(f, "txt_Imponibile").Text)
             f.Dispose()
         End Using
     End Sub
@@ -397,10 +404,14 @@ Public Class SalesDocumentsTests
             Dim griglia = C(Of DataGridView)(f, "dgrElementi")
             Dim riga = griglia.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "Documento")
             riga.Cells(1).Value = "Tipo di documento"
+            ' An emptied label size takes the style's default, so the total still prints.
+            griglia.Rows.Cast(Of DataGridViewRow).Single(Function(r) Utility.TryParse(r.Cells(0).Value, 0) = 22).Cells(7).Value = ""
             C(Of Button)(f, "btnSalva").PerformClick()
             f.Dispose()
             Assert.Empty(ui.Messaggi)
-            Assert.Contains("Tipo di documento", Stampa(db, id))
+            Dim testo = Stampa(db, id)
+            Assert.Contains("Tipo di documento", testo)
+            Assert.Contains("€ 96,50", testo)
         End Using
     End Sub
 

@@ -53,11 +53,14 @@ Public Class StartSettingsTests
             s2.Show()
             Clic(s2, "btnAvanti")
             Assert.StartsWith("Impossibile procedere", ui.Messaggi.Single())
-            For Each campo In {"txtDenominazione|Rossi Ferramenta Srl", "txtIndirizzo|Via Roma 12", "txtCitta|Milano", "txtProvincia|MI", "txtCap|20121", "txtEmail|info@rossiferramenta.it"}
+            For Each campo In {"txtDenominazione|Rossi Ferramenta Srl", "txtIndirizzo|Via Roma 12", "txtCitta|Milano", "txtProvincia|MI", "txtCap|20121", "txtEmail|info@rossiferramenta.it", "txtSottotitolo|Ferramenta dal 1950"}
                 C(Of TextBox)(s2, campo.Split("|"c)(0)).Text = campo.Split("|"c)(1)
             Next
             C(Of ComboBox)(s2, "Cbo_RegimeFiscale").SelectedIndex = 1
+            ' Clicking into the subtitle to edit it keeps the text typed there.
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(Of TextBox)(s2, "txtSottotitolo"), {EventArgs.Empty})
             Clic(s2, "btnAvanti")
+            Assert.Equal("Ferramenta dal 1950", Valore("sottotitolo"))
             s3.Show()
             C(Of RadioButton)(s3, "RdbNegozio").Checked = True
             Clic(s3, "btnAvanti")
