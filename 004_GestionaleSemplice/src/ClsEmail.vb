@@ -143,8 +143,9 @@ Public Class ClsEmail
     ' IDisposable
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not Me.disposedValue Then
-            ' Disposing the message also disposes the attachments taken from Allegati, so they
-            ' cannot be reused afterwards.
+            ' The attachments in Allegati are disposed too, also when Send never added them to
+            ' the message, so they cannot be reused afterwards.
+            If Allegati IsNot Nothing Then Allegati.ForEach(Sub(a) a.Dispose())
             If _msg IsNot Nothing Then _msg.Dispose()
             If _smtp IsNot Nothing Then _smtp.Dispose()
         End If

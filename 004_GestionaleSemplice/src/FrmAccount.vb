@@ -300,13 +300,10 @@ Public Class FrmAccount
             Me.Cursor = Cursors.WaitCursor
 
             ' 1 is the IdAccount of the client-mail row written in Salva.
-            Dim m As New ClsEmail(1, True)
-            Try
+            Using m As New ClsEmail(1, True)
                 m.Initialize()
                 m.Send()
-            Finally
-                m.Dispose()
-            End Try
+            End Using
 
             MessageBox.Show("Email inviata con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Catch ex As Exception
@@ -324,13 +321,10 @@ Public Class FrmAccount
             Me.Cursor = Cursors.WaitCursor
 
             ' 2 is the IdAccount of the actions-mail row written in Salva.
-            Dim m As New ClsEmail(2, True)
-            Try
+            Using m As New ClsEmail(2, True)
                 m.Initialize()
                 m.Send()
-            Finally
-                m.Dispose()
-            End Try
+            End Using
 
             MessageBox.Show("Email inviata con successo!", Utility.projectName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Catch ex As Exception

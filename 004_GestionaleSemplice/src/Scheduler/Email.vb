@@ -23,8 +23,7 @@ Public Class Email
 
             ' Value throws when the action has no e-mail account; that lands in the Catch and is
             ' recorded as an error.
-            Dim sendmail As New ClsEmail(azioneSend.IdAccountEmail.Value, False)
-            Try
+            Using sendmail As New ClsEmail(azioneSend.IdAccountEmail.Value, False)
             sendmail.Destinatario = azioneSend.Email
             sendmail.Oggetto = azioneSend.OggettoAzione
             sendmail.Testo = azioneSend.TestoAzione
@@ -37,13 +36,7 @@ Public Class Email
             Next
 
             sendmail.Send()
-            Finally
-                For Each allegato As Net.Mail.Attachment In sendmail.Allegati
-                    allegato.Dispose()
-                Next
-                sendmail.Dispose()
-            End Try
-            sendmail = Nothing
+            End Using
             ' imposta l'azione ok
             BLLAzioni.validaAzioni(idAzione, "OK")
             BLLAzioni = Nothing
