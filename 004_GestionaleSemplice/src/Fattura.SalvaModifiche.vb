@@ -419,13 +419,13 @@ Partial Public Class Fattura
                                 'a magazzino
                                 If flgMovMagazzino = 1 AndAlso ModelIdCausaleMovMagazzino > -1 Then
                                     ' The movement is looked up first by this row's IdProdOrdine.
-                                    ' Failing that, the document's loaded movements are searched
-                                    ' by product, and a match is relinked to this row at the
-                                    ' assignment of IdProdOrdine below.
+                                    ' Failing that, the document's loaded movements of the same
+                                    ' product that belong to no row are searched, and a match is
+                                    ' relinked to this row at the assignment of IdProdOrdine below.
                                     Dim DatiMobvMagazzino As MovimentoMagazzino = model11.MovimentoMagazzino.FirstOrDefault(Function(c) c.IdProdOrdine = ModelIdProdOrdine)
                                     'devo impostare il valore su dove recuperare quelli da sola e quando fare update
                                     If DatiMobvMagazzino Is Nothing Then
-                                        DatiMobvMagazzino = DocTosave.MovimentoMagazzino.FirstOrDefault(Function(c) c.idProdotto = ModelId)
+                                        DatiMobvMagazzino = DocTosave.MovimentoMagazzino.FirstOrDefault(Function(c) c.idProdotto = ModelId AndAlso c.IdProdOrdine Is Nothing)
                                     End If
 
                                     ' Only rows with no movement found are queued for insert; the
@@ -541,14 +541,14 @@ Partial Public Class Fattura
                                 model11.Entry(datiOrdine).State = EntityState.Modified
                             Next
 
+                            model11.SaveChanges()
                             If tipologia = EnumTipologieDocumenti.ORDINECLIENTE Then
-                                ' The raw delete runs at once inside the transaction, while the
-                                ' reservations queued for insert above are written only by the
-                                ' SaveChanges below. A closed order (state 5) therefore loses
-                                ' every reservation already stored for it.
+                                ' The raw delete runs after the SaveChanges above has written the
+                                ' reservations queued and updated in this save, still inside the
+                                ' transaction. A closed order (state 5) therefore loses every
+                                ' reservation stored for it, new ones included.
                                 If statoOrdineModel = 5 Then model11.Database.ExecuteSqlCommand("delete from Dat_ProdottiImpegnati where IdOrdine={0}", idOrdine)
                             End If
-                            model11.SaveChanges()
                             ' Commit only after every header, row, payment, movement and deletion
                             ' has saved.
                             Ordine.Commit()
