@@ -194,7 +194,7 @@ Partial Public Class Fattura
                 regimeFiscaleOrdine = TryParse(dr("IdRegime"), 0) 'Carica il regime fiscale
 
                 ' Any regime id above 0 shows the checkbox checked and locked, labelled with that
-                ' regime's EtichettaRegime.
+                ' regime's EtichettaRegime while the regime still exists.
                 If regimeFiscaleOrdine > 0 Then
                     Chk_RegimeMinimi.Visible = True
                     Chk_RegimeMinimi.Checked = True
@@ -202,7 +202,7 @@ Partial Public Class Fattura
                     Using dbContext As New GSDataModel
 
                         Dim regime = dbContext.Bas_Regimi.FirstOrDefault(Function(c) c.IdRegime = regimeFiscaleOrdine)
-                        Chk_RegimeMinimi.Text = TryParse(regime.EtichettaRegime, "")
+                        If regime IsNot Nothing Then Chk_RegimeMinimi.Text = TryParse(regime.EtichettaRegime, "")
                     End Using
 
                 Else
