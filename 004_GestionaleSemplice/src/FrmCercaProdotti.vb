@@ -95,6 +95,7 @@ Public Class FrmCercaProdotti
             da.SelectCommand.Parameters.AddWithValue("@OrderBY", GsGrid.OrderBy.Replace("|", " "))
 
             da.SelectCommand.Parameters.AddWithValue("@CercaPer", cbo_CercaPer.SelectedValue.ToString())
+            da.SelectCommand.Parameters.AddWithValue("@CercaTipo", cbo_Cercatipo.SelectedValue.ToString())
             da.SelectCommand.Parameters.AddWithValue("@CercaValore", txtCerca.Text.Trim.Replace("'", "''"))
 
 

@@ -73,6 +73,7 @@ Public Class FrmEleProdotti
                 ' DESC".
                 .OrderBY = Me.GsGrid.OrderBy.Replace("|", " ")
                 .CercaPer = Me.cbo_CercaPer.SelectedValue.ToString
+                .CercaTipo = Me.cbo_Cercatipo.SelectedValue.ToString
                 ' Single quotes are doubled as in a SQL string literal, e.g. dell'olio becomes
                 ' dell''olio.
                 .CercaValore = Me.txtCerca.Text.Trim().Replace("'", "''")

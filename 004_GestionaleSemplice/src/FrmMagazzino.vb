@@ -118,6 +118,7 @@ Public Class FrmMagazzino
         ' The pipe becomes a space, e.g. "data|DESC" is sent as "data DESC".
         da.SelectCommand.Parameters.AddWithValue("@OrderBY", Utility.TryParse(orderBy, "").Replace("|", " "))
         da.SelectCommand.Parameters.AddWithValue("@CercaPer", cbo_CercaPer.SelectedValue.ToString)
+        da.SelectCommand.Parameters.AddWithValue("@CercaTipo", cbo_Cercatipo.SelectedValue.ToString)
         da.SelectCommand.Parameters.AddWithValue("@CercaValore", txtCerca.Text.Trim.Replace("'", "''"))
 
         da.Fill(dsDati)

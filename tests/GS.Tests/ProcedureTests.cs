@@ -42,7 +42,7 @@ namespace GS.Tests
             new[] { "Sel_ListaPagamentiPaging", Page + "data DESC,@varchar=,@ChkEntrata=1,@ChkUscita=1,@Saldato=-1,@SelTipoPagamento=,@DataDal=null,@DataAl=null",
                     "intTotalHits SommaEntrate SommaUscite idPagamento idOrdine idFatturaAcquisto tipologia IdSTFattura data NumDoc Documento Destinatario TipoPagamento Entrata Uscita saldato note" },
             new[] { "Sel_ListaIva", "", "idIva nome descrizione Tasso predefinito Natura RiferimentoNormativo" },
-            new[] { "Sel_ListaMovimentiPaging", Page + ",@CercaPer=Nome,@CercaValore=", "intTotalHits idMovimento idprodotto Nome segno NumDocumento data qta causale" },
+            new[] { "Sel_ListaMovimentiPaging", Page + ",@CercaPer=Nome,@CercaTipo=,@CercaValore=", "intTotalHits idMovimento idprodotto Nome segno NumDocumento data qta causale" },
             new[] { "Sel_CheckExistsDocAssociato", "@IdNumDoc=1", "" },
             new[] { "Sel_ListaNumerazioneDocumenti", "", "idnumdoc namenumdoc idTipoDoc DesTipoDoc FlgAttivo" },
             new[] { "Sel_ListaSpese", "", "idspese DesSpese Importo idIva NomeIVA FlgAttivo" },

@@ -1318,10 +1318,11 @@ BEGIN
 END $$
 
 -- Products (BLLProdotti, FrmCercaProdotti). CercaPer names p.* (Prodotto) or pr.nome
--- (Produttore). Quantity is the stock (signed movements), PercRicarico the mark-up on cost.
+-- (Produttore). CercaTipo is a LoadTipoFiltro key, its +++ standing for CercaValore; empty looks
+-- for CercaValore anywhere. Quantity is the stock (signed movements), PercRicarico the mark-up on cost.
 DROP PROCEDURE IF EXISTS Sel_ListaProdottiPaging $$
 CREATE PROCEDURE Sel_ListaProdottiPaging(IN intPage INT, IN intPageSize INT, IN OrderBY VARCHAR(1000),
-    IN CercaPer VARCHAR(255), IN CercaValore VARCHAR(1000))
+    IN CercaPer VARCHAR(255), IN CercaTipo VARCHAR(255), IN CercaValore VARCHAR(1000))
 BEGIN
     CALL GS_Paging(CONCAT('p.idProdotto, p.tipologia,',
             ' IFNULL((SELECT SUM(IF(mm.segno, 1, -1) * IFNULL(mm.qta, 0)) FROM MovimentoMagazzino mm WHERE mm.idProdotto = p.idProdotto), 0) AS Quantity,',
@@ -1333,7 +1334,8 @@ BEGIN
                ' LEFT JOIN Produttore pr ON pr.idProduttore = p.idProduttore',
                ' LEFT JOIN Misura ms ON ms.IdMisura = p.idMisura WHERE 1 = 1',
                IF(TRIM(IFNULL(CercaPer, '')) <> '' AND IFNULL(CercaValore, '') <> '',
-                  CONCAT(' AND ', CercaPer, ' LIKE ''%', CercaValore, '%'''), '')),
+                  CONCAT(' AND ', CercaPer, IF(IFNULL(CercaTipo, '') = '', CONCAT(' LIKE ''%', CercaValore, '%'''),
+                         REPLACE(CercaTipo, '+++', CercaValore))), '')),
         OrderBY, intPage, intPageSize, 'intTotalHits', 1);
 END $$
 
@@ -1364,10 +1366,11 @@ BEGIN
         OrderBY, intPage, intPageSize, 'intTotalHits', 0);
 END $$
 
--- Stock movements (FrmMagazzino). CercaPer names p.* (Prodotto); OrderBY may name mm.*.
+-- Stock movements (FrmMagazzino). CercaPer names p.* (Prodotto), CercaTipo as for products;
+-- OrderBY may name mm.*.
 DROP PROCEDURE IF EXISTS Sel_ListaMovimentiPaging $$
 CREATE PROCEDURE Sel_ListaMovimentiPaging(IN intPage INT, IN intPageSize INT, IN OrderBY VARCHAR(1000),
-    IN CercaPer VARCHAR(255), IN CercaValore VARCHAR(1000))
+    IN CercaPer VARCHAR(255), IN CercaTipo VARCHAR(255), IN CercaValore VARCHAR(1000))
 BEGIN
     CALL GS_Paging(CONCAT('mm.idMovimento, mm.idProdotto AS idprodotto, p.nome AS Nome, mm.segno,',
             ' COALESCE(CONCAT(td.DesTipoDoc, '' '', o.Protocollo), CONCAT(''Fatt. acq. '', fa.numero), '''') AS NumDocumento,',
@@ -1377,7 +1380,8 @@ BEGIN
                ' LEFT JOIN Bas_TipologiaDocumento td ON td.IdTipoDoc = o.tipologia',
                ' LEFT JOIN FatturaAcquisto fa ON fa.idFatturaAcquisto = mm.idFatturaAcquisto WHERE 1 = 1',
                IF(TRIM(IFNULL(CercaPer, '')) <> '' AND IFNULL(CercaValore, '') <> '',
-                  CONCAT(' AND ', CercaPer, ' LIKE ''%', CercaValore, '%'''), '')),
+                  CONCAT(' AND ', CercaPer, IF(IFNULL(CercaTipo, '') = '', CONCAT(' LIKE ''%', CercaValore, '%'''),
+                         REPLACE(CercaTipo, '+++', CercaValore))), '')),
         OrderBY, intPage, intPageSize, 'intTotalHits', 0);
 END $$
 

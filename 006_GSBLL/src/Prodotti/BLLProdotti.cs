@@ -21,6 +21,7 @@ namespace GSBLL.Prodotti
             da.SelectCommand.Parameters.AddWithValue("@intPageSize", filtri.SizePagina);
             da.SelectCommand.Parameters.AddWithValue("@OrderBY", filtri.OrderBY.Replace("|", " "));
             da.SelectCommand.Parameters.AddWithValue("@CercaPer", filtri.CercaPer);
+            da.SelectCommand.Parameters.AddWithValue("@CercaTipo", filtri.CercaTipo);
             da.SelectCommand.Parameters.AddWithValue("@CercaValore", filtri.CercaValore);
 
             da.Fill(res);
