@@ -36,6 +36,7 @@ Public Class GeneraXML
     Dim paeseUff As String = ""
     Dim pIvaUff As String = ""
     Dim codFiscUff As String = ""
+    Dim denominazioneUff As String = ""
     Dim indirizzoUff As String = ""
     Dim capUff As String = ""
     Dim cittaUff As String = ""
@@ -125,7 +126,7 @@ Public Class GeneraXML
         Dim FEUfficioCognome As String
         ' Same rule as the sender: Denominazione only when flgPersonaFisicaUff is False.
         If flgPersonaFisicaUff = False Then
-            FEUfficioCognome = "   <Denominazione>" + denominazione + "</Denominazione>"
+            FEUfficioCognome = "   <Denominazione>" + denominazioneUff + "</Denominazione>"
         End If
         Dim FEUfficioIndirizzo As String
         FEUfficioIndirizzo = "  <Indirizzo>" + indirizzoUff + "</Indirizzo>"
