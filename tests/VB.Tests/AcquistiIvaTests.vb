@@ -124,6 +124,11 @@ Public Class AcquistiIvaTests
             Assert.Contains("Inserire quantità", ui.Messaggi.Single())
             Dim griglia = C(Of DataGridView)(f, "dgLista")
             Assert.Equal(3, griglia.Rows.Count)
+            C(Of ComboBox)(f, "cbo_CercaPer").SelectedIndex = 1
+            C(Of ComboBox)(f, "cbo_Cercatipo").SelectedIndex = 2
+            C(Of TextBox)(f, "txtCerca").Text = "Vit"
+            Assert.Equal(0, griglia.Rows.Count)
+            C(Of TextBox)(f, "txtCerca").Text = ""
             Assert.Equal("Rottura", CStr(Q("SELECT causale FROM MovimentoMagazzino WHERE segno = 0 AND qta = 8 AND idTipoMovimento = 2")))
             Assert.Equal(1, CInt(Q("SELECT idFornitore FROM MovimentoMagazzino WHERE causale = 'Inventario'")))
             Dim libro = griglia.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "Libro").Index

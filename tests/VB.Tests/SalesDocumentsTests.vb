@@ -71,6 +71,9 @@ Public Class SalesDocumentsTests
             Assert.Equal(2, C(Of DataGridView)(f, "dgrProdotti").Rows.Count)
             Assert.Equal("96,50", C(Of TextBox)(f, "txtTotaleFattura").Text)
             Assert.Equal("1", C(Of TextBox)(f, "txtNumeroFattura").Text)
+            Riga(f, 1, 1, "1,00", "0,00")
+            C(Of Button)(f, "cmdSave").PerformClick()
+            Assert.Equal("1,2.00|2,1.00|1,1.00", TestDb.Esegui(cn, "SELECT GROUP_CONCAT(CONCAT_WS(',', idProdotto, qta) ORDER BY idMovimento SEPARATOR '|') FROM MovimentoMagazzino"))
             f.Dispose()
         End Using
     End Sub
@@ -83,11 +86,16 @@ Public Class SalesDocumentsTests
             Dim id = NuovoDocumento(7, 0, ui)
             Assert.Equal("1,2.00|2,1.00", TestDb.Esegui(CurrentSession.DbConnection, "SELECT GROUP_CONCAT(CONCAT_WS(',', idProdotto, qta) SEPARATOR '|') FROM Dat_ProdottiImpegnati WHERE IdOrdine = @i", id))
 
+            TestDb.Esegui(CurrentSession.DbConnection, "UPDATE Ordine SET IdRegime = 9")
             Dim f As New Fattura With {.idOrdine = CInt(id), .tipologia = 7}
             f.Show()
             Application.DoEvents()
             Assert.Empty(ui.Messaggi)
             Assert.True(C(Of ComboBox)(f, "CboStatoOrdine").Enabled)
+            Riga(f, 3, 2, "3,00", "0,00")
+            Utility.SetDropDownValuePair(C(Of ComboBox)(f, "CboStatoOrdine"), 5)
+            C(Of Button)(f, "cmdSave").PerformClick()
+            Assert.Equal(0L, TestDb.Esegui(CurrentSession.DbConnection, "SELECT COUNT(*) FROM Dat_ProdottiImpegnati"))
             f.Dispose()
         End Using
     End Sub
